@@ -1,0 +1,47 @@
+Public Class FrmPsw
+    Inherits System.Windows.Forms.Form
+    Const nometabpag = "PagPassword"
+    Dim Loc_Str As Parametri_Radio_Cassetto
+    Public StrPassw As String
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        ' Gives TextChanged a target if the text changes before inizializza supplies the caller's
+        ' settings.
+        Loc_Str = New Parametri_Radio_Cassetto
+    End Sub
+
+    Public Sub inizializza(ByVal locstrutt As Parametri_Radio_Cassetto)
+        Loc_Str = locstrutt
+        Me.Text = LeggiStr(0, nometabpag)
+        LblPSW.Text = LeggiStr(1, nometabpag) & vbCrLf & LeggiStr(2, nometabpag)
+        If Superutente = False Then
+            TxtPSW.PasswordChar = "*"
+        Else
+            TxtPSW.PasswordChar = ""
+        End If
+        TxtPSW.MaxLength = 5
+        TxtPSW.Text = locstrutt.parametri.Password
+        CmdOK.Text = LeggiStr(10, nometabpag)
+        CmdAnnulla.Text = LeggiStr(11, nometabpag)
+    End Sub
+    Private Sub TxtPSW_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtPSW.TextChanged
+        ' Each edit reaches the caller's settings at once, even if Annulla closes the dialog.
+        Loc_Str.parametri.Password = TxtPSW.Text
+    End Sub
+    Private Sub TxtPSW_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtPSW.Enter
+        TxtPSW.SelectAll()
+    End Sub
+    Private Sub CmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdOK.Click
+        ' StrPassw is set only here.
+        StrPassw = TxtPSW.Text
+        Me.Dispose(True)
+    End Sub
+    Private Sub CmdAnnulla_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdAnnulla.Click
+        Me.Dispose(True)
+    End Sub
+End Class
