@@ -341,7 +341,7 @@ Public Class MapSrec
             For kblock = 0 To srec.BlockCount - 1
                 startaddr = srec.BlockAddressStart(kblock)
                 stream2.Seek(startaddr, SeekOrigin.Begin)
-                For kbyte = 0 To srec.BlockLengh(kblock)
+                For kbyte = 0 To srec.Blocklen(kblock)
                     srec.LowLevelReadByte(kblock, kbyte, bytecod)
                     currbyte = CByte(bytecod)
                     stream2.WriteByte(currbyte)

@@ -91,10 +91,11 @@ Module Db00
           nSize += nSizeTemp
         End While
       Next
+      objZipStream.IsStreamOwner = False
       objZipStream.Finish()
-      objZipStream.Position = 0
-      For nCtr As Long = 0 To objZipStream.Length - 1
-        strZippedStream.WriteByte(objZipStream.ReadByte)
+      objMemStream.Position = 0
+      For nCtr As Long = 0 To objMemStream.Length - 1
+        strZippedStream.WriteByte(objMemStream.ReadByte)
       Next
 
       objZipStream.Close()
