@@ -60,7 +60,7 @@ Public Class ClsError
         End Try
     End Sub
 
-    Public Sub AddError(ByVal descr As String, ByVal Page As Long, ByVal ErrorType As Long, ByVal lclPosizFinestra As Object, ByVal lclPosizControllo As Object, ByVal lclPosizIndice As Object)
+    Public Sub AddError(ByVal descr As String, ByVal Page As Long, ByVal ErrorType As Long, Optional ByVal lclPosizFinestra As Object = 0, Optional ByVal lclPosizControllo As Object = 0, Optional ByVal lclPosizIndice As Object = 0)
 
         Try
             ' Errors past NumMaxError are dropped without notice. The counter, converted to a

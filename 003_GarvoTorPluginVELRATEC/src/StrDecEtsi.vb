@@ -118,8 +118,8 @@ Public Class StrDecEtsi
     Public Sub Adatta5Cifre()
         ' Item 0 is the one the writer skips in modes other than 2, and validation requires it
         ' to be 0 in those modes.
-        dec_etsi_chiamato.set_item(0, 0)
-        dec_etsi_chiamante.set_item(0, 0)
+        dec_etsi_chiamato.Item(0) = 0
+        dec_etsi_chiamante.Item(0) = 0
     End Sub
 
     ' ------------------------------------------------------------------------------------------------------------------
@@ -318,8 +318,8 @@ Public Class StrDecEtsi
                         ' The radio table is looked up with the visu position stored in the
                         ' digit. ConstNoteVisuChiamato and ConstNoteRadioChiamato must keep
                         ' the same order, or every encoded byte changes.
-                        sTemp = sTemp & Chr(ConstNoteRadioChiamato.get_item(n_dummy.get_item(CntItemAdv)))
-                        If n_dummy.get_item(CntItemAdv) = PosCar Then
+                        sTemp = sTemp & Chr(ConstNoteRadioChiamato.Item(n_dummy.Item(CntItemAdv)))
+                        If n_dummy.Item(CntItemAdv) = PosCar Then
                             ' Bit (7 - CntItemAdv + FirstIndex) is set for each digit equal to
                             ' the marker, so the first encoded digit lands on bit 7. With
                             ' FirstIndex 1, markers at items 1 and 3 give 128 + 32 = 160; with
@@ -380,8 +380,8 @@ Public Class StrDecEtsi
                         FirstIndex = 0
                     End If
                     For CntItemAdv = FirstIndex To n_dummy.Count - 1
-                        sTemp = sTemp & Chr(ConstNoteRadioChiamante.get_item(n_dummy.get_item(CntItemAdv)))
-                        If n_dummy.get_item(CntItemAdv) = PosCar Then
+                        sTemp = sTemp & Chr(ConstNoteRadioChiamante.Item(n_dummy.Item(CntItemAdv)))
+                        If n_dummy.Item(CntItemAdv) = PosCar Then
                             valueRitorno.Value = valueRitorno.Value + 2 ^ (7 - CntItemAdv + FirstIndex)
                         End If
                     Next CntItemAdv
@@ -850,7 +850,7 @@ Public Class StrDecEtsi
 
         Try
             For k = FirstIndex To dec_etsi_chiamato.Count - 1
-                If dec_etsi_chiamato.get_item(k) <> 0 Then
+                If dec_etsi_chiamato.Item(k) <> 0 Then
                     ErrFind_ric_prog = False
                 Else
                     ErrFind_ric_none = True
@@ -859,7 +859,7 @@ Public Class StrDecEtsi
             For k = FirstIndex To dec_etsi_chiamante.Count - 1
                 ' Any nonzero value converts to True here, so this matches the nonzero test on
                 ' the called digits.
-                If dec_etsi_chiamante.get_item(k) Then
+                If dec_etsi_chiamante.Item(k) Then
                     ErrFind_chi_prog = False
                 Else
                     ErrFind_chi_none = True
@@ -892,7 +892,7 @@ Public Class StrDecEtsi
             ' and "F", or -1 when there is none; a caught error returns 0.
             For i = 0 To dec.Count - 1
                 For j = 0 To MatrRadio.Count - 1
-                    store = MatrRadio.get_item(dec.get_item(i))
+                    store = MatrRadio.Item(dec.Item(i))
                     If store >= " " And store <= "9" Then Exit For
                     If store >= "A" And store <= "F" Then Return i
                 Next j
@@ -910,7 +910,7 @@ Public Class StrDecEtsi
         Try
             Dim i As Long
             For i = 0 To ConstNoteVisuChiamato.Count - 1
-                If ConstNoteVisuChiamato.get_item(i) = car Then
+                If ConstNoteVisuChiamato.Item(i) = car Then
                     Return i
                 End If
             Next i
@@ -925,7 +925,7 @@ Public Class StrDecEtsi
         Try
             Dim i As Long
             For i = 0 To ConstNoteVisuChiamante.Count - 1
-                If ConstNoteVisuChiamante.get_item(i) = car Then
+                If ConstNoteVisuChiamante.Item(i) = car Then
                     Return i
                 End If
             Next i

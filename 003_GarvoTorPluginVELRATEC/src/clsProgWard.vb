@@ -1,7 +1,7 @@
 Option Explicit On
 
 Imports System.Windows.Forms
-Imports GarvoTor.RenrilioCom
+Imports GarvoTor.TalmeLin
 
 Public Class ClsProgWard
     ''' <summary>
@@ -40,7 +40,7 @@ Public Class ClsProgWard
 
             End Try
             CommFront = New Rs232_Ward
-            ApriSerProg = CommFront.inicom(RenrilioCom.Rs232_Ward.TipoSer.cu, numser, Baud)
+            ApriSerProg = CommFront.inicom(Rs232_Ward.TipoSer.Type_232, numser, Baud)
         Catch
             ApriSerProg = False
         End Try

@@ -159,11 +159,25 @@ Public Class ClsListaCassetti
     End Function
 
 
+    ''' <summary>
+    ''' Outcome of a compatibility check, under the names its callers use: 0 nothing is loaded,
+    ''' 1 the module is loaded as it is, 2 and 3 the module's own firmware is made current first.
+    ''' </summary>
     Enum TipoCompatibilita
         Incompatibile = 0
+        ErroreBloccante = 0
+        Nessuno = 0
+        NON_Compatibile = 0
         Compatibile = 1
+        Corretto = 1
+        CassettoPagina = 1
         CompatibileOldFirmware = 2
+        Forzabile = 2
+        CassettoPaginaSpecifico = 2
+        CompatibileAncheNonVersione = 2
         CompatibileNewFirmware = 3
+        Plugin = 3
+        CompatibileNonDiVersioneESpecifico = 3
     End Enum
 
 End Class
