@@ -475,7 +475,7 @@ Public Class Parametri_Radio_Cassetto
 
                     ' On save, the row in the "Indice" table is written before any data table.
                     conta = AggiungiTabellaAIndiceCassetti(ds:=ds, scrivi:=True)
-                    If conta = False Then Return True
+                    If conta = False Then Return False
 
 
                 End If

@@ -813,6 +813,7 @@ Public Class StrSingle
             LocalMapSrec.ScriviLeggiStringaDaVisu("VISU_PAG_IMPIANTO0", cliente_s, 23, scrivi)
             Valore.Value = banda
             LocalMapSrec.ScriviLeggiByte("banda_di_lavoro", Valore, scrivi)
+            If Not scrivi Then local_banda.Value = Valore.Value
             Dim vartemp As Long
             If scrivi Then
                 vartemp = 0
@@ -929,13 +930,13 @@ Public Class StrSingle
             Else
                 ' ser_parita and ser_bit_stop are read above, before this byte, and this decoding
                 ' depends on their values. A byte of 7 means 8 data bits. Otherwise, the data bits
-                ' become 7 if the stop value or the parity is nonzero, and keep the byte's value
-                ' if both are zero.
+                ' become 7 with two stop bits or a parity, and keep the byte's value (8) with one
+                ' stop bit and no parity.
                 LocalMapSrec.ScriviLeggiByte("n_bit_ser2", ser_bit_dati, scrivi)
                 If ser_bit_dati.Value = 7 Then
                     ser_bit_dati.Value = 8
                 Else
-                    If ser_bit_stop.Value <> 0 Then
+                    If ser_bit_stop.Value > 1 Then
                         ser_bit_dati.Value = 7
                     Else
                         If ser_parita.Value <> 0 Then

@@ -1,0 +1,144 @@
+Imports GarvoTor
+Imports GarvoTor.Plugin_VELRATEC
+
+''' <summary>
+''' The plug-in's data model through its own code: new, save and reopen, firmware image, DOS import
+''' and the consistency check. Each test starts from the state InizializzaPlugin leaves (its
+''' activation check passed): firmware WWSTDY07 current, constants and event lists loaded.
+''' </summary>
+Public Class PluginModelTests
+
+    Private Shared Function Radice() As String
+        Dim d As String = AppDomain.CurrentDomain.BaseDirectory
+        While Not File.Exists(Path.Combine(d, "GarvoTor.sln"))
+            d = Path.GetDirectoryName(d.TrimEnd(Path.DirectorySeparatorChar))
+        End While
+        Return d
+    End Function
+
+    Private Shared Sub Prepara()
+        ModPlugFirmVeicolare.lingua = "ENG"
+        ModPlugFirmVeicolare.DirFirmwares = Path.Combine(Radice(), "install", "Firmware") & Path.DirectorySeparatorChar
+        ModPlugFirmVeicolare.Nomefirmware = "WWSTDY07"
+        ModulePrinc.ClsConf = New ClsCfg
+        ModulePrinc.CaricaCostanti()
+        ModPlugFirmVeicolare.CambioFirmware()
+        ModulePrinc.cf.NuovoCassetto()
+    End Sub
+
+    ''' <summary>The .cry image the build writes into the program's output folder.</summary>
+    Private Shared Function ImmagineFirmware() As MapSrec
+        Dim configurazione As String = Path.GetFileName(Path.GetDirectoryName(AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)))
+        Dim cry As String = Path.Combine(Radice(), "002_GarvoTorMdi9SW0PWW0", "src", "bin", configurazione, "net48", "Firmware", "WWSTDY07", "WWSTDY07.cry")
+        Dim ms As New MapSrec
+        Assert.True(ms.ApriCryptMapSrec(cry), cry)
+        Return ms
+    End Function
+
+    ''' <summary>A few values in every part the jobs carry: channels, events, texts, settings.</summary>
+    Private Shared Sub Modifica(ByVal cf As Parametri_Radio_Cassetto)
+        cf.parametri.banda = 2
+        cf.Canali(1).canale_abilitato.Value = 1
+        cf.Canali(1).freq_tx.Value = 430012500
+        cf.Canali(1).freq_rx.Value = 430025000
+        cf.Canali(1).NomeCH = "CAR 2"
+        cf.Eventi(10).evento = 113
+        cf.Eventi(10).azione(0) = 200
+        cf.MsgOperativi.stringa(4) = "CANALE"
+        cf.visualizzazioni.visualizzazione_S(0) = "HELLO"
+        cf.parametri.Password = "12345"
+    End Sub
+
+    Private Shared Sub Verifica(ByVal cf As Parametri_Radio_Cassetto)
+        Assert.Equal(430012500L, CLng(cf.Canali(1).freq_tx.Value))
+        Assert.Equal(430025000L, CLng(cf.Canali(1).freq_rx.Value))
+        Assert.Equal("CAR 2", Trim(cf.Canali(1).NomeCH))
+        Assert.Equal(113, cf.Eventi(10).evento)
+        Assert.Equal(200, CInt(cf.Eventi(10).azione(0)))
+        Assert.Equal("CANALE", Trim(cf.MsgOperativi.stringa(4)))
+        Assert.Equal("HELLO", Trim(cf.visualizzazioni.visualizzazione_S(0)))
+        Assert.Equal("12345", cf.parametri.Password)
+        Assert.Equal(2, CInt(cf.parametri.banda))
+    End Sub
+
+    <Fact>
+    Public Sub NuovoCassetto_GivesTheDefaultsOfTheCurrentFirmware()
+        Prepara()
+        Dim cf As Parametri_Radio_Cassetto = ModulePrinc.cf
+        Assert.Equal(128, cf.Canali.Count)
+        Assert.Equal(39, CInt(cf.Canali(1).tx_sub.Value))
+        Assert.Equal(2, cf.Eventi(1).evento)
+        Assert.Equal(93, CInt(cf.Eventi(1).azione(0)))
+        Assert.Equal(6, cf.Eventi(1).azione.Count)
+        Assert.Equal(24, cf.enc_analogici(1).note.Count)
+        Assert.Equal("VISU_PAG_CAN0", cf.MsgOperativi.Tabella_Strin(4))
+        Assert.Equal("CHANNEL", cf.MsgOperativi.stringa(4))
+        Assert.Equal("WWSTDY07", cf.ParCass.Firmware)
+        Assert.Equal(202, CInt(cf.MenuImpost.MenuImpostazioni(0)))
+    End Sub
+
+    <Fact>
+    Public Sub SaveAndReopen_GivesBackTheModule()
+        Prepara()
+        Modifica(ModulePrinc.cf)
+        Dim id As String = ModulePrinc.cf.ParCass.ID
+        Dim ds As New DataSet
+        Assert.True(ModulePrinc.cf.SalvaDBCassetto(ds))
+        Dim file As String = Path.Combine(TestDir.Nuova(), "prova_V07.WARD")
+        Assert.True(ModulePrinc.ClsConf.SalvaDb(file, ds))
+
+        ModulePrinc.cf.NuovoCassetto()
+        Dim letto As New DataSet
+        Assert.True(ModulePrinc.ClsConf.ApriDB(file, letto))
+        Assert.True(ModulePrinc.ClsConf.ControllaFileConfigurazione(letto))
+        ModPlugFirmVeicolare.CaricaListaCassetti(letto, ModPlugFirmVeicolare.ListaCassetti, "")
+        Assert.Equal(id, ModPlugFirmVeicolare.ListaCassetti(0).ID)
+        Assert.Equal("WWSTDY07", ModPlugFirmVeicolare.ListaCassetti(0).Firmware)
+        ' The firmware list ControllaSeCompatibilePlug reads, as InizializzaFirmwaresperPlugin leaves it.
+        ModPlugFirmVeicolare.ListaFrm = New FirmPlugUtil.ClsFrm
+        ModPlugFirmVeicolare.ListaFrm.Add(New FirmPlugUtil.ClsFrmSingle With {.Nomefirmware = "WWSTDY07"})
+        ModPlugFirmVeicolare.ListaPrg = New FirmPlugUtil.ClsPrg
+        ModPlugFirmVeicolare.ListaPrg.Add(New FirmPlugUtil.ClsPrgSingle)
+        ModPlugFirmVeicolare.ListaPrg(0).FirmwareList.Add("0")
+        Assert.Equal(ClsListaCassetti.TipoCompatibilita.CassettoPagina, Program.ControllaSeCompatibilePlug(False, "PagInTab", Program.rslingua, ModPlugFirmVeicolare.ListaCassetti(0)))
+
+        Assert.True(ModulePrinc.LeggiModuloDaListaSeCompatibile(letto, 0, id))
+        Assert.Equal(id, ModulePrinc.cf.ParCass.ID)
+        Verifica(ModulePrinc.cf)
+    End Sub
+
+    <Fact>
+    Public Sub FirmwareImage_WrittenThenReadGivesBackTheConfiguration()
+        Prepara()
+        Dim ms As MapSrec = ImmagineFirmware()
+        Modifica(ModulePrinc.cf)
+        ModulePrinc.cf.LeggiEScriviCassettoinSrecord(ms, True)
+        ModulePrinc.cf.NuovoCassetto()
+        ModulePrinc.cf.parametri.ser_bit_dati.Value = 7
+        ModulePrinc.cf.LeggiEScriviCassettoinSrecord(ms, False)
+        Verifica(ModulePrinc.cf)
+        ' 8 data bits, no parity, 1 stop bit, the default, come back as 8 data bits.
+        Assert.Equal(8, CInt(ModulePrinc.cf.parametri.ser_bit_dati.Value))
+    End Sub
+
+    <Fact>
+    Public Sub ConsistencyCheck_FindsAnErrorAndPassesACleanConfiguration()
+        Prepara()
+        Modifica(ModulePrinc.cf)
+        Dim lista As New ClsError
+        Assert.Equal(ModulePrinc.TypeOfError.None, ModulePrinc.ControlloCompletoeVisu(ModulePrinc.cf, lista, False, False))
+        Assert.Equal(0, lista.DescrErrore.Count)
+        ' An event of analog decoder 1 (code 23), which is not programmed.
+        ModulePrinc.cf.Eventi(10).evento = 23
+        ModulePrinc.cf.Eventi(10).azione(0) = 200
+        Assert.Equal(ModulePrinc.TypeOfError.Errors, ModulePrinc.ControlloCompletoeVisu(ModulePrinc.cf, lista, False, False))
+        Assert.Equal(1, lista.DescrErrore.Count)
+        Assert.StartsWith("Analog decoder 1", CStr(lista.DescrErrore(1)))
+        ' An event with no action is only a warning; the list is rebuilt on each check.
+        ModulePrinc.cf.Eventi(10).evento = 113
+        ModulePrinc.cf.Eventi(10).azione(0) = 0
+        Assert.Equal(ModulePrinc.TypeOfError.Warning, ModulePrinc.ControlloCompletoeVisu(ModulePrinc.cf, lista, False, False))
+        Assert.Equal(1, lista.DescrErrore.Count)
+    End Sub
+
+End Class
