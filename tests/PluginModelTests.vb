@@ -122,6 +122,19 @@ Public Class PluginModelTests
     End Sub
 
     <Fact>
+    Public Sub FirmwareImage_BandComesFromTheImageWhenChannelsMixBands()
+        Prepara()
+        Dim ms As MapSrec = ImmagineFirmware()
+        ModulePrinc.cf.parametri.banda = 2
+        ModulePrinc.cf.Canali(1).canale_abilitato.Value = 1
+        ModulePrinc.cf.Canali(1).freq_tx.Value = 430000000
+        ModulePrinc.cf.Canali(1).freq_rx.Value = 150000000
+        ModulePrinc.cf.LeggiEScriviCassettoinSrecord(ms, True)
+        ModulePrinc.cf.LeggiEScriviCassettoinSrecord(ms, False)
+        Assert.Equal(2, CInt(ModulePrinc.cf.parametri.banda))
+    End Sub
+
+    <Fact>
     Public Sub ConsistencyCheck_FindsAnErrorAndPassesACleanConfiguration()
         Prepara()
         Modifica(ModulePrinc.cf)
@@ -139,6 +152,100 @@ Public Class PluginModelTests
         ModulePrinc.cf.Eventi(10).azione(0) = 0
         Assert.Equal(ModulePrinc.TypeOfError.Warning, ModulePrinc.ControlloCompletoeVisu(ModulePrinc.cf, lista, False, False))
         Assert.Equal(1, lista.DescrErrore.Count)
+    End Sub
+
+    ''' <summary>
+    ''' A DOS configuration as its records lay it out: single block at byte 640000 (firmware name
+    ''' at 1749, customer at 15), channel records of 639 bytes, message records of 640 bytes from
+    ''' record 750 (text at 92).
+    ''' </summary>
+    Private Shared Function FileDos(ByVal firmware As String) As String
+        Dim b(640000 + 1920 - 1) As Byte
+        Dim metti = Sub(pos As Integer, testo As String) System.Text.Encoding.ASCII.GetBytes(testo).CopyTo(b, pos)
+        metti(640000 + 1749, firmware)
+        metti(640000 + 15, "CLIENT")
+        BitConverter.GetBytes(430012500).CopyTo(b, 0)
+        BitConverter.GetBytes(430025000).CopyTo(b, 4)
+        metti(9, "BASE")
+        b(321) = 1
+        metti((4 + 750) * 640 + 92, "CANALE")
+        Dim f As String = Path.Combine(TestDir.Nuova(), "vecchia.0E6")
+        File.WriteAllBytes(f, b)
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub ImportOfAnOldDosConfiguration()
+        Prepara()
+        Assert.True(ImpOCfDos.ConversionOldCfgDos(FileDos("WWSTDY06"), ModulePrinc.cf))
+        Assert.Equal(430012500L, CLng(ModulePrinc.cf.Canali(1).freq_tx.Value))
+        Assert.Equal(430025000L, CLng(ModulePrinc.cf.Canali(1).freq_rx.Value))
+        Assert.Equal("BASE", ModulePrinc.cf.Canali(1).NomeCH)
+        Assert.Equal(1, CInt(ModulePrinc.cf.Canali(1).canale_abilitato.Value))
+        Assert.Equal("CANALE", ModulePrinc.cf.MsgOperativi.stringa(4))
+        Assert.Equal("CLIENT", ModulePrinc.cf.parametri.cliente_s)
+    End Sub
+
+    <Fact>
+    Public Sub ImportRefusesAnotherFirmwareOrExtension()
+        Prepara()
+        Assert.False(ImpOCfDos.ConversionOldCfgDos(FileDos("WWSTDY03"), ModulePrinc.cf))
+        Dim f As String = FileDos("WWSTDY05")
+        File.Move(f, Path.ChangeExtension(f, ".cfg"))
+        Assert.False(ImpOCfDos.ConversionOldCfgDos(Path.ChangeExtension(f, ".cfg"), ModulePrinc.cf))
+        Assert.Equal(0L, CLng(ModulePrinc.cf.Canali(1).freq_tx.Value))
+    End Sub
+
+    <Fact>
+    Public Sub LoadRefusesAModuleWithATableMissing()
+        Prepara()
+        Dim ds As New DataSet
+        ModulePrinc.cf.SalvaDBCassetto(ds)
+        Dim id As String = ModulePrinc.cf.ParCass.ID
+        ds.Tables.Remove("EMC_" & id & "_Timer")
+        ModPlugFirmVeicolare.CaricaListaCassetti(ds, ModPlugFirmVeicolare.ListaCassetti, "")
+        Assert.False(ModulePrinc.LeggiModuloDaListaSeCompatibile(ds, 0, id))
+    End Sub
+
+    <Fact>
+    Public Sub EtsiAddressIsDecimalOrHexadecimalAndSkipsDigitZeroOutsideMode2()
+        Prepara()
+        Dim enc As StrEncEtsi = ModulePrinc.cf.enc_etsi(1)
+        Dim cifre As New CollectionRENRILIO
+        ' Display positions of "1", "1", "2", "0", "3", "4".
+        For Each posizione As Integer In {1, 1, 2, 10, 3, 4}
+            cifre.Add(posizione)
+        Next
+        Dim p As StrSingle = ModulePrinc.cf.parametri
+        p.etsi_tipo_indirizzamento.Value = 1
+        p.etsi_dec_o_hex.Value = 0
+        Assert.Equal(12034L, ModulePrinc.ConvertiEncEtsiinLong(cifre, enc.ConstNoteRadioChiamato, ModulePrinc.cf))
+        ' "A" in place of "0".
+        cifre(3) = 20
+        p.etsi_tipo_indirizzamento.Value = 2
+        p.etsi_dec_o_hex.Value = 1
+        Assert.Equal(&H112A34L, ModulePrinc.ConvertiEncEtsiinLong(cifre, enc.ConstNoteRadioChiamato, ModulePrinc.cf))
+    End Sub
+
+    <Fact>
+    Public Sub EventAndActionListsAreIndexedByCode()
+        Prepara()
+        Assert.Equal(256, ModulePrinc.ListActions.Name.Count)
+        Assert.Equal("Analog encoder 1", ModulePrinc.ListActions.Name(133))
+        Assert.Equal("ETSI decoder 12", ModulePrinc.ListEvents.Name(60))
+        Assert.False(CBool(ModulePrinc.ListActions.EnableEvAz(1)))
+        Assert.Equal("DEC", ModulePrinc.ListEvents.NomeGruppo(0))
+    End Sub
+
+    <Fact>
+    Public Sub IniFile_KeysAreWrittenBySave()
+        Dim f As String = Path.Combine(TestDir.Nuova(), "CfgUser.ini")
+        Dim ini As New IniFile(f, True)
+        Assert.Equal("0", ini.GetKeyValue("Global", "TIPOSER", "0"))
+        ini.AddKey("COM", "3", "Global", False)
+        Assert.False(File.Exists(f))
+        ini.Save()
+        Assert.Equal("3", New IniFile(f, True).GetKeyValue("Global", "COM"))
     End Sub
 
 End Class
