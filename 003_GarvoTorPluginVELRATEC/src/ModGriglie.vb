@@ -19,7 +19,8 @@ Friend Module ModGriglie
             colonna.MappingName = "Column" & CStr(i + 1)
             colonna.HeaderText = ""
             colonna.Width = larghezze(i)
-            colonna.Alignment = HorizontalAlignment.Center
+            ' Narrow columns (numbers, notes, digits) are centred, texts start on the left.
+            If larghezze(i) <= 60 Then colonna.Alignment = HorizontalAlignment.Center
             stile.GridColumnStyles.Add(colonna)
         Next
         For i = 1 To righe
