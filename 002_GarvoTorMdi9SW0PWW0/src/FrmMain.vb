@@ -45,7 +45,7 @@ Public Class FrmMain
     ''' Field initializers run before the constructor body, so this image is read as soon as the
     ''' form is created, before any of the icons above.
     ''' </summary>
-    Dim Bm_Source As New Bitmap(Image.FromFile(DirPrinc & "\img\RenrilioProva.jpg"))
+    Dim Bm_Source As New Bitmap(Image.FromFile(IO.Path.Combine(DirPrinc, "img", "RenrilioProva.jpg")))
     Dim Bm_Final As Bitmap
     ''' <summary>
     ''' Errors are swallowed so closing still completes when the temp file is missing or in use.
@@ -897,6 +897,7 @@ retry:
             CancellaStrutturaPlugFirm(DirPrinc)
 
             ScriviLeggiStrutturaPlugFirm(DirPrinc, True, New TextBox)
+            CaricaTreeview()
             Me.Cursor = Cursors.Default
             TreeView1.ExpandAll()
 

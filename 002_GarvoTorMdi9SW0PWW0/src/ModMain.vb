@@ -1,4 +1,4 @@
-Imports GarvoTor.Mdi_9Sw0pWW0.FirmPlugUtil
+Imports GarvoTor.FirmPlugUtil
 Imports System.IO.File
 Imports System.Threading
 Imports Microsoft.Win32.Registry

@@ -5,7 +5,7 @@ Public Class AssemblyInfo
 
     Public Sub New()
         MyBase.New()
-        Me.myType = GetType(MdiFrm)
+        Me.myType = GetType(FrmMain)
     End Sub
 
     Public ReadOnly Property AsmName() As String
