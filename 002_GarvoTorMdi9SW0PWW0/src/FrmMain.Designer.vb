@@ -199,7 +199,6 @@ Partial Class FrmMain
         Me.MnuApparato.Index = 2
         Me.MnuApparato.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MnuLettura})
         Me.MnuApparato.Text = "...Apparato"
-        Me.MnuApparato.Visible = False
         '
         'MnuLettura
         '
@@ -227,7 +226,6 @@ Partial Class FrmMain
         Me.MnuTempor.Index = 4
         Me.MnuTempor.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MnuDebug})
         Me.MnuTempor.Text = "...Tempor"
-        Me.MnuTempor.Visible = False
         '
         'MnuDebug
         '
