@@ -2,17 +2,6 @@
 Partial Class FrmApparato
     Inherits System.Windows.Forms.Form
 
-    Public Sub New()
-        MyBase.New()
-        InitializeComponent()
-    End Sub
-
-    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
-        If disposing AndAlso components IsNot Nothing Then components.Dispose()
-        MyBase.Dispose(disposing)
-    End Sub
-
-    Private components As System.ComponentModel.IContainer
     Friend WithEvents LblApparato As System.Windows.Forms.Label
     Friend WithEvents LblApparatoVal As System.Windows.Forms.Label
     Friend WithEvents LblCom As System.Windows.Forms.Label

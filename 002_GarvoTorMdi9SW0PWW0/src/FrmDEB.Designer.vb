@@ -2,17 +2,6 @@
 Partial Class FrmDEB
     Inherits System.Windows.Forms.Form
 
-    Public Sub New()
-        MyBase.New()
-        InitializeComponent()
-    End Sub
-
-    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
-        If disposing AndAlso components IsNot Nothing Then components.Dispose()
-        MyBase.Dispose(disposing)
-    End Sub
-
-    Private components As System.ComponentModel.IContainer
     Friend WithEvents TxtStato As System.Windows.Forms.TextBox
     Friend WithEvents CmdChiudi As System.Windows.Forms.Button
 

@@ -2,17 +2,6 @@
 Partial Class FrmSplashStart
     Inherits System.Windows.Forms.Form
 
-    Public Sub New()
-        MyBase.New()
-        InitializeComponent()
-    End Sub
-
-    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
-        If disposing AndAlso components IsNot Nothing Then components.Dispose()
-        MyBase.Dispose(disposing)
-    End Sub
-
-    Private components As System.ComponentModel.IContainer
     Friend WithEvents LblTitolo As System.Windows.Forms.Label
     Friend WithEvents Text1 As System.Windows.Forms.TextBox
 
