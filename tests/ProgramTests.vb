@@ -12,6 +12,7 @@ Public Class ProgramTests
     Implements IDisposable
 
     Private ReadOnly d As String = TestDir.Nuova()
+    Private ReadOnly xdg As String = Environment.GetEnvironmentVariable("XDG_DATA_HOME")
     Private ReadOnly messaggi As New List(Of String)
     Private ReadOnly modali As New List(Of Form)
     Private WithEvents Chiudi As Timer
@@ -36,11 +37,12 @@ Public Class ProgramTests
         If MdiFrmPrinc IsNot Nothing Then MdiFrmPrinc.Dispose()
         MdiFrmPrinc = Nothing
         Superutente = 0
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", xdg)
     End Sub
 
     Private Sub Chiudi_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Chiudi.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.Modal Then Continue For
+            If Not f.Modal OrElse f.InvokeRequired Then Continue For
             Dim testo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             If testo IsNot Nothing Then messaggi.Add(CStr(testo.GetValue(f))) Else modali.Add(f)
             f.Close()
