@@ -482,7 +482,7 @@ Public Class Rs232_Ward
         TempoPrioritaThreadLetturaCars = Now
         PrioritaThreadLetturaCars = 0
 
-        ReDim strInvio(numcar)
+        ReDim strInvio(numcar - 1)
         Array.Copy(s, strInvio, numcar)
         Try
             loc485.Write(strInvio)

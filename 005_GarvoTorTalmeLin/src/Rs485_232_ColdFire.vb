@@ -693,7 +693,8 @@ Public Class Rs485_232_ColdFire
 #Region "Funzioni Messaggi IndyProtocol"
 
     Public Sub New()
-        Thread.CurrentThread.ApartmentState = Threading.ApartmentState.MTA
+        ' On a thread already running Mono throws where .NET leaves the apartment as it is.
+        Try : Thread.CurrentThread.ApartmentState = Threading.ApartmentState.MTA : Catch ex As ThreadStateException : End Try
         AbilitaEventMessageReceived = False
         PrioritaThreadLetturaCars = 1
         TempoPrioritaThreadLetturaCars = Now()
@@ -749,7 +750,7 @@ Public Class Rs485_232_ColdFire
 
             If loc485.IsOpen Then
                 TerminaThread = False
-                Thread.CurrentThread.ApartmentState = Threading.ApartmentState.MTA
+                Try : Thread.CurrentThread.ApartmentState = Threading.ApartmentState.MTA : Catch ex As ThreadStateException : End Try
                 Thread.CurrentThread.Priority = ThreadPriority.AboveNormal
                 ' The reader is replaced by a new Thread object once it has ever been started.
                 ' Start on a used Thread would throw.
@@ -880,8 +881,8 @@ Public Class Rs485_232_ColdFire
 
                 RaiseEvent Status("Write Ram in progress " & Hex(indy + offset) & "h to " & Hex(indy + offset + bloccf - 1) & "h of " & Hex(sr.IndyMax + offset) & "h")
 
-                ' The last block is cut to IndyMax - indy bytes.
-                If indy + bloccf > sr.IndyMax Then bloccf = CInt(sr.IndyMax - indy)
+                ' The last block is cut to the IndyMax - indy + 1 bytes left.
+                If indy + bloccf > sr.IndyMax Then bloccf = CInt(sr.IndyMax - indy + 1)
                 For i = 0 To bloccf - 1
                     sr.LeggiByteSrec(CInt(indy + i), readb)
                     mess(i) = CByte(readb.Value)
@@ -927,13 +928,13 @@ Public Class Rs485_232_ColdFire
                         Next
                         Exit For
                     End If
-                Next
 ferr2:
+                Next
+                If Retry2 > 1 Then
+                    AbilitaEventMessageReceived = Ok
+                    Return False
+                End If
             Next
-            If Retry2 > 1 Then
-                AbilitaEventMessageReceived = Ok
-                Return False
-            End If
         Else
             AbilitaEventMessageReceived = Ok
             Return False
@@ -962,12 +963,12 @@ ferr2:
 
                     blocchi = 0
                     indirizzo = srec.BlockAddressStart(j)  'indirizzo start offset blocco
-                    For indy = indirizzo To indirizzo + srec.Blocklen(j) - 1 Step PacketLength
+                    For indy = indirizzo To indirizzo + srec.Blocklen(j) Step PacketLength
                         RaiseEvent Status("Read in progress [" & Hex(indy) & "h," & Hex(indirizzo + srec.Blocklen(j)) & "h]")
                         ' The last chunk of a block is cut to the bytes left. Example: a
                         ' 300-byte block with 256-byte packets reads 256, then 44.
-                        If indy + PacketLength > indirizzo + srec.Blocklen(j) Then
-                            bloccf = indirizzo + srec.Blocklen(j) - indy
+                        If indy + PacketLength > indirizzo + srec.Blocklen(j) + 1 Then
+                            bloccf = indirizzo + srec.Blocklen(j) + 1 - indy
                         Else
                             bloccf = PacketLength
                         End If
@@ -1445,8 +1446,8 @@ ferr2:
                         Next
                         Exit For
                     End If
-                Next
 ferr2:
+                Next
                 If Retry2 > 1 Then
                     AbilitaEventMessageReceived = Ok
                     Return False
@@ -1839,13 +1840,13 @@ ferr2:
                             If solodati = True Then
                                 ' With solodati the data after the two type bytes is copied.
                                 ' Otherwise the whole stored message is copied. numbytes is
-                                ' lenrisp - 2 in both cases. StrRet must already be large
+                                ' the number of bytes copied. StrRet must already be large
                                 ' enough.
                                 Array.Copy(mess.risp, 2, StrRet, 0, mess.lenrisp - 2)
                             Else
                                 Array.Copy(mess.messorig, StrRet, mess.messorig.GetUpperBound(0) + 1)
                             End If
-                            numbytes = mess.lenrisp - 2
+                            numbytes = If(solodati, mess.lenrisp - 2, mess.lenmessorig)
                             collrisposte.RemoveAt(count)
                             Return True
                         End If
@@ -1871,8 +1872,8 @@ ferr2:
 
         ii = 0
         ntrovati = 0
-        ' The deadline is reset each time something is queued, so collection ends only after
-        ' timeoutms passes with no new response.
+        ' The deadline is reset each time a matching response is taken, so collection ends only
+        ' after timeoutms passes with no new one.
         While Now.Ticks < timeout + timeoutms * 10000L
             Thread.Sleep(1)
             If collrisposte.Count <> 0 Then
@@ -1884,9 +1885,9 @@ ferr2:
 
                     List(ii).Add(StrRet, numbyte)
                     ntrovati += 1
+                    ii += 1
+                    timeout = Now.Ticks
                 End If
-                ii += 1
-                timeout = Now.Ticks
             End If
         End While
 
