@@ -25,7 +25,9 @@ Module Radio
     Private ultimoFrame As Date = Now
 
     Function Main(ByVal args() As String) As Integer
-        If Path.GetFileNameWithoutExtension(Reflection.Assembly.GetEntryAssembly.Location).ToUpper = "BDM" Then Return Bdm()
+        ' Started as DirCorrente & "BDM\BDM.exe", the path keeps its backslash here.
+        Dim programma As String = Reflection.Assembly.GetEntryAssembly.Location.Replace("\"c, "/"c)
+        If Path.GetFileNameWithoutExtension(programma).ToUpper = "BDM" Then Return Bdm(Path.GetDirectoryName(programma))
         memoria = New Memoria(args(2))
         If args.Length > 3 Then idRadio = CLng(args(3))
         If args.Length > 4 Then CaricaMappa(args(4))
@@ -282,13 +284,13 @@ Module Radio
     End Function
 #End Region
 
-    Private Function Bdm() As Integer
+    Private Function Bdm(ByVal cartella As String) As Integer
         Dim nome As String = Environment.GetEnvironmentVariable("GARVOTOR_BDM")
         If String.IsNullOrEmpty(nome) Then
             Console.Error.WriteLine("GARVOTOR_BDM names no radio memory file (start the radio with stubs/radio.sh)")
             Return 1
         End If
-        Dim immagine() As Byte = File.ReadAllBytes(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TEST.TMP"))
+        Dim immagine() As Byte = File.ReadAllBytes(Path.Combine(cartella, "TEST.TMP"))
         Dim m As New Memoria(nome)
         For i As Integer = 0 To immagine.Length - 1
             m(i) = immagine(i)

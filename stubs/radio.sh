@@ -36,7 +36,7 @@ _garvotor_radio() {
     mono "$qui/bin/Radio.exe" "$2" "$dir/radio$n" "$(realpath -m "$3")" "${@:4}" </dev/null >"$dir/radio$n.log" 2>&1 &
     echo $! >>"$dir/com$n.pid"
     for _ in $(seq 100); do
-      grep -q ready "$dir/radio$n.log" && break
+      grep -qs ready "$dir/radio$n.log" && break
       sleep 0.1
     done
   fi
