@@ -23,6 +23,7 @@ Module Radio
     Private memoria As Memoria
     Private uscita As FileStream
     Private ultimoFrame As Date = Now
+    Private salvataggio As Timer
 
     Function Main(ByVal args() As String) As Integer
         ' Started as DirCorrente & "BDM\BDM.exe", the path keeps its backslash here.
@@ -34,7 +35,7 @@ Module Radio
         Dim ingresso As New FileStream(args(1), FileMode.Open, FileAccess.Read, FileShare.ReadWrite, 1)
         uscita = New FileStream(args(1), FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
         ' What a burst of frames changed is written to the memory file once the line is quiet.
-        Dim salvataggio As New Timer(AddressOf SalvaSeQuieta, Nothing, 200, 200)
+        salvataggio = New Timer(AddressOf SalvaSeQuieta, Nothing, 200, 200)
         Dim corpo As New List(Of Byte), stato As Integer, buf(1023) As Byte
         Console.WriteLine("ready")
         Do
