@@ -6,6 +6,7 @@ Imports GarvoTor.Plugin_VELRATEC
 ''' and the consistency check. Each test starts from the state InizializzaPlugin leaves (its
 ''' activation check passed): firmware WWSTDY07 current, constants and event lists loaded.
 ''' </summary>
+<Collection("Plug-in 003")>
 Public Class PluginModelTests
 
     Private Shared Function Radice() As String

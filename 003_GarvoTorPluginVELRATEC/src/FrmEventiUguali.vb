@@ -13,7 +13,7 @@ Public Class FrmEventiUguali
     Public AssSelez As Long = -1
     Public EvSelez As Long = -1
 
-    Protected WithEvents TblAss As GridEx
+    Protected Friend WithEvents TblAss As GridEx
     Protected WithEvents CmdOK As New Button
     Protected WithEvents CmdAnnulla As New Button
 
@@ -56,25 +56,30 @@ Public Class FrmEventiUguali
 
     Protected Sub Carica(ByVal coll As CollectionRENRILIO, ByVal ListAz As ClsEvAz, ByVal ListEv As ClsEvAz, ByVal struttAss As Collection, ByVal timer As StrTimer)
         Dim tabella As DataTable = TabellaGriglia(TblAss)
-        Dim i, k As Integer
+        Dim i As Integer
         Dim ass As StrEventi
-        Dim azioni As String
         Associazioni = coll
         LocalEventi = struttAss
         tabella.Rows.Clear()
         For i = 0 To coll.Count - 1
             ass = struttAss.Item(CInt(coll.Item(i)) + 1)
-            azioni = ""
-            For k = 0 To ass.azione.Count - 1
-                If ass.azione.Item(k) <> 0 Then
-                    If azioni <> "" Then azioni &= ", "
-                    azioni &= ListAz.Name.Item(CInt(ass.azione.Item(k)))
-                    If ass.Timer.Item(k) <> 0 Then azioni &= " (T" & ass.Timer.Item(k) & " " & timer.Timer.Item(CInt(ass.Timer.Item(k)) - 1) / 1000 & " s)"
-                End If
-            Next
-            tabella.Rows.Add(New Object() {CStr(coll.Item(i)), ListEv.Name.Item(ass.evento), azioni, ass.Descrizione})
+            tabella.Rows.Add(New Object() {CStr(coll.Item(i)), ListEv.Name.Item(ass.evento), TestoAzioni(ass, ListAz, timer), ass.Descrizione})
         Next
     End Sub
+
+    ''' <summary>The actions of an association, by name, each with its timer (number and seconds) if any.</summary>
+    Friend Shared Function TestoAzioni(ByVal ass As StrEventi, ByVal ListAz As ClsEvAz, ByVal timer As StrTimer) As String
+        Dim k As Integer
+        Dim azioni As String = ""
+        For k = 0 To ass.azione.Count - 1
+            If ass.azione.Item(k) <> 0 Then
+                If azioni <> "" Then azioni &= ", "
+                azioni &= ListAz.Name.Item(CInt(ass.azione.Item(k)))
+                If ass.Timer.Item(k) <> 0 Then azioni &= " (T" & ass.Timer.Item(k) & " " & timer.Timer.Item(CInt(ass.Timer.Item(k)) - 1) / 1000 & " s)"
+            End If
+        Next
+        Return azioni
+    End Function
 
     ''' <summary>Chooses the association on the current row.</summary>
     Public Sub Conferma()

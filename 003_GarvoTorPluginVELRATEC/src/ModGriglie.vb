@@ -47,4 +47,12 @@ Friend Module ModGriglie
         Next
     End Sub
 
+    ''' <summary>Places a caption at (x, y) and its box after it, in contenitore.</summary>
+    Friend Sub DisponiCampo(ByVal contenitore As Control, ByVal etichetta As Label, ByVal casella As Control, ByVal x As Integer, ByVal y As Integer, ByVal larghezza As Integer)
+        etichetta.SetBounds(x, y + 3, larghezza, 20)
+        casella.SetBounds(x + larghezza + 5, y, 160, 22)
+        contenitore.Controls.Add(etichetta)
+        contenitore.Controls.Add(casella)
+    End Sub
+
 End Module

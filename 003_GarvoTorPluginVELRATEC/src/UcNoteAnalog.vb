@@ -52,10 +52,7 @@ Public Class UcNoteAnalog
 
     ''' <summary>Places a caption and its box on one line of the panel.</summary>
     Protected Sub DisponiRiga(ByVal y As Integer, ByVal etichetta As Label, ByVal casella As Control)
-        etichetta.SetBounds(5, y + 3, 220, 20)
-        casella.SetBounds(230, y, 200, 22)
-        Pannello.Controls.Add(etichetta)
-        Pannello.Controls.Add(casella)
+        DisponiCampo(Pannello, etichetta, casella, 5, y, 220)
     End Sub
 
     ''' <summary>The grid's caption and the names of its two rows.</summary>
