@@ -523,12 +523,12 @@ Public Class FrmAbilDisAssdaEv
         TxtDescrCond.Text = localstrutt(ActualEventDaAbil + 1).descrizione_abilit_disabil_assoc
     End Sub
 
-    Private Sub TblEventi_EMCKeyDialog(ByVal keyData As System.Windows.Forms.Keys) Handles TblEventi.EMCKeyDialog
+    Private Sub TblEventi_EMCKeyDialog(ByVal keyData As System.Windows.Forms.Keys) Handles TblEventi.RENRILIOKeyDialog
         If keyData = Keys.Enter Then
             Call ApriEventi()
         End If
     End Sub
-    Private Sub TblAssAbDis_EMCKeyDialog(ByVal keyData As System.Windows.Forms.Keys) Handles TblAssAbDis.EMCKeyDialog
+    Private Sub TblAssAbDis_EMCKeyDialog(ByVal keyData As System.Windows.Forms.Keys) Handles TblAssAbDis.RENRILIOKeyDialog
         If keyData = Keys.Enter Then
             If localstrutt(ActualEventDaAbil + 1).evento_abil_disabil.Value <> 0 Then
                 Cursor = Cursors.WaitCursor

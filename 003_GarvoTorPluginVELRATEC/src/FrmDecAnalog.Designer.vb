@@ -21,18 +21,18 @@ Partial Class FrmDecAnalog
     Friend WithEvents DecAnalog1 As GarvoTor.Plugin_VELRATEC.DecAnalog
     Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
     Friend WithEvents CMnuDecAn As System.Windows.Forms.ContextMenu
-    Friend WithEvents RENRILIONoEditTextBoxColumn23 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn22 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn21 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn23 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn22 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn21 As GarvoTor.RENRILIONoEditTextBoxColumn
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents RENRILIONoEditTextBoxColumn20 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn19 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn18 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn17 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn16 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn15 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn20 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn19 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn18 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn17 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn16 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn15 As GarvoTor.RENRILIONoEditTextBoxColumn
     Friend WithEvents DataColumn1 As System.Data.DataColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn14 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn14 As GarvoTor.RENRILIONoEditTextBoxColumn
     Friend WithEvents DataColumn2 As System.Data.DataColumn
     Friend WithEvents DataColumn8 As System.Data.DataColumn
     Friend WithEvents Frame1 As System.Windows.Forms.GroupBox
@@ -43,34 +43,34 @@ Partial Class FrmDecAnalog
     Friend WithEvents DataColumn5 As System.Data.DataColumn
     Friend WithEvents DataColumn6 As System.Data.DataColumn
     Friend WithEvents DataColumn7 As System.Data.DataColumn
-    Friend WithEvents RENRILIODataGridTableStyle1 As GarvoTor.Plugin_VELRATEC.RENRILIODataGridTableStyle
+    Friend WithEvents RENRILIODataGridTableStyle1 As GarvoTor.RENRILIODataGridTableStyle
     Friend WithEvents RTBox1 As System.Windows.Forms.RichTextBox
-    Friend WithEvents RENRILIONoEditTextBoxColumn1 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn1 As GarvoTor.RENRILIONoEditTextBoxColumn
     Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
-    Friend WithEvents RENRILIONoEditTextBoxColumn2 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn3 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn13 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn12 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn11 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn10 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn2 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn3 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn13 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn12 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn11 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn10 As GarvoTor.RENRILIONoEditTextBoxColumn
     Friend WithEvents DataColumn14 As System.Data.DataColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn4 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents TblDecAnalogici As GarvoTor.Plugin_VELRATEC.GridEx
-    Friend WithEvents RENRILIONoEditTextBoxColumn6 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn4 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents TblDecAnalogici As GarvoTor.GridEx
+    Friend WithEvents RENRILIONoEditTextBoxColumn6 As GarvoTor.RENRILIONoEditTextBoxColumn
     Friend WithEvents DSDec As System.Data.DataSet
-    Friend WithEvents RENRILIONoEditTextBoxColumn7 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn7 As GarvoTor.RENRILIONoEditTextBoxColumn
     Friend WithEvents DTDec As System.Data.DataTable
-    Friend WithEvents RENRILIONoEditTextBoxColumn5 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn5 As GarvoTor.RENRILIONoEditTextBoxColumn
     Friend WithEvents DataColumn15 As System.Data.DataColumn
     Friend WithEvents DataColumn16 As System.Data.DataColumn
     Friend WithEvents DataColumn17 As System.Data.DataColumn
     Friend WithEvents DataColumn18 As System.Data.DataColumn
     Friend WithEvents DataColumn19 As System.Data.DataColumn
     Friend WithEvents DataColumn20 As System.Data.DataColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn9 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn9 As GarvoTor.RENRILIONoEditTextBoxColumn
     Friend WithEvents DataColumn21 As System.Data.DataColumn
     Friend WithEvents DataColumn22 As System.Data.DataColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn8 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn8 As GarvoTor.RENRILIONoEditTextBoxColumn
     Friend WithEvents DataColumn12 As System.Data.DataColumn
     Friend WithEvents DataColumn23 As System.Data.DataColumn
     Friend WithEvents DataColumn13 As System.Data.DataColumn
@@ -82,7 +82,7 @@ Partial Class FrmDecAnalog
         Me.Splitter1 = New System.Windows.Forms.Splitter
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.RTBox1 = New System.Windows.Forms.RichTextBox
-        Me.TblDecAnalogici = New GarvoTor.Plugin_VELRATEC.GridEx
+        Me.TblDecAnalogici = New GarvoTor.GridEx
         Me.DTDec = New System.Data.DataTable
         Me.DataColumn1 = New System.Data.DataColumn
         Me.DataColumn2 = New System.Data.DataColumn
@@ -107,30 +107,30 @@ Partial Class FrmDecAnalog
         Me.DataColumn21 = New System.Data.DataColumn
         Me.DataColumn22 = New System.Data.DataColumn
         Me.DataColumn23 = New System.Data.DataColumn
-        Me.RENRILIODataGridTableStyle1 = New GarvoTor.Plugin_VELRATEC.RENRILIODataGridTableStyle
-        Me.RENRILIONoEditTextBoxColumn1 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn2 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn3 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn4 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn5 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn6 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn7 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn8 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn9 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn10 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn11 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn12 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn13 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn14 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn15 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn16 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn17 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn18 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn19 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn20 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn21 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn22 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn23 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
+        Me.RENRILIODataGridTableStyle1 = New GarvoTor.RENRILIODataGridTableStyle
+        Me.RENRILIONoEditTextBoxColumn1 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn2 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn3 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn4 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn5 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn6 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn7 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn8 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn9 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn10 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn11 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn12 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn13 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn14 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn15 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn16 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn17 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn18 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn19 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn20 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn21 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn22 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn23 = New GarvoTor.RENRILIONoEditTextBoxColumn
         Me.Frame2 = New System.Windows.Forms.GroupBox
         Me.DSDec = New System.Data.DataSet
         Me.CMnuDecAn = New System.Windows.Forms.ContextMenu

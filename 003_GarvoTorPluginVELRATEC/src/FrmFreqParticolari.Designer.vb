@@ -16,18 +16,18 @@ Partial Class FrmFreqParticolari
 
     Friend WithEvents Command1 As System.Windows.Forms.Button
     Friend WithEvents Frame1 As System.Windows.Forms.GroupBox
-    Friend WithEvents TblFreqPart As GarvoTor.Plugin_VELRATEC.GridEx
+    Friend WithEvents TblFreqPart As GarvoTor.GridEx
     Friend WithEvents DSFreqPart As System.Data.DataSet
-    Friend WithEvents EMCDataGridTableStyle1 As GarvoTor.Plugin_VELRATEC.EMCDataGridTableStyle
+    Friend WithEvents EMCDataGridTableStyle1 As GarvoTor.RENRILIODataGridTableStyle
     Friend WithEvents DTFreqPart As System.Data.DataTable
-    Friend WithEvents EMCNoEditTextBoxColumn1 As GarvoTor.Plugin_VELRATEC.EMCNoEditTextBoxColumn
+    Friend WithEvents EMCNoEditTextBoxColumn1 As GarvoTor.RENRILIONoEditTextBoxColumn
     Friend WithEvents DataColumn1 As System.Data.DataColumn
     Friend WithEvents DataColumn2 As System.Data.DataColumn
     Friend WithEvents DataColumn3 As System.Data.DataColumn
     Friend WithEvents DataColumn4 As System.Data.DataColumn
-    Friend WithEvents EMCEditTextBoxColumn2 As GarvoTor.Plugin_VELRATEC.EMCEditTextBoxColumn
-    Friend WithEvents EMCEditTextBoxColumn3 As GarvoTor.Plugin_VELRATEC.EMCEditTextBoxColumn
-    Friend WithEvents EMCEditTextBoxColumn4 As GarvoTor.Plugin_VELRATEC.EMCEditTextBoxColumn
+    Friend WithEvents EMCEditTextBoxColumn2 As GarvoTor.RENRILIOEditTextBoxColumn
+    Friend WithEvents EMCEditTextBoxColumn3 As GarvoTor.RENRILIOEditTextBoxColumn
+    Friend WithEvents EMCEditTextBoxColumn4 As GarvoTor.RENRILIOEditTextBoxColumn
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents Panel5 As System.Windows.Forms.Panel
     Friend WithEvents LblLimiteMin As System.Windows.Forms.Label
@@ -50,17 +50,17 @@ Partial Class FrmFreqParticolari
         Me.LblTit = New System.Windows.Forms.Label
         Me.Panel2 = New System.Windows.Forms.Panel
         Me.Panel3 = New System.Windows.Forms.Panel
-        Me.TblFreqPart = New GarvoTor.Plugin_VELRATEC.GridEx
+        Me.TblFreqPart = New GarvoTor.GridEx
         Me.DTFreqPart = New System.Data.DataTable
         Me.DataColumn1 = New System.Data.DataColumn
         Me.DataColumn2 = New System.Data.DataColumn
         Me.DataColumn3 = New System.Data.DataColumn
         Me.DataColumn4 = New System.Data.DataColumn
-        Me.EMCDataGridTableStyle1 = New GarvoTor.Plugin_VELRATEC.EMCDataGridTableStyle
-        Me.EMCNoEditTextBoxColumn1 = New GarvoTor.Plugin_VELRATEC.EMCNoEditTextBoxColumn
-        Me.EMCEditTextBoxColumn2 = New GarvoTor.Plugin_VELRATEC.EMCEditTextBoxColumn
-        Me.EMCEditTextBoxColumn3 = New GarvoTor.Plugin_VELRATEC.EMCEditTextBoxColumn
-        Me.EMCEditTextBoxColumn4 = New GarvoTor.Plugin_VELRATEC.EMCEditTextBoxColumn
+        Me.EMCDataGridTableStyle1 = New GarvoTor.RENRILIODataGridTableStyle
+        Me.EMCNoEditTextBoxColumn1 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.EMCEditTextBoxColumn2 = New GarvoTor.RENRILIOEditTextBoxColumn
+        Me.EMCEditTextBoxColumn3 = New GarvoTor.RENRILIOEditTextBoxColumn
+        Me.EMCEditTextBoxColumn4 = New GarvoTor.RENRILIOEditTextBoxColumn
         Me.Command1 = New System.Windows.Forms.Button
         Me.DSFreqPart = New System.Data.DataSet
         Me.Frame1.SuspendLayout()

@@ -29,24 +29,24 @@ Partial Class FrmIDUT
     Friend WithEvents DataColumn7 As System.Data.DataColumn
     Friend WithEvents DataColumn8 As System.Data.DataColumn
     Friend WithEvents DataColumn9 As System.Data.DataColumn
-    Friend WithEvents TblIDUT As Renrilio.Win32.Controls.Grid.GridEx
-    Friend WithEvents RENRILIODataGridTableStyle1 As GarvoTor.Plugin_VELRATEC.RENRILIODataGridTableStyle
-    Friend WithEvents RENRILIONoEditTextBoxColumn1 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn2 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn3 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn4 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn5 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn6 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn7 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn8 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIONoEditTextBoxColumn9 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
+    Friend WithEvents TblIDUT As GarvoTor.GridEx
+    Friend WithEvents RENRILIODataGridTableStyle1 As GarvoTor.RENRILIODataGridTableStyle
+    Friend WithEvents RENRILIONoEditTextBoxColumn1 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn2 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn3 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn4 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn5 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn6 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn7 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn8 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RENRILIONoEditTextBoxColumn9 As GarvoTor.RENRILIONoEditTextBoxColumn
     Friend WithEvents RichTextBox1 As System.Windows.Forms.RichTextBox
     Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
     Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.Frame1 = New System.Windows.Forms.GroupBox
         Me.Splitter1 = New System.Windows.Forms.Splitter
-        Me.TblIDUT = New Renrilio.Win32.Controls.Grid.GridEx
+        Me.TblIDUT = New GarvoTor.GridEx
         Me.DTIDUT = New System.Data.DataTable
         Me.DataColumn1 = New System.Data.DataColumn
         Me.DataColumn2 = New System.Data.DataColumn
@@ -57,16 +57,16 @@ Partial Class FrmIDUT
         Me.DataColumn7 = New System.Data.DataColumn
         Me.DataColumn8 = New System.Data.DataColumn
         Me.DataColumn9 = New System.Data.DataColumn
-        Me.RENRILIODataGridTableStyle1 = New GarvoTor.Plugin_VELRATEC.RENRILIODataGridTableStyle
-        Me.RENRILIONoEditTextBoxColumn1 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn2 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn3 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn4 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn5 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn6 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn7 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn8 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RENRILIONoEditTextBoxColumn9 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
+        Me.RENRILIODataGridTableStyle1 = New GarvoTor.RENRILIODataGridTableStyle
+        Me.RENRILIONoEditTextBoxColumn1 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn2 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn3 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn4 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn5 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn6 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn7 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn8 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RENRILIONoEditTextBoxColumn9 = New GarvoTor.RENRILIONoEditTextBoxColumn
         Me.RichTextBox1 = New System.Windows.Forms.RichTextBox
         Me.DSIDUT = New System.Data.DataSet
         Me.HelpProvider1 = New System.Windows.Forms.HelpProvider

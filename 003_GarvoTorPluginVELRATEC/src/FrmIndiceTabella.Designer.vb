@@ -30,23 +30,23 @@ Partial Class FrmIndiceTabella
     Friend WithEvents Panel6 As System.Windows.Forms.Panel
     Friend WithEvents Panel8 As System.Windows.Forms.Panel
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
-    Friend WithEvents TblIndice As GarvoTor.Plugin_VELRATEC.GridEx
-    Friend WithEvents RenrilioNoEditTextBoxColumn5 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RenrilioNoEditTextBoxColumn7 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
+    Friend WithEvents TblIndice As GarvoTor.GridEx
+    Friend WithEvents RenrilioNoEditTextBoxColumn5 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RenrilioNoEditTextBoxColumn7 As GarvoTor.RENRILIONoEditTextBoxColumn
     Friend WithEvents Panel7 As System.Windows.Forms.Panel
-    Friend WithEvents RenrilioNoEditTextBoxColumn6 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RenrilioNoEditTextBoxColumn4 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RenrilioNoEditTextBoxColumn3 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RenrilioNoEditTextBoxColumn2 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RenrilioNoEditTextBoxColumn6 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RenrilioNoEditTextBoxColumn4 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RenrilioNoEditTextBoxColumn3 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RenrilioNoEditTextBoxColumn2 As GarvoTor.RENRILIONoEditTextBoxColumn
     Friend WithEvents DataColumn6 As System.Data.DataColumn
-    Friend WithEvents RenrilioNoEditTextBoxColumn1 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-    Friend WithEvents RenrilioDataGridTableStyle1 As GarvoTor.Plugin_VELRATEC.RENRILIODataGridTableStyle
+    Friend WithEvents RenrilioNoEditTextBoxColumn1 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents RenrilioDataGridTableStyle1 As GarvoTor.RENRILIODataGridTableStyle
     Friend WithEvents CmdOpen As System.Windows.Forms.Button
     Friend WithEvents DataColumn7 As System.Data.DataColumn
     Friend WithEvents Panel4 As System.Windows.Forms.Panel
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.Panel1 = New System.Windows.Forms.Panel
-        Me.TblIndice = New GarvoTor.Plugin_VELRATEC.GridEx
+        Me.TblIndice = New GarvoTor.GridEx
         Me.DTIndice = New System.Data.DataTable
         Me.DataColumn1 = New System.Data.DataColumn
         Me.DataColumn2 = New System.Data.DataColumn
@@ -55,14 +55,14 @@ Partial Class FrmIndiceTabella
         Me.DataColumn5 = New System.Data.DataColumn
         Me.DataColumn6 = New System.Data.DataColumn
         Me.DataColumn7 = New System.Data.DataColumn
-        Me.RenrilioDataGridTableStyle1 = New GarvoTor.Plugin_VELRATEC.RENRILIODataGridTableStyle
-        Me.RenrilioNoEditTextBoxColumn1 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RenrilioNoEditTextBoxColumn2 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RenrilioNoEditTextBoxColumn3 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RenrilioNoEditTextBoxColumn4 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RenrilioNoEditTextBoxColumn5 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RenrilioNoEditTextBoxColumn6 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RenrilioNoEditTextBoxColumn7 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
+        Me.RenrilioDataGridTableStyle1 = New GarvoTor.RENRILIODataGridTableStyle
+        Me.RenrilioNoEditTextBoxColumn1 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RenrilioNoEditTextBoxColumn2 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RenrilioNoEditTextBoxColumn3 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RenrilioNoEditTextBoxColumn4 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RenrilioNoEditTextBoxColumn5 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RenrilioNoEditTextBoxColumn6 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RenrilioNoEditTextBoxColumn7 = New GarvoTor.RENRILIONoEditTextBoxColumn
         Me.DSIndice = New System.Data.DataSet
         Me.Panel2 = New System.Windows.Forms.Panel
         Me.Panel6 = New System.Windows.Forms.Panel

@@ -268,6 +268,7 @@ Public Class FrmIndiceTabella
                    EliminaCassetto()
                Case Keys.Escape
                    Dispose(True)
+                   ListaSelezionata = -1
            End Select
        End Sub
 

@@ -1,4 +1,4 @@
-<Global.Microsoft.VisualBasic.CompilerServices.DesignGenerated()> Partial Class FrmLista
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class FrmLista
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.

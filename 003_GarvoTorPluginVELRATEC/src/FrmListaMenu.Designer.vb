@@ -1,4 +1,4 @@
-<Global.Microsoft.VisualBasic.CompilerServices.DesignGenerated()> Partial Class FrmListaMenu
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class FrmListaMenu
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.

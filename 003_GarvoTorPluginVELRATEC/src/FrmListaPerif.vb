@@ -1,4 +1,4 @@
-Imports GarvoTor.RenrilioCom
+Imports GarvoTor.TalmeLin
 
 Public Class FrmListaPerif
   Inherits System.Windows.Forms.Form

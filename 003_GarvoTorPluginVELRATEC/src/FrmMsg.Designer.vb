@@ -17,10 +17,10 @@ Partial Class FrmMsg
 	Friend WithEvents DataColumn1 As System.Data.DataColumn
 	Friend WithEvents DataColumn2 As System.Data.DataColumn
 	Friend WithEvents Frame1 As System.Windows.Forms.GroupBox
-	Friend WithEvents TblMsg As GarvoTor.Plugin_VELRATEC.GridEx
-	Friend WithEvents RenrilioDataGridTableStyle1 As GarvoTor.Plugin_VELRATEC.RENRILIODataGridTableStyle
-	Friend WithEvents RenrilioNoEditTextBoxColumn1 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-	Friend WithEvents RenrilioNoEditTextBoxColumn2 As GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
+	Friend WithEvents TblMsg As GarvoTor.GridEx
+	Friend WithEvents RenrilioDataGridTableStyle1 As GarvoTor.RENRILIODataGridTableStyle
+	Friend WithEvents RenrilioNoEditTextBoxColumn1 As GarvoTor.RENRILIONoEditTextBoxColumn
+	Friend WithEvents RenrilioNoEditTextBoxColumn2 As GarvoTor.RENRILIONoEditTextBoxColumn
 	Friend WithEvents Frame2 As System.Windows.Forms.GroupBox
 	Friend WithEvents TxtScelta As System.Windows.Forms.TextBox
 	Friend WithEvents CmdRipristinaCampi As System.Windows.Forms.Button
@@ -59,10 +59,10 @@ Partial Class FrmMsg
         Me.Panel5 = New System.Windows.Forms.Panel
         Me.Panel4 = New System.Windows.Forms.Panel
         Me.Panel3 = New System.Windows.Forms.Panel
-        Me.TblMsg = New GarvoTor.Plugin_VELRATEC.GridEx
-        Me.RenrilioDataGridTableStyle1 = New GarvoTor.Plugin_VELRATEC.RENRILIODataGridTableStyle
-        Me.RenrilioNoEditTextBoxColumn1 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
-        Me.RenrilioNoEditTextBoxColumn2 = New GarvoTor.Plugin_VELRATEC.RENRILIONoEditTextBoxColumn
+        Me.TblMsg = New GarvoTor.GridEx
+        Me.RenrilioDataGridTableStyle1 = New GarvoTor.RENRILIODataGridTableStyle
+        Me.RenrilioNoEditTextBoxColumn1 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.RenrilioNoEditTextBoxColumn2 = New GarvoTor.RENRILIONoEditTextBoxColumn
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.ListGroup = New System.Windows.Forms.ListBox
         Me.HelpProvider1 = New System.Windows.Forms.HelpProvider

@@ -324,7 +324,7 @@ Public Class FrmMsg
 			EseguiComandiCambioCella()
 		End If
 	End Sub
-	Private Function AdattaDSaStampa(ByVal ds As DataSet, ByVal dt As GarvoTor.Plugin_VELRATEC.GridEx) As DataSet
+	Private Function AdattaDSaStampa(ByVal ds As DataSet, ByVal dt As GarvoTor.GridEx) As DataSet
 		Dim myds As New DataSet
 
 		myds = ds.Copy

@@ -1,18 +1,18 @@
 Partial Public Class FrmParamHar
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents RenrilioNoEditTextBoxColumn7 As RENRILIONoEditTextBoxColumn
-    Friend WithEvents RenrilioNoEditTextBoxColumn8 As RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIOEditTextBoxColumn9 As RENRILIOEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn7 As RENRILIONoEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn8 As RENRILIONoEditTextBoxColumn
+    Friend WithEvents EMCEditTextBoxColumn9 As RENRILIOEditTextBoxColumn
     Friend WithEvents LblBanda As System.Windows.Forms.Label
     Friend WithEvents Panel48 As System.Windows.Forms.Panel
     Friend WithEvents Panel59 As System.Windows.Forms.Panel
-    Friend WithEvents TblVal As GarvoTor.Plugin_VELRATEC.GridEx
-    Friend WithEvents RenrilioDataGridTableStyle1 As RENRILIODataGridTableStyle
-    Friend WithEvents RenrilioNoEditTextBoxColumn1 As RENRILIONoEditTextBoxColumn
-    Friend WithEvents RenrilioNoEditTextBoxColumn2 As RENRILIONoEditTextBoxColumn
-    Friend WithEvents RenrilioNoEditTextBoxColumn3 As RENRILIONoEditTextBoxColumn
-    Friend WithEvents RenrilioNoEditTextBoxColumn4 As RENRILIONoEditTextBoxColumn
+    Friend WithEvents TblVal As GarvoTor.GridEx
+    Friend WithEvents EmcDataGridTableStyle1 As RENRILIODataGridTableStyle
+    Friend WithEvents EmcNoEditTextBoxColumn1 As RENRILIONoEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn2 As RENRILIONoEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn3 As RENRILIONoEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn4 As RENRILIONoEditTextBoxColumn
     Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
     Friend WithEvents RichTextBox1 As System.Windows.Forms.RichTextBox
     Friend WithEvents Panel60 As System.Windows.Forms.Panel

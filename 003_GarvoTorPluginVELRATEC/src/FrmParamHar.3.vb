@@ -137,7 +137,7 @@ Partial Public Class FrmParamHar
 
 #Region "GridPotenza"
 
-    Private Sub RENRILIOEditTextBoxColumn6_TextChanged(ByVal Value As String) Handles RENRILIOEditTextBoxColumn6.TextChanged
+    Private Sub RENRILIOEditTextBoxColumn6_TextChanged(ByVal Value As String) Handles EMCEditTextBoxColumn6.TextChanged
 
         ' A DBNull cell means there is no value to store, so the table is left as it is.
         If (IsDBNull(TblPot(TblPot.CurrentRowIndex, TblPot.CurrentCell.ColumnNumber))) Then Exit Sub
@@ -164,7 +164,7 @@ Partial Public Class FrmParamHar
         End If
 
     End Sub
-    Private Sub RENRILIOEditTextBoxColumn9_TextChanged(ByVal Value As String) Handles RENRILIOEditTextBoxColumn9.TextChanged
+    Private Sub RENRILIOEditTextBoxColumn9_TextChanged(ByVal Value As String) Handles EMCEditTextBoxColumn9.TextChanged
 
         If (IsDBNull(TblPot(TblPot.CurrentRowIndex, TblPot.CurrentCell.ColumnNumber))) Then Exit Sub
         Dim temp As String

@@ -58,9 +58,9 @@ Partial Public Class FrmParamHar
     Friend WithEvents Panel57 As System.Windows.Forms.Panel
     Friend WithEvents Panel58 As System.Windows.Forms.Panel
     Friend WithEvents TblPot As GridEx
-    Friend WithEvents RenrilioDataGridTableStyle2 As RENRILIODataGridTableStyle
-    Friend WithEvents RenrilioNoEditTextBoxColumn5 As RENRILIONoEditTextBoxColumn
-    Friend WithEvents RENRILIOEditTextBoxColumn6 As RENRILIOEditTextBoxColumn
+    Friend WithEvents EmcDataGridTableStyle2 As RENRILIODataGridTableStyle
+    Friend WithEvents EmcNoEditTextBoxColumn5 As RENRILIONoEditTextBoxColumn
+    Friend WithEvents EMCEditTextBoxColumn6 As RENRILIOEditTextBoxColumn
 
 #End Region
 

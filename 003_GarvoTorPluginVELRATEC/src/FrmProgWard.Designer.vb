@@ -20,7 +20,7 @@ Partial Public Class FrmProgWard
        Friend WithEvents Text1 As System.Windows.Forms.TextBox
        Friend WithEvents Label1 As System.Windows.Forms.Label
        Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
-       Friend WithEvents UcSceltaCom1 As GarvoTor.Proj_RenrilioAppMng.UcSceltaCom
+       Friend WithEvents UcSceltaCom1 As GarvoTor.Plugin_VELRATEC.UcSceltaCom
        Friend WithEvents ChkAggiornamento As System.Windows.Forms.CheckBox
        Friend WithEvents TB1 As System.Windows.Forms.TextBox
 #Region " Codice generato da Progettazione Windows Form "
@@ -64,7 +64,7 @@ Partial Public Class FrmProgWard
            Me.LblTempoProg = New System.Windows.Forms.Label()
            Me.Label2 = New System.Windows.Forms.Label()
            Me.HelpProvider1 = New System.Windows.Forms.HelpProvider()
-           Me.UcSceltaCom1 = New GarvoTor.Proj_RenrilioAppMng.UcSceltaCom()
+           Me.UcSceltaCom1 = New GarvoTor.Plugin_VELRATEC.UcSceltaCom()
            Me.Panel1.SuspendLayout()
            Me.Frame2.SuspendLayout()
            Me.Frame3.SuspendLayout()

@@ -1,5 +1,5 @@
 Imports GarvoTor.Plugin_VELRATEC.ModPlugFirmVeicolare
-Imports GarvoTor.RenrilioCom
+Imports GarvoTor.TalmeLin
 
 
 ''' <summary>
@@ -81,7 +81,7 @@ Public Class FrmReadColdFire
             End Try
             ' Both link types run at 115200 baud. Only the RS-232 failure message adds the Err
             ' number and description.
-            If Loc485.inicom(Rs485_232_ColdFire.TipoSer.rs232, ComPort, 115200) = False Then
+            If Loc485.inicom(Rs485_232_ColdFire.TipoSer.Type_232, ComPort, 115200) = False Then
                 appo = LeggiStr(200, nometabpag)
                 MessageBox.Show(appo & Err.Number & Err.Description, "", MessageBoxButtons.OK)
                 Return False
@@ -92,7 +92,7 @@ Public Class FrmReadColdFire
                 Loc485.loc485.Close()
             Catch exc As Exception
             End Try
-            If Loc485.inicom(Rs485_232_ColdFire.TipoSer.rs485, ComPort, 115200) = False Then
+            If Loc485.inicom(Rs485_232_ColdFire.TipoSer.Type_485, ComPort, 115200) = False Then
                 appo = LeggiStr(201, nometabpag)
                 MessageBox.Show(appo, "", MessageBoxButtons.OK)
                 Return False

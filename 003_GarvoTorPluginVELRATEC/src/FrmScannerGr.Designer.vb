@@ -33,24 +33,24 @@ Partial Class FrmScannerGr
     Friend WithEvents DataColumn14 As System.Data.DataColumn
     Friend WithEvents DataColumn15 As System.Data.DataColumn
     Friend WithEvents TblGrScan As GridEx
-    Friend WithEvents EmcDataGridTableStyle1 As EMC.Controls.EmcDataGridTableStyle
-    Friend WithEvents EmcNoEditTextBoxColumn1 As EMC.Controls.EMCNoEditTextBoxColumn
-    Friend WithEvents EmcNoEditTextBoxColumn2 As EMC.Controls.EMCNoEditTextBoxColumn
-    Friend WithEvents EmcNoEditTextBoxColumn3 As EMC.Controls.EMCNoEditTextBoxColumn
-    Friend WithEvents EmcComboBoxColumn4 As EMC.Controls.EMCComboBoxColumn
-    Friend WithEvents EmcNoEditTextBoxColumn5 As EMC.Controls.EMCNoEditTextBoxColumn
-    Friend WithEvents EmcNoEditTextBoxColumn6 As EMC.Controls.EMCNoEditTextBoxColumn
-    Friend WithEvents EmcNoEditTextBoxColumn7 As EMC.Controls.EMCNoEditTextBoxColumn
-    Friend WithEvents EmcNoEditTextBoxColumn8 As EMC.Controls.EMCNoEditTextBoxColumn
-    Friend WithEvents EmcNoEditTextBoxColumn9 As EMC.Controls.EMCNoEditTextBoxColumn
-    Friend WithEvents EmcNoEditTextBoxColumn10 As EMC.Controls.EMCNoEditTextBoxColumn
-    Friend WithEvents EmcNoEditTextBoxColumn11 As EMC.Controls.EMCNoEditTextBoxColumn
-    Friend WithEvents EmcNoEditTextBoxColumn12 As EMC.Controls.EMCNoEditTextBoxColumn
-    Friend WithEvents EmcNoEditTextBoxColumn13 As EMC.Controls.EMCNoEditTextBoxColumn
-    Friend WithEvents EmcNoEditTextBoxColumn14 As EMC.Controls.EMCNoEditTextBoxColumn
+    Friend WithEvents EmcDataGridTableStyle1 As GarvoTor.RENRILIODataGridTableStyle
+    Friend WithEvents EmcNoEditTextBoxColumn1 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn2 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn3 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents EmcComboBoxColumn4 As GarvoTor.RENRILIOComboBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn5 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn6 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn7 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn8 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn9 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn10 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn11 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn12 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn13 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn14 As GarvoTor.RENRILIONoEditTextBoxColumn
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents RichTextBox1 As System.Windows.Forms.RichTextBox
-    Friend WithEvents EmcNoEditTextBoxColumn15 As EMC.Controls.EMCNoEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn15 As GarvoTor.RENRILIONoEditTextBoxColumn
     Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
     Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
     <System.Diagnostics.DebuggerStepThrough()> _
@@ -59,7 +59,7 @@ Partial Class FrmScannerGr
         Me.Splitter1 = New System.Windows.Forms.Splitter
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.RichTextBox1 = New System.Windows.Forms.RichTextBox
-        Me.TblGrScan = New GarvoTor.Plugin_VELRATEC.GridEx
+        Me.TblGrScan = New GarvoTor.GridEx
         Me.DTGrScan = New System.Data.DataTable
         Me.DataColumn1 = New System.Data.DataColumn
         Me.DataColumn2 = New System.Data.DataColumn
@@ -76,22 +76,22 @@ Partial Class FrmScannerGr
         Me.DataColumn13 = New System.Data.DataColumn
         Me.DataColumn14 = New System.Data.DataColumn
         Me.DataColumn15 = New System.Data.DataColumn
-        Me.EmcDataGridTableStyle1 = New EMC.Controls.EmcDataGridTableStyle
-        Me.EmcNoEditTextBoxColumn1 = New EMC.Controls.EMCNoEditTextBoxColumn
-        Me.EmcNoEditTextBoxColumn2 = New EMC.Controls.EMCNoEditTextBoxColumn
-        Me.EmcNoEditTextBoxColumn3 = New EMC.Controls.EMCNoEditTextBoxColumn
-        Me.EmcComboBoxColumn4 = New EMC.Controls.EMCComboBoxColumn
-        Me.EmcNoEditTextBoxColumn5 = New EMC.Controls.EMCNoEditTextBoxColumn
-        Me.EmcNoEditTextBoxColumn6 = New EMC.Controls.EMCNoEditTextBoxColumn
-        Me.EmcNoEditTextBoxColumn7 = New EMC.Controls.EMCNoEditTextBoxColumn
-        Me.EmcNoEditTextBoxColumn8 = New EMC.Controls.EMCNoEditTextBoxColumn
-        Me.EmcNoEditTextBoxColumn9 = New EMC.Controls.EMCNoEditTextBoxColumn
-        Me.EmcNoEditTextBoxColumn10 = New EMC.Controls.EMCNoEditTextBoxColumn
-        Me.EmcNoEditTextBoxColumn11 = New EMC.Controls.EMCNoEditTextBoxColumn
-        Me.EmcNoEditTextBoxColumn12 = New EMC.Controls.EMCNoEditTextBoxColumn
-        Me.EmcNoEditTextBoxColumn13 = New EMC.Controls.EMCNoEditTextBoxColumn
-        Me.EmcNoEditTextBoxColumn14 = New EMC.Controls.EMCNoEditTextBoxColumn
-        Me.EmcNoEditTextBoxColumn15 = New EMC.Controls.EMCNoEditTextBoxColumn
+        Me.EmcDataGridTableStyle1 = New GarvoTor.RENRILIODataGridTableStyle
+        Me.EmcNoEditTextBoxColumn1 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.EmcNoEditTextBoxColumn2 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.EmcNoEditTextBoxColumn3 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.EmcComboBoxColumn4 = New GarvoTor.RENRILIOComboBoxColumn
+        Me.EmcNoEditTextBoxColumn5 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.EmcNoEditTextBoxColumn6 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.EmcNoEditTextBoxColumn7 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.EmcNoEditTextBoxColumn8 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.EmcNoEditTextBoxColumn9 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.EmcNoEditTextBoxColumn10 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.EmcNoEditTextBoxColumn11 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.EmcNoEditTextBoxColumn12 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.EmcNoEditTextBoxColumn13 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.EmcNoEditTextBoxColumn14 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.EmcNoEditTextBoxColumn15 = New GarvoTor.RENRILIONoEditTextBoxColumn
         Me.DSGrScan = New System.Data.DataSet
         Me.HelpProvider1 = New System.Windows.Forms.HelpProvider
         Me.Frame1.SuspendLayout()

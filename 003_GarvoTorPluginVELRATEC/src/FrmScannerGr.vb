@@ -316,7 +316,7 @@ Public Class FrmScannerGr
         End If
     End Sub
 
-    Private Sub TblGrScan_EMCKeyDialog(ByVal keyData As System.Windows.Forms.Keys) Handles TblGrScan.EMCKeyDialog
+    Private Sub TblGrScan_EMCKeyDialog(ByVal keyData As System.Windows.Forms.Keys) Handles TblGrScan.RENRILIOKeyDialog
         If TblGrScan.CurrentCell.ColumnNumber >= StartColGr Then
             ' X acts as a left-click and Space as a right-click in CambiaStatoCellaCorrente.
             If keyData = Keys.X Or keyData = Keys.Space Then

@@ -184,7 +184,7 @@ Public Class FrmSuoni
         Dim indnoreg As Long
         BloccaChiamate = True
         For indnoreg = 0 To datatab.Rows.Count - 1
-            If (CType(Me.loc_str_suoni(indnoreg + 1), FlClasses.EC_struttura_singolo_suono).ControllaSePresent = True) = False Then
+            If (CType(Me.loc_str_suoni(indnoreg + 1), StrSuoni).ControllaSePresent = True) = False Then
                 If indnoreg < 4 Then
                     ColoreRiga(Tabella, 0, 0, indnoreg, Color.PaleGoldenrod)
                     RenrilioNoEditTextBoxColumn1.FontCell(indnoreg) = FontPrg
@@ -335,7 +335,7 @@ Public Class FrmSuoni
     End Sub
 
     Private Sub RenrilioNoEditTextBoxColumn1_LoadCELL(ByVal index As Integer, ByRef valore As System.Object)
-        If CType(loc_str_suoni(index + 1), FlClasses.EC_struttura_singolo_suono).ControllaSePresent = True Then
+        If CType(loc_str_suoni(index + 1), StrSuoni).ControllaSePresent = True Then
         Else
         End If
     End Sub

@@ -21,11 +21,11 @@ Partial Public Class FrmTimer
     Friend WithEvents DataColumn2 As System.Data.DataColumn
     Friend WithEvents DataColumn3 As System.Data.DataColumn
     Friend WithEvents DataColumn4 As System.Data.DataColumn
-    Friend WithEvents EmcDataGridTableStyle1 As GarvoTor.EMCDataGridTableStyle
-    Friend WithEvents EmcNoEditTextBoxColumn1 As GarvoTor.EMCNoEditTextBoxColumn
-    Friend WithEvents EMCEditTextBoxColumn2 As GarvoTor.EMCEditTextBoxColumn
-    Friend WithEvents EmcNoEditTextBoxColumn3 As GarvoTor.EMCNoEditTextBoxColumn
-    Friend WithEvents EmcNoEditTextBoxColumn4 As GarvoTor.EMCNoEditTextBoxColumn
+    Friend WithEvents EmcDataGridTableStyle1 As GarvoTor.RENRILIODataGridTableStyle
+    Friend WithEvents EmcNoEditTextBoxColumn1 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents EMCEditTextBoxColumn2 As GarvoTor.RENRILIOEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn3 As GarvoTor.RENRILIONoEditTextBoxColumn
+    Friend WithEvents EmcNoEditTextBoxColumn4 As GarvoTor.RENRILIONoEditTextBoxColumn
     Friend WithEvents RichTextBox1 As System.Windows.Forms.RichTextBox
     Friend WithEvents TblTimer As GarvoTor.GridEx
     Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
@@ -39,11 +39,11 @@ Partial Public Class FrmTimer
         Me.DataColumn2 = New System.Data.DataColumn
         Me.DataColumn3 = New System.Data.DataColumn
         Me.DataColumn4 = New System.Data.DataColumn
-        Me.EmcDataGridTableStyle1 = New GarvoTor.EMCDataGridTableStyle
-        Me.EmcNoEditTextBoxColumn1 = New GarvoTor.EMCNoEditTextBoxColumn
-        Me.EMCEditTextBoxColumn2 = New GarvoTor.EMCEditTextBoxColumn
-        Me.EmcNoEditTextBoxColumn3 = New GarvoTor.EMCNoEditTextBoxColumn
-        Me.EmcNoEditTextBoxColumn4 = New GarvoTor.EMCNoEditTextBoxColumn
+        Me.EmcDataGridTableStyle1 = New GarvoTor.RENRILIODataGridTableStyle
+        Me.EmcNoEditTextBoxColumn1 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.EMCEditTextBoxColumn2 = New GarvoTor.RENRILIOEditTextBoxColumn
+        Me.EmcNoEditTextBoxColumn3 = New GarvoTor.RENRILIONoEditTextBoxColumn
+        Me.EmcNoEditTextBoxColumn4 = New GarvoTor.RENRILIONoEditTextBoxColumn
         Me.RichTextBox1 = New System.Windows.Forms.RichTextBox
         Me.DSTimer = New System.Data.DataSet
         Me.HelpProvider1 = New System.Windows.Forms.HelpProvider

@@ -7,7 +7,7 @@
 'Data di ultima modifica: 20/10/2003
 'Versione: 2.3
 '***************************************************************************
-Module GestForm
+Public Module GestForm
     ''' <summary>
     ''' Passed to the programming dialogs to choose a standard programming run or an update.
     ''' </summary>
@@ -269,6 +269,11 @@ Module GestForm
                                 Exit Function
                             End If
                         End If
+                    Case FormNumber.ConstFrmListaErr
+                        frmPassata = New FrmListaErr
+                        frmPassata.MdiParent = MdiFrmPrinc
+                        frmPassata = DimensionaForm(frmPassata)
+                        frmPassata.inizializza(ListaErroriGlobali)
                     Case FormNumber.ConstFrmMenuImp
                         frmPassata = New FrmMenuImp
                         frmPassata.MdiParent = MdiFrmPrinc

@@ -318,7 +318,7 @@ Partial Public Class MdiFrm
     End Sub
 
     Sub modificaimmaginesfondo(ByVal nomefile As String)
-        Bm_Source = New Bitmap(Bitmap.FromFile(nomefile))
+        Bm_Source = New Bitmap(Bitmap.FromFile(nomefile.Replace("\", IO.Path.DirectorySeparatorChar)))
 
         SettaDimensioniBackGroundImage()
     End Sub

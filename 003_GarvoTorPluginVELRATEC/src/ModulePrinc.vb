@@ -42,6 +42,36 @@ Public Module ModulePrinc
         Warning = 2
     End Enum
 
+    ''' <summary>Which key events of the front panel are shown: pressed, repeated, second function, or all.</summary>
+    Public Enum PulsantiAttivi
+        Premuti = 0
+        Ripetuti = 1
+        SecondFnc = 2
+        Tutti = 3
+    End Enum
+
+    ''' <summary>Last association number of the event page (0-63); key associations follow it.</summary>
+    Public Enum Strutt_Max_type
+        NumMaxAssociazioniEvAz = 63
+    End Enum
+    ''' <summary>The user level at which the module list hides the plug-in column.</summary>
+    Public Enum TipoSuperutente
+        ApertoFunzionalitaLimitate = 0
+    End Enum
+
+    ''' <summary>Limits in Hz of a band: 0 VHF low, 1 VHF high, 2 UHF (the ranges StrCh tells bands by).</summary>
+    Public Structure BandaDef
+        Dim freq_min As Long
+        Dim freq_max As Long
+        Dim freq_ext_max As Long
+        Public Sub New(ByVal Min As Long, ByVal Max As Long)
+            freq_min = Min
+            freq_max = Max
+            freq_ext_max = Max
+        End Sub
+    End Structure
+    Public ConstBandaDef() As BandaDef = {New BandaDef(6250, 99993750), New BandaDef(100006250, 199993750), New BandaDef(200006250, 999993750)}
+
     Public cf As New Parametri_Radio_Cassetto
     Public ClsConf As ClsCfg
     Public dsGlobal As New DataSet
@@ -59,6 +89,11 @@ Public Module ModulePrinc
     Public DRNome As String
     Public nomefileini As String = ""
     Public DirUtente As String
+    Public MdiFrmPrinc As MdiFrm
+    ''' <summary>Warehouse code, serial number and auto-increment of the last serial-number dialog.</summary>
+    Public CodiceMagazzinoGlobal As String = ""
+    Public MatricolaNumeroGlobal As String = ""
+    Public IncrementoAutomatico As Boolean
 
     ''' <summary>Characters of an IDUT string: each stored character is an index here, 0 is blank.</summary>
     Public ConstLettereAbilitateIDUT() As String
@@ -197,7 +232,8 @@ Public Module ModulePrinc
 
     ''' <summary>
     ''' Checks the whole configuration into Lista and returns the worst grade it holds: Errors when
-    ''' an entry is an error, Warning when all are warnings, None when the list is empty.
+    ''' an entry is an error, Warning when all are warnings, None when the list is empty. With
+    ''' Visualizza a list that is not empty opens as the page FrmListaErr (a fresh one each time).
     ''' </summary>
     Public Function ControlloCompletoeVisu(ByRef strutt As Parametri_Radio_Cassetto, ByRef Lista As ClsError, ByVal Visualizza As Boolean, ByVal Chiedi As Boolean) As TypeOfError
         Dim esito As TypeOfError = TypeOfError.None
@@ -205,9 +241,13 @@ Public Module ModulePrinc
             Lista.Clearall()
             strutt.ControlloCompletoConfigurazione(strutt, Lista)
             For Each tipo As Object In Lista.ErrororType
-                If tipo = TypeOfError.Errors Then Return TypeOfError.Errors
                 esito = TypeOfError.Warning
+                If tipo = TypeOfError.Errors Then esito = TypeOfError.Errors : Exit For
             Next
+            If Visualizza And esito <> TypeOfError.None Then
+                CloseformNumber("FrmListaErr")
+                ApriForm(FormNumber.ConstFrmListaErr, 0, 0, 0, True, False)
+            End If
         Catch
             ControllaErrori("Function ControlloCompletoeVisu of Module ModulePrinc")
             Return TypeOfError.Errors
@@ -231,5 +271,34 @@ Public Module ModulePrinc
             If cifra < 16 Then ConvertiEncEtsiinLong = ConvertiEncEtsiinLong * base + cifra
         Next
     End Function
+
+    ''' <summary>True when frequenza (Hz, as text) lies within the limits of band banda.</summary>
+    Public Function ControllaFrequenzaBanda(ByVal frequenza As String, ByVal banda As Integer) As Boolean
+        Return Val(frequenza) >= ConstBandaDef(banda).freq_min And Val(frequenza) <= ConstBandaDef(banda).freq_max
+    End Function
+
+    ''' <summary>
+    ''' The key of a key event: pressed keys are events 100-163, repeated 164-227 and second
+    ''' function 228 and above (FrmEvTast); other events are returned as they are.
+    ''' </summary>
+    Public Function PulsNormRip2ndToPuls(ByVal evento As Integer) As Integer
+        If evento >= 228 Then Return evento - 128
+        If evento >= 164 Then Return evento - 64
+        Return evento
+    End Function
+
+    ''' <summary>Shows on the front panel the key of evento when the event is of kind tipo (any key event for Tutti).</summary>
+    Public Sub VisualizzaPulsNormRip2nd(ByVal Frontale As UcFrontale, ByVal evento As Integer, ByVal tipo As PulsantiAttivi)
+        Dim tipoevento As PulsantiAttivi
+        If evento < 100 Then Exit Sub
+        If evento >= 228 Then
+            tipoevento = PulsantiAttivi.SecondFnc
+        ElseIf evento >= 164 Then
+            tipoevento = PulsantiAttivi.Ripetuti
+        Else
+            tipoevento = PulsantiAttivi.Premuti
+        End If
+        If tipo = PulsantiAttivi.Tutti Or tipo = tipoevento Then Frontale.VisualizzaPulsanteDaEvento(PulsNormRip2ndToPuls(evento), True)
+    End Sub
 
 End Module

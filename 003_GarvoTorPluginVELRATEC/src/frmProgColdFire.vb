@@ -84,7 +84,7 @@ Public Class FrmProgColdFire
             Catch ex As Exception
             End Try
 
-            If Not Me.Loc485.inicom(Rs485_232_ColdFire.TipoSer.TS232, ModPlugFirmVeicolare.ComPort, 115200) Then
+            If Not Me.Loc485.inicom(Rs485_232_ColdFire.TipoSer.Type_232, ModPlugFirmVeicolare.ComPort, 115200) Then
                 MessageBox.Show(LeggiStr(200, nometabpag) & ModPlugFirmVeicolare.ComPort, "")
                 Return False
             End If
@@ -97,7 +97,7 @@ Public Class FrmProgColdFire
             Catch ex As Exception
             End Try
 
-            If Not Me.Loc485.inicom(Rs485_232_ColdFire.TipoSer.TS485, ModPlugFirmVeicolare.ComPort, 115200) Then
+            If Not Me.Loc485.inicom(Rs485_232_ColdFire.TipoSer.Type_485, ModPlugFirmVeicolare.ComPort, 115200) Then
                 MessageBox.Show(LeggiStr(201, nometabpag) & " " & ModPlugFirmVeicolare.ComPort, "")
                 Return False
             End If

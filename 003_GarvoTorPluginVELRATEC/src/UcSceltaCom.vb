@@ -147,7 +147,7 @@ Public Class UcSceltaCom
         End Try
         ' The bus is only searched when RS-485 (index 1) is selected.
         If Me.TipoSerialeSelez = 1 Then
-            If Obj.inicom(Obj.TipoSer.COM, Me.PortaNumero, 115200) Then
+            If Obj.inicom(Obj.TipoSer.Type_485, Me.PortaNumero, 115200) Then
                 f.inizializza(Obj)
                 f.ShowDialog()
                 ' -1 means the user closed the list without choosing a device.

@@ -177,14 +177,14 @@ Public Class UcFrontale
 
             Try
                 ' Every key after the positional ones shows the image of the first of them.
-                AppoBitmap = New Bitmap(System.IO.Path.GetDirectoryName(DirPic) & "\" & System.IO.Path.GetFileNameWithoutExtension(DirPic) & "\" & Trim(PulsDetails(VirtualKeyStart + 1).img))
+                AppoBitmap = New Bitmap(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(DirPic), System.IO.Path.GetFileNameWithoutExtension(DirPic), Trim(PulsDetails(VirtualKeyStart + 1).img)))
             Catch ee
                 AppoBitmap = New Bitmap("")
             End Try
             For i = 0 To elimPuls - 1
                 If i < VirtualKeyStart Then
                     Try
-                        RenrilioImageColumn1.RowImage(i) = New Bitmap(System.IO.Path.GetDirectoryName(DirPic) & "\" & System.IO.Path.GetFileNameWithoutExtension(DirPic) & "\" & Trim(PulsDetails(i + 1).img))
+                        RenrilioImageColumn1.RowImage(i) = New Bitmap(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(DirPic), System.IO.Path.GetFileNameWithoutExtension(DirPic), Trim(PulsDetails(i + 1).img)))
                     Catch EX As Exception
                     End Try
                 Else
@@ -444,7 +444,7 @@ Public Class UcFrontale
         If Inizializzato Then
             For k = 1 To PulsDetails.Count
                 If PulsDetails(k).evento = evento Then
-                    Return New Bitmap(System.IO.Path.GetDirectoryName(DirPic) & "\" & System.IO.Path.GetFileNameWithoutExtension(DirPic) & "\" & Trim(PulsDetails(k).img))
+                    Return New Bitmap(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(DirPic), System.IO.Path.GetFileNameWithoutExtension(DirPic), Trim(PulsDetails(k).img)))
                 End If
             Next
         End If
@@ -457,7 +457,7 @@ Public Class UcFrontale
         If Inizializzato Then
             For k = 1 To PulsDetails.Count
                 If PulsDetails(k).evento = evento Then
-                    Return System.IO.Path.GetDirectoryName(DirPic) & "\" & System.IO.Path.GetFileNameWithoutExtension(DirPic) & "\" & Trim(PulsDetails(k).img)
+                    Return System.IO.Path.Combine(System.IO.Path.GetDirectoryName(DirPic), System.IO.Path.GetFileNameWithoutExtension(DirPic), Trim(PulsDetails(k).img))
                 End If
             Next
         End If
@@ -653,7 +653,7 @@ Public Class UcFrontale
             PulsDetails.Add(ButOneMembOrig, (i + 1).ToString, Nothing, Nothing)
         Next
         'Lettura dati variabili vari (tipo e altezza e numero pulsanti nella vista ecc..)
-        DirPic = DirCorrente & "PlugFr\" & dt.Rows(0).Item("Image").ToString.Trim
+        DirPic = (DirCorrente & "PlugFr\" & dt.Rows(0).Item("Image").ToString.Trim).Replace("\", IO.Path.DirectorySeparatorChar)
         OrigImageWidth = GetImageWidth(DirPic)
         OrigImageHeight = GetImageHeight(DirPic)
 
