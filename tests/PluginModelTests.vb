@@ -9,7 +9,7 @@ Imports GarvoTor.Plugin_VELRATEC
 <Collection("Plug-in 003")>
 Public Class PluginModelTests
 
-    Private Shared Function Radice() As String
+    Friend Shared Function Radice() As String
         Dim d As String = AppDomain.CurrentDomain.BaseDirectory
         While Not File.Exists(Path.Combine(d, "GarvoTor.sln"))
             d = Path.GetDirectoryName(d.TrimEnd(Path.DirectorySeparatorChar))
@@ -28,9 +28,13 @@ Public Class PluginModelTests
     End Sub
 
     ''' <summary>The .cry image the build writes into the program's output folder.</summary>
-    Private Shared Function ImmagineFirmware() As MapSrec
+    Friend Shared Function FileImmagine() As String
         Dim configurazione As String = Path.GetFileName(Path.GetDirectoryName(AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)))
-        Dim cry As String = Path.Combine(Radice(), "002_GarvoTorMdi9SW0PWW0", "src", "bin", configurazione, "net48", "Firmware", "WWSTDY07", "WWSTDY07.cry")
+        Return Path.Combine(Radice(), "002_GarvoTorMdi9SW0PWW0", "src", "bin", configurazione, "net48", "Firmware", "WWSTDY07", "WWSTDY07.cry")
+    End Function
+
+    Private Shared Function ImmagineFirmware() As MapSrec
+        Dim cry As String = FileImmagine()
         Dim ms As New MapSrec
         Assert.True(ms.ApriCryptMapSrec(cry), cry)
         Return ms

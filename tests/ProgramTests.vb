@@ -8,6 +8,7 @@ Imports GarvoTor.Mdi_9SW0PWW0
 ''' in a fresh install folder with one firmware and one plug-in. A timer closes every modal window
 ''' (message boxes, About, the plug-in's window) and keeps what it showed, so no test waits on one.
 ''' </summary>
+<Collection("Plug-in 003")>
 Public Class ProgramTests
     Implements IDisposable
 
@@ -325,6 +326,30 @@ Public Class ProgramTests
         Dim lista As FrmIndiceTabella = CType(modali.Single(), FrmIndiceTabella)
         Assert.Equal(2, lista.LstCassetti.Items.Count)
         Assert.StartsWith("Car 13", CStr(lista.LstCassetti.Items(0)))
+    End Sub
+
+    ''' <summary>
+    ''' The shipped plug-in folder of the program's output (no second GarvoTor.dll in it) and firmware
+    ''' WWSTDY07: the program lists the firmware, and its leaf loads the real plug-in from that folder,
+    ''' bound to the program's GarvoTor.dll, whose activation check then refuses: no window opens, the
+    ''' program says the plug-in could not be started.
+    ''' </summary>
+    <Fact>
+    Public Sub ClickOnTheShippedFirmwareRunsThePlugInOfItsFolderUpToTheActivationCheck()
+        Dim uscita As String = Path.GetDirectoryName(Path.GetDirectoryName(Path.GetDirectoryName(PluginModelTests.FileImmagine())))
+        Dim cartella As String = Path.Combine(uscita, "Plugin", "VELRATEC")
+        Assert.True(File.Exists(Path.Combine(cartella, "GarvoTorPluginVELRATEC.DLL")))
+        Assert.False(File.Exists(Path.Combine(cartella, "GarvoTor.dll")))
+        PluginFormsTests.Copia(cartella, Path.Combine(d, "Plugin", "VELRATEC"))
+        PluginFormsTests.Copia(Path.Combine(uscita, "Firmware", "WWSTDY07"), Path.Combine(d, "Firmware", "WWSTDY07"))
+        Avvia()
+        Mouse("TreeView1_MouseDown", Nodo("WWSTDY07"))
+        Dim plug As Object = GetType(FrmMain).GetField("objPlugIn", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(MdiFrmPrinc)
+        Assert.Equal("GarvoTor.Plugin_VELRATEC.ClsInterface", plug.GetType.FullName)
+        Assert.Contains(ListaPrg.Cast(Of FirmPlugUtil.ClsPrgSingle), Function(p) p.ProgrammerName = "9SW0YWW4" AndAlso p.ClassName = plug.GetType.FullName AndAlso File.Exists(p.FilePosition))
+        Assert.Single(AppDomain.CurrentDomain.GetAssemblies(), Function(a) a.GetName.Name = "GarvoTor")
+        Assert.Empty(modali)
+        Assert.StartsWith("The plug-in could not be started.", messaggi.Single())
     End Sub
 End Class
 
