@@ -208,7 +208,7 @@ Public Class PluginFormsTests
     End Sub
 
     <Fact>
-    Public Sub J5_OpenWithOneModuleLoadsItAndShowsItsPage()
+    Public Sub J5_OpenWithOneModuleLoadsItAndShowsItsPageAndSaveWritesTheFile()
         Avvia()
         Dim f As String = FileWard("UNICO")
         azioni.Enqueue(Scegli(MdiFrmPrinc.OpenFileDialog1, f))
@@ -216,6 +216,12 @@ Public Class PluginFormsTests
         Assert.Equal("UNICO", cf.ParCass.nomecassetto)
         Assert.Equal(f, NomeFileConfigurazione)
         Assert.NotNull(Figlio(29))
+        cf.ParCass.nomecassetto = "CAMBIATO"
+        MdiFrmPrinc.MnuSave.PerformClick()
+        Dim ds As New DataSet
+        Assert.True(ClsConf.ApriDB(f, ds))
+        Assert.Equal("CAMBIATO", CStr(ds.Tables("Indice").Rows(0)("NomeCassetto")))
+        Assert.Equal(1, modali.Count)
     End Sub
 
     ''' <summary>
