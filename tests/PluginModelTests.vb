@@ -36,6 +36,8 @@ Public Class PluginModelTests
     Private Shared Function ImmagineFirmware() As MapSrec
         Dim cry As String = FileImmagine()
         Dim ms As New MapSrec
+        ' A Ward firmware's map is in the old format, as the Ward forms read it.
+        ms.map.oldmap = True
         Assert.True(ms.ApriCryptMapSrec(cry), cry)
         Return ms
     End Function

@@ -213,6 +213,7 @@ Public Class FrmMatricola
             gcomando.ExecuteNonQuery()
         Catch ex As Exception
             MessageBox.Show("Query Error", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            c_connection.Close()
             Cursor.Current = Cursors.Default
             Return False
         End Try

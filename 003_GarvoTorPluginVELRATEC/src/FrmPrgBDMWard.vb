@@ -213,7 +213,7 @@ Public Class FrmPrgBDMWard
             PrgWard.ChiudiSerProg()
         End Try
     End Sub
-    Private Sub Timprog_Timer()
+    Private Sub Timprog_Timer() Handles TimProg.Tick
         ' The timer is stopped while the label is rebuilt and restarted afterwards.
         TimProg.Enabled = False
         If IdLeggiScriviGlobale = GestForm.LeggiScrivi.Constscrivi Then
@@ -486,7 +486,7 @@ Public Class FrmPrgBDMWard
         End Try
     End Sub
 
-    Private Sub TimConness_Timer()
+    Private Sub TimConness_Timer() Handles TimConness.Tick
         TimConness.Enabled = False
         ' Advances the bar by one step per tick and stops re-arming itself once the bar reaches
         ' Maximum.

@@ -68,9 +68,9 @@ Public Class FrmProgWard
            Dim objIniMask As New cInifile
            Try
                Me.ChkAggiornamento.Text = LeggiStr(203, nometabpag)
-               ' The update option always starts unchecked, so each opening defaults to standard
-               ' programming.
-               Me.ChkAggiornamento.CheckState = CheckState.Unchecked
+               ' The update option starts as the caller asks (TipoPrg); its handler sets
+               ' TipoPrgGlobale.
+               Me.ChkAggiornamento.CheckState = If(TipoPrg = TipoProgrammazione.PrgAggiornamento, CheckState.Checked, CheckState.Unchecked)
                IdLeggiScriviGlobale = IdLeggiScrivi
                Select Case IdLeggiScriviGlobale
                    Case LeggiScrivi.ConstLeggi
@@ -140,7 +140,7 @@ Public Class FrmProgWard
            Try
                Call SettaggiBaseDelProgramma(SrecdaScaricare)
 			' Six attempts (i = 0 to 5). If none of them exits early, the loop leaves i at 6,
-			' so the i >= tt test below reports failure.
+			' so the i > tt test below reports failure.
 			For i = 0 To tt
                    ' Any exception in one attempt is swallowed and counts as a failed try.
                    ' Examples are a name shorter than six or eight characters, or a suffix CLng
@@ -179,7 +179,7 @@ Public Class FrmProgWard
                    End Try
 			Next
 CAZZO:
-               If i >= tt Then
+               If i > tt Then
                    MessageBox.Show(LeggiStr(8, nometabpag), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                Else
                    '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
@@ -258,7 +258,7 @@ CAZZO:
                    Catch ex As Exception
                    End Try
 			Next
-			If i >= tt Then
+			If i > tt Then
                    Cursor.Current = Cursors.Default
 				MessageBox.Show(LeggiStr(8, nometabpag), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
 			Else
@@ -339,7 +339,7 @@ CAZZO:
            End Try
        End Function
 
-       Private Sub Timprog_Timer()
+       Private Sub Timprog_Timer() Handles TimProg.Tick
            TimProg.Enabled = False
            If IdLeggiScriviGlobale = LeggiScrivi.Constscrivi Then
                ' DateDiff gives the seconds since prgstart; "@@@@" right-aligns them in four
@@ -801,7 +801,7 @@ PswOK:
        ''' <summary>
        ''' Advances the bar one step per tick until it reaches Maximum, then stops itself.
        ''' </summary>
-       Private Sub TimConness_Timer()
+       Private Sub TimConness_Timer() Handles TimConness.Tick
            TimConness.Enabled = False
            If ProgrBarBlocco.Value < ProgrBarBlocco.Maximum Then
                ProgrBarBlocco.Value = ProgrBarBlocco.Value + 1

@@ -9,10 +9,6 @@ Public Class FrmPsw
 
         'This call is required by the Windows Form Designer.
         InitializeComponent()
-
-        ' Gives TextChanged a target if the text changes before inizializza supplies the caller's
-        ' settings.
-        Loc_Str = New Parametri_Radio_Cassetto
     End Sub
 
     Public Sub inizializza(ByVal locstrutt As Parametri_Radio_Cassetto)
@@ -28,10 +24,6 @@ Public Class FrmPsw
         TxtPSW.Text = locstrutt.parametri.Password
         CmdOK.Text = LeggiStr(10, nometabpag)
         CmdAnnulla.Text = LeggiStr(11, nometabpag)
-    End Sub
-    Private Sub TxtPSW_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtPSW.TextChanged
-        ' Each edit reaches the caller's settings at once, even if Annulla closes the dialog.
-        Loc_Str.parametri.Password = TxtPSW.Text
     End Sub
     Private Sub TxtPSW_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtPSW.Enter
         TxtPSW.SelectAll()

@@ -122,6 +122,8 @@ Public Class FrmReadColdFire
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 appo = LeggiStr(101, nometabpag)
                 MessageBox.Show(appo, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Me.Enabled = True
+                Exit Sub
             End If
 
             Try
@@ -129,6 +131,7 @@ Public Class FrmReadColdFire
                 Loc485 = New Rs485_232_ColdFire
             Catch ex As Exception
                 Program.ControllaErrori("License Problem")
+                Me.Enabled = True
                 Exit Sub
             End Try
 

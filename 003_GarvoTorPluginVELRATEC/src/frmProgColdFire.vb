@@ -179,10 +179,13 @@ Public Class FrmProgColdFire
                 End If
             End If
 
-            Me.Loc485.CloseCom()
-            Me.Loc485.Dispose()
-            GC.ReRegisterForFinalize(Me.Loc485)
-            Me.Loc485 = Nothing
+            ' Loc485 is Nothing when CompilaSrec failed.
+            If Me.Loc485 IsNot Nothing Then
+                Me.Loc485.CloseCom()
+                Me.Loc485.Dispose()
+                GC.ReRegisterForFinalize(Me.Loc485)
+                Me.Loc485 = Nothing
+            End If
             SrecdaScaricare = Nothing
             Me.Enabled = True
 
@@ -552,10 +555,13 @@ Public Class FrmProgColdFire
                 End If
             End If
 
-            Me.Loc485.CloseCom()
-            Me.Loc485.Dispose()
-            GC.ReRegisterForFinalize(Me.Loc485)
-            Me.Loc485 = Nothing
+            ' Loc485 is Nothing when CompilaSrec failed.
+            If Me.Loc485 IsNot Nothing Then
+                Me.Loc485.CloseCom()
+                Me.Loc485.Dispose()
+                GC.ReRegisterForFinalize(Me.Loc485)
+                Me.Loc485 = Nothing
+            End If
             SrecdaScaricare = Nothing
             Me.Enabled = True
 
