@@ -242,6 +242,8 @@ Public Class FrmMatricola
         End Try
     End Function
     Private Sub CmdAnnulla_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdAnnulla.Click
+        ' Closed first: a modal dialog only disposed leaves its owner disabled under Mono.
+        Me.Close()
         Dispose(True)
     End Sub
     Private Sub CmdConferma_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdConferma.Click

@@ -413,6 +413,8 @@ Public Class FrmPrgBDMWard
 
     Private Sub CmdEsci_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdEsci.Click
         ' Disposing the form also disposes its components, including both timers.
+        ' Closed first: a modal dialog only disposed leaves its owner disabled under Mono.
+        Me.Close()
         Dispose(True)
     End Sub
 

@@ -589,7 +589,9 @@ PswOK:
        End Sub
 
        Private Sub CmdEsci_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdEsci.Click
-           ' Disposes the form directly; the Closed handler then releases PrgWard.
+           ' The Closed handler releases PrgWard.
+           ' Closed first: a modal dialog only disposed leaves its owner disabled under Mono.
+           Me.Close()
            Me.Dispose(True)
        End Sub
 

@@ -31,9 +31,12 @@ Public Class FrmPsw
     Private Sub CmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdOK.Click
         ' StrPassw is set only here.
         StrPassw = TxtPSW.Text
+        ' Closed first: a modal dialog only disposed leaves its owner disabled under Mono.
+        Me.Close()
         Me.Dispose(True)
     End Sub
     Private Sub CmdAnnulla_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdAnnulla.Click
+        Me.Close()
         Me.Dispose(True)
     End Sub
 End Class

@@ -239,6 +239,8 @@ Public Class FrmReadColdFire
 
     Private Sub CmdExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmdExit.Click
         Loc485 = Nothing
+        ' Closed first: a modal dialog only disposed leaves its owner disabled under Mono.
+        Me.Close()
         Dispose()
     End Sub
 

@@ -415,6 +415,8 @@ Public Class FrmProgColdFire
 #Region "GESTIONE FINESTRA AVANZATA"
     Private Sub CmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdExit.Click
         Me.Loc485 = Nothing
+        ' Closed first: a modal dialog only disposed leaves its owner disabled under Mono.
+        Me.Close()
         Me.Dispose(True)
     End Sub
 #End Region

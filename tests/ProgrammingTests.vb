@@ -1,0 +1,193 @@
+Imports System.Windows.Forms
+Imports GarvoTor
+Imports GarvoTor.Plugin_VELRATEC
+Imports GarvoTor.Stubs
+Imports MySql.Data.MySqlClient
+
+''' <summary>
+''' Programming and reading a radio through the plug-in's own forms, opened from MdiFrm's tree,
+''' against the stand-in radio (RadioDiProva) on ports 11 to 17, which no other test class uses.
+''' Each test begins behind the activation check as PluginFormsTests does, in a program folder
+''' holding the shipped plug-in folder (with its BDM tool) and both firmware; a timer answers the
+''' modal windows (message boxes with Risposta, the others with the next queued action, else it
+''' closes them) and keeps what the message boxes said.
+''' </summary>
+<Collection("Plug-in 003")>
+Public Class ProgrammingTests
+    Implements IDisposable
+
+    Private ReadOnly d As String = TestDir.Nuova() & Path.DirectorySeparatorChar
+    Private ReadOnly xdg As String = Environment.GetEnvironmentVariable("XDG_DATA_HOME")
+    Private ReadOnly messaggi As New List(Of String)
+    Private ReadOnly azioni As New Queue(Of Action(Of Form))
+    Private ReadOnly visti As New HashSet(Of Form)
+    Private Risposta As DialogResult = DialogResult.OK
+    Private WithEvents Chiudi As New Timer With {.Interval = 100, .Enabled = True}
+
+    Public Sub New()
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(d, "utente"))
+        Dim uscita As String = Path.GetDirectoryName(Path.GetDirectoryName(Path.GetDirectoryName(PluginModelTests.FileImmagine())))
+        PluginFormsTests.Copia(Path.Combine(PluginModelTests.Radice(), "install", "Plugin", "VELRATEC"), Path.Combine(d, "Plugin", "VELRATEC"))
+        PluginFormsTests.Copia(Path.Combine(uscita, "Plugin", "VELRATEC", "BDM"), Path.Combine(d, "Plugin", "VELRATEC", "BDM"))
+        File.Copy(GetType(MdiFrm).Assembly.Location, Path.Combine(d, "Plugin", "VELRATEC", "GarvoTorPluginVELRATEC.DLL"))
+        PluginFormsTests.Copia(Path.Combine(uscita, "Firmware"), Path.Combine(d, "Firmware"))
+        File.Copy(Path.Combine(uscita, "dbMatr.ini"), d & "dbMatr.ini")
+        Directory.CreateDirectory(Path.Combine(d, "Cfg"))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If MdiFrmPrinc IsNot Nothing Then MdiFrmPrinc.Dispose()
+        MdiFrmPrinc = Nothing
+        Chiudi.Dispose()
+        ModPlugFirmVeicolare.Superutente = 0
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", xdg)
+    End Sub
+
+    Private Sub Chiudi_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Chiudi.Tick
+        IO.File.AppendAllText("/tmp/pt.log", Now.ToString("HH:mm:ss.f") & " " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(x) x.GetType.Name & If(x.Modal, "M", "") & If(x.Visible, "V", "") & If(x.Enabled, "E", ""))) & vbLf)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Modal OrElse f.IsDisposed OrElse visti.Contains(f) Then Continue For
+            visti.Add(f)
+            IO.File.AppendAllText("/tmp/pt.log", Now.ToString("HH:mm:ss") & " modal " & f.GetType.Name & " " & f.Text & " " & CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)) & vbLf)
+            Dim testo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            If testo IsNot Nothing Then
+                messaggi.Add(CStr(testo.GetValue(f)))
+                Dim tasti = CType(f.GetType.GetField("msgbox_buttons", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), MessageBoxButtons)
+                f.DialogResult = If(tasti = MessageBoxButtons.YesNo, If(Risposta = DialogResult.OK, DialogResult.Yes, DialogResult.No), Risposta)
+            Else
+                f.BeginInvoke(If(azioni.Count > 0, azioni.Dequeue(), Sub(x As Form) x.Close()), f)
+            End If
+            Exit For
+        Next
+    End Sub
+
+    ''' <summary>InizializzaPlugin up to its activation check with this firmware current, then what follows it; the window shown.</summary>
+    Private Sub Avvia(ByVal firmware As String, ByVal porta As Integer)
+        Dim frm As New FirmPlugUtil.ClsFrm
+        Call New FirmPlugUtil().CaricaFirmware(d & "Firmware\", frm, "ENG")
+        Assert.False(New ClsInterface().InizializzaPlugin(d, d & "Plugin\", d & "Plugin\VELRATEC\", d & "Firmware\", d & "Cfg\", "ENG", firmware, "0", "1", 1, "", "", "", Nothing, frm))
+        ModPlugFirmVeicolare.UserName = "PROVA"
+        CreaLeggiIniCFGUtente()
+        NomeFileCfgTemp = Path.GetTempFileName
+        InizializzaFirmwaresperPlugin()
+        CambioFirmware()
+        DRNome = Program.LeggiStr(500, "PagFrmPrinc")
+        MdiFrmPrinc = New MdiFrm
+        MdiFrmPrinc.Name = "MdiFrmPrinc"
+        cf.inizializza()
+        File.Delete(NomeFileCfgTemp)
+        ModPlugFirmVeicolare.ComPort = porta
+        ModPlugFirmVeicolare.TipoSeriale = 0
+        MdiFrmPrinc.Show()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>A configuration that passes the consistency check, with values to find again.</summary>
+    Private Shared Sub Configura(ByVal c As Parametri_Radio_Cassetto)
+        c.parametri.banda = 2
+        c.Canali(1).canale_abilitato.Value = 1
+        c.Canali(1).freq_tx.Value = 430012500
+        c.Canali(1).freq_rx.Value = 430025000
+        c.Canali(1).NomeCH = "CAR 2"
+        c.parametri.Password = "12345"
+        c.ParCass.nomecassetto = "IMPIANTO"
+    End Sub
+
+    Private Shared Sub Verifica(ByVal c As Parametri_Radio_Cassetto)
+        Assert.Equal(1, CInt(c.Canali(1).canale_abilitato.Value))
+        Assert.Equal(430012500L, CLng(c.Canali(1).freq_tx.Value))
+        Assert.Equal(430025000L, CLng(c.Canali(1).freq_rx.Value))
+        Assert.Equal("CAR 2", Trim(c.Canali(1).NomeCH))
+    End Sub
+
+    ''' <summary>The firmware's image with a configuration written into it, as CompilaSrec writes it.</summary>
+    Private Function Immagine(ByVal firmware As String) As MapSrec
+        Dim ms As New MapSrec
+        ms.map.oldmap = firmware.StartsWith("WW")
+        Assert.True(ms.ApriCryptMapSrec(d & "Firmware/" & firmware & "/" & firmware & ".cry"))
+        cf.NuovoCassetto()
+        Configura(cf)
+        cf.LeggiEScriviCassettoinSrecord(ms, True)
+        cf.NuovoCassetto()
+        Return ms
+    End Function
+
+    ''' <summary>Fills the radio's memory with an image: a radio programmed with it.</summary>
+    Private Shared Function Con(ByVal ms As MapSrec) As Action(Of Memoria)
+        Return Sub(m)
+                   Dim v As Long
+                   For b As Integer = 0 To ms.srec.BlockCount - 1
+                       For k As Integer = 0 To ms.srec.Blocklen(b)
+                           ms.srec.LowLevelReadByte(b, k, v)
+                           m(ms.srec.BlockAddressStart(b) + k) = CByte(v)
+                       Next
+                   Next
+               End Sub
+    End Function
+
+    ''' <summary>The configuration the radio's memory holds, read through the firmware's map into cf.</summary>
+    Private Shared Function InMemoria(ByVal radio As RadioDiProva, ByVal firmware As String) As Parametri_Radio_Cassetto
+        Dim ms As New MapSrec
+        ms.map.oldmap = firmware.StartsWith("WW")
+        Assert.True(ms.ApriMapSrec(Path.Combine(PluginModelTests.Radice(), "firmware", firmware, firmware & ".map"), radio.FileMemoria))
+        cf.LeggiEScriviCassettoinSrecord(ms, False)
+        Return cf
+    End Function
+
+    ''' <summary>The tree node of page n, clicked as the mouse does.</summary>
+    Private Sub Clicca(ByVal numero As Integer)
+        For Each g As TreeNode In MdiFrmPrinc.TreeListForm.Nodes
+            g.Expand()
+            For Each n As TreeNode In g.Nodes
+                If CStr(n.Tag) <> CStr(numero) Then Continue For
+                Dim b As Drawing.Rectangle = n.Bounds
+                GetType(MdiFrm).GetMethod("TreeListForm_MouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+                    .Invoke(MdiFrmPrinc, New Object() {MdiFrmPrinc.TreeListForm, New MouseEventArgs(MouseButtons.Left, 1, b.X + b.Width \ 2, b.Y + b.Height \ 2, 0)})
+                Return
+            Next
+        Next
+        Assert.Fail("no node " & numero)
+    End Sub
+
+    ''' <summary>The dialog's Start, then its exit button.</summary>
+    Private Shared Function Avvio(ByVal prima As Action(Of Form)) As Action(Of Form)
+        Return Sub(f)
+                   If prima IsNot Nothing Then prima(f)
+                   CType(f.Controls.Find("CmdStart", True)(0), Button).PerformClick()
+                   For Each nome As String In {"CmdEsci", "CmdExit"}
+                       If f.Controls.Find(nome, True).Length > 0 Then CType(f.Controls.Find(nome, True)(0), Button).PerformClick()
+                   Next
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub Ward_ProgramWritesTheConfigurationIntoTheRadio()
+        Avvia("WWSTDY07", 11)
+        Using radio As New RadioDiProva(11, Con(Immagine("WWSTDY07")), "ward")
+            Configura(cf)
+            cf.Canali(1).NomeCH = "PROG"
+            azioni.Enqueue(Avvio(Nothing))
+            Clicca(31)
+            Assert.Equal({"Programming done."}, messaggi)
+            Dim letto As Parametri_Radio_Cassetto = InMemoria(radio, "WWSTDY07")
+            Assert.Equal("PROG", Trim(letto.Canali(1).NomeCH))
+            Assert.Equal(430012500L, CLng(letto.Canali(1).freq_tx.Value))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Ward_ReadAsksThePasswordAndLoadsTheRadioIntoTheConfiguration()
+        Avvia("WWSTDY07", 12)
+        Using radio As New RadioDiProva(12, Con(Immagine("WWSTDY07")), "ward")
+            azioni.Enqueue(Avvio(Nothing))
+            azioni.Enqueue(Sub(f)
+                               Dim p As FrmPsw = CType(f, FrmPsw)
+                               p.TxtPSW.Text = "12345"
+                               p.CmdOK.PerformClick()
+                           End Sub)
+            Clicca(33)
+            Assert.Equal({"Done."}, messaggi)
+            Verifica(cf)
+        End Using
+    End Sub
+End Class
