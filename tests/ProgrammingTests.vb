@@ -62,7 +62,7 @@ Public Class ProgrammingTests
     End Sub
 
     ''' <summary>InizializzaPlugin up to its activation check with this firmware current, then what follows it; the window shown.</summary>
-    Private Sub Avvia(ByVal firmware As String, ByVal porta As Integer)
+    Private Sub Avvia(ByVal firmware As String, ByVal porta As Integer, Optional ByVal superutente As Integer = 0)
         Dim frm As New FirmPlugUtil.ClsFrm
         Call New FirmPlugUtil().CaricaFirmware(d & "Firmware\", frm, "ENG")
         Assert.False(New ClsInterface().InizializzaPlugin(d, d & "Plugin\", d & "Plugin\VELRATEC\", d & "Firmware\", d & "Cfg\", "ENG", firmware, "0", "1", 1, "", "", "", Nothing, frm))
@@ -78,6 +78,7 @@ Public Class ProgrammingTests
         File.Delete(NomeFileCfgTemp)
         ModPlugFirmVeicolare.ComPort = porta
         ModPlugFirmVeicolare.TipoSeriale = 0
+        ModPlugFirmVeicolare.Superutente = superutente
         MdiFrmPrinc.Show()
         Application.DoEvents()
     End Sub
@@ -91,6 +92,9 @@ Public Class ProgrammingTests
         c.Canali(1).NomeCH = "CAR 2"
         c.parametri.Password = "12345"
         c.ParCass.nomecassetto = "IMPIANTO"
+        ' The superuser's check asks for the customer.
+        c.parametri.nome_cliente_int = "CLIENTE"
+        c.parametri.codice_adhoc = "0042"
     End Sub
 
     Private Shared Sub Verifica(ByVal c As Parametri_Radio_Cassetto)
@@ -140,6 +144,7 @@ Public Class ProgrammingTests
             g.Expand()
             For Each n As TreeNode In g.Nodes
                 If CStr(n.Tag) <> CStr(numero) Then Continue For
+                n.EnsureVisible()
                 Dim b As Drawing.Rectangle = n.Bounds
                 GetType(MdiFrm).GetMethod("TreeListForm_MouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
                     .Invoke(MdiFrmPrinc, New Object() {MdiFrmPrinc.TreeListForm, New MouseEventArgs(MouseButtons.Left, 1, b.X + b.Width \ 2, b.Y + b.Height \ 2, 0)})
@@ -169,6 +174,7 @@ Public Class ProgrammingTests
             azioni.Enqueue(Avvio(Nothing))
             Clicca(31)
             Assert.Equal({"Programming done."}, messaggi)
+            Assert.True(MdiFrmPrinc.Enabled)
             Dim letto As Parametri_Radio_Cassetto = InMemoria(radio, "WWSTDY07")
             Assert.Equal("PROG", Trim(letto.Canali(1).NomeCH))
             Assert.Equal(430012500L, CLng(letto.Canali(1).freq_tx.Value))
@@ -186,7 +192,66 @@ Public Class ProgrammingTests
                                p.CmdOK.PerformClick()
                            End Sub)
             Clicca(33)
-            Assert.Equal({"Done."}, messaggi)
+            Assert.Equal({"Reading done."}, messaggi)
+            Verifica(cf)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Bdm_UpdateHandsTheImageToTheBdmToolThatWritesTheRadio()
+        ' The superuser's page; no serial number recorded.
+        Avvia("WWSTDY07", 13, 1)
+        Risposta = DialogResult.No
+        Using radio As New RadioDiProva(13, Con(Immagine("WWSTDY07")), "ward")
+            Configura(cf)
+            cf.Canali(1).NomeCH = "BDM"
+            azioni.Enqueue(Avvio(Nothing))
+            Clicca(40)
+            Assert.Equal({"Record the serial number of this radio?"}, messaggi)
+            Assert.Equal("BDM", Trim(InMemoria(radio, "WWSTDY07").Canali(1).NomeCH))
+        End Using
+    End Sub
+
+    Private Shared Function MappaColdFire() As String
+        Return Path.Combine(PluginModelTests.Radice(), "firmware", "CFSTDY01", "CFSTDY01.map")
+    End Function
+
+    <Fact>
+    Public Sub ColdFire_ProgramFindsTheRadioOnTheBusAndFlashesTheConfiguration()
+        Avvia("CFSTDY01", 1)
+        Using radio As New RadioDiProva(14, Nothing, "coldfire", "5", MappaColdFire())
+            Configura(cf)
+            Dim trovate As New List(Of String)
+            ' Port 14 on RS-485, then the search of the bus picks the radio's id.
+            azioni.Enqueue(Avvio(Sub(f)
+                                     Dim scelta As UcSceltaCom = CType(f, FrmProgColdFire).UcSceltaCom1
+                                     scelta.CmbComPort.SelectedIndex = 13
+                                     scelta.CmbPortType.SelectedIndex = 1
+                                     scelta.Button1.PerformClick()
+                                 End Sub))
+            azioni.Enqueue(Sub(f)
+                               Dim lista As FrmListaPerif = CType(f, FrmListaPerif)
+                               trovate.AddRange(lista.DataTable1.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+                               lista.Button2.PerformClick()
+                           End Sub)
+            Clicca(31)
+            Assert.Equal({"5"}, trovate)
+            Assert.Single(messaggi)
+            Assert.StartsWith("Programming done in", messaggi(0))
+            Verifica(InMemoria(radio, "CFSTDY01"))
+            Dim m As Memoria = radio.Memoria()
+            Assert.Equal(AscW("M"c), CInt(m(&HA00)))
+            Assert.Equal(&H5A, CInt(m(&HA4C)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ColdFire_ReadLoadsTheRadioIntoTheConfiguration()
+        Avvia("CFSTDY01", 15)
+        Using radio As New RadioDiProva(15, Con(Immagine("CFSTDY01")), "coldfire", "6", MappaColdFire())
+            azioni.Enqueue(Avvio(Sub(f) CType(f, FrmReadColdFire).UcSceltaCom1.TxtIDPerif.Text = "6"))
+            Clicca(33)
+            Assert.Equal({"Reading done."}, messaggi)
             Verifica(cf)
         End Using
     End Sub

@@ -107,7 +107,9 @@ Public Class FrmListaPerif
         Selezionata = -1
       End Try
     End If
-    ' Hidden, not disposed, so the caller can still read Selezionata.
+    ' Hidden, not disposed, so the caller can still read Selezionata; closed first, as a modal
+    ' dialog only hidden leaves its owner disabled under Mono.
+    Me.Close()
     Me.Visible = False
   End Sub
 

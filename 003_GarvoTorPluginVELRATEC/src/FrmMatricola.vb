@@ -259,6 +259,8 @@ Public Class FrmMatricola
                     'nop
                 End Try
             End If
+            ' Closed first: a modal dialog only hidden leaves its owner disabled under Mono.
+            Close()
             Visible = False
         End If
     End Sub
