@@ -29,8 +29,7 @@ Public Class PluginFormsTests
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(d, "utente"))
         Copia(Path.Combine(PluginModelTests.Radice(), "install", "Plugin", "VELRATEC"), Path.Combine(d, "Plugin", "VELRATEC"))
         File.Copy(GetType(MdiFrm).Assembly.Location, Path.Combine(d, "Plugin", "VELRATEC", "GarvoTorPluginVELRATEC.DLL"))
-        Copia(Path.Combine(PluginModelTests.Radice(), "install", "Firmware"), Path.Combine(d, "Firmware"))
-        File.Copy(PluginModelTests.FileImmagine(), Path.Combine(d, "Firmware", "WWSTDY07", "WWSTDY07.cry"))
+        Copia(Path.GetDirectoryName(Path.GetDirectoryName(PluginModelTests.FileImmagine())), Path.Combine(d, "Firmware"))
         Directory.CreateDirectory(Path.Combine(d, "Cfg"))
     End Sub
 
@@ -317,7 +316,7 @@ Public Class PluginFormsTests
                        End Sub)
         cf.ParCass.nomecassetto = "VECCHIO"
         MdiFrmPrinc.MnuFirmList.PerformClick()
-        Assert.Equal({"WWSTDY07"}, voci)
+        Assert.Equal({"WWSTDY07", "CFSTDY01"}, voci)
         Assert.Equal("Timers", modali(0).Text)
         Assert.Equal("WWSTDY07", Nomefirmware)
         Assert.NotEqual("VECCHIO", cf.ParCass.nomecassetto)

@@ -44,11 +44,9 @@ Public Class ProgrammingTests
     End Sub
 
     Private Sub Chiudi_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Chiudi.Tick
-        IO.File.AppendAllText("/tmp/pt.log", Now.ToString("HH:mm:ss.f") & " " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(x) x.GetType.Name & If(x.Modal, "M", "") & If(x.Visible, "V", "") & If(x.Enabled, "E", ""))) & vbLf)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Modal OrElse f.IsDisposed OrElse visti.Contains(f) Then Continue For
             visti.Add(f)
-            IO.File.AppendAllText("/tmp/pt.log", Now.ToString("HH:mm:ss") & " modal " & f.GetType.Name & " " & f.Text & " " & CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)) & vbLf)
             Dim testo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             If testo IsNot Nothing Then
                 messaggi.Add(CStr(testo.GetValue(f)))
@@ -253,6 +251,90 @@ Public Class ProgrammingTests
             Clicca(33)
             Assert.Equal({"Reading done."}, messaggi)
             Verifica(cf)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Ward_NoRadioOnThePortSaysTheRadioDoesNotAnswer()
+        Avvia("WWSTDY07", 16)
+        Using radio As New RadioDiProva(16, Nothing, "none")
+            Configura(cf)
+            ' The user gives up waiting with Escape, which ends the attempts to connect.
+            Dim esc As New Timer With {.Interval = 1500}
+            AddHandler esc.Tick, Sub()
+                                     esc.Stop()
+                                     Dim f As Form = Application.OpenForms.OfType(Of FrmProgWard).First()
+                                     GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(Keys.Escape)})
+                                 End Sub
+            azioni.Enqueue(Avvio(Sub(f) esc.Start()))
+            Clicca(31)
+            Assert.Equal({"The radio does not answer."}, messaggi)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Ward_ReadWithAWrongPasswordReadsNothingAndKeepsTheConfiguration()
+        Avvia("WWSTDY07", 17)
+        Using radio As New RadioDiProva(17, Con(Immagine("WWSTDY07")), "ward")
+            cf.parametri.Password = "54321"
+            azioni.Enqueue(Avvio(Nothing))
+            azioni.Enqueue(Sub(f)
+                               Dim p As FrmPsw = CType(f, FrmPsw)
+                               p.TxtPSW.Text = "11111"
+                               p.CmdOK.PerformClick()
+                           End Sub)
+            Clicca(33)
+            Assert.Equal({"Wrong password.", "Reading failed."}, messaggi)
+            Assert.Equal("54321", cf.parametri.Password)
+            Assert.Equal(0, CInt(cf.Canali(1).canale_abilitato.Value))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ColdFire_NoRadioOnThePortSaysProgrammingFailed()
+        Avvia("CFSTDY01", 18)
+        Using radio As New RadioDiProva(18, Nothing, "none")
+            Configura(cf)
+            azioni.Enqueue(Avvio(Nothing))
+            Clicca(31)
+            Assert.Equal({"Programming failed."}, messaggi)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Needs MariaDB with the database and table of dbMatr.ini and dbMatr.sql (.ci/run starts it,
+    ''' README says how); without it the record is refused and the test fails.
+    ''' </summary>
+    <Fact>
+    Public Sub Ward_SuperuserRecordsTheSerialNumberOfTheRadioInTheDatabase()
+        Dim matricola As String = New Random().Next(10000, 99999).ToString
+        Avvia("WWSTDY07", 20, 1)
+        Using radio As New RadioDiProva(20, Con(Immagine("WWSTDY07")), "ward")
+            Configura(cf)
+            azioni.Enqueue(Avvio(Nothing))
+            azioni.Enqueue(Sub(f)
+                               Dim m As FrmMatricola = CType(f, FrmMatricola)
+                               m.TxtMatr.Text = matricola
+                               m.TxtCodMagaz.Text = "MAG1"
+                               m.CmdConferma.PerformClick()
+                               If m.Visible Then m.Close()
+                           End Sub)
+            Clicca(31)
+            Assert.Equal({"Record the serial number of this radio?", "Programming done."}, messaggi)
+        End Using
+        Dim ini As New cInifile With {.Path = d & "dbMatr.ini", .Section = "DB"}
+        Dim campo = Function(k As String)
+                        ini.Key = k
+                        Return ini.Value
+                    End Function
+        Using c As New MySqlConnection("Server=" & campo("nomeServer") & ";Database=" & campo("nomeDb") & ";User Id=" & campo("nomeUtente") & ";Password=" & campo("Password"))
+            c.Open()
+            Dim q As New MySqlCommand("SELECT CLIENTE, INSERIT, FIRMWARE, CODICE_MAG, NUM_MATR_F, CODICE_ADHOC FROM WARD WHERE NUM_MATR_I = @m", c)
+            q.Parameters.AddWithValue("@m", matricola)
+            Using r As MySqlDataReader = q.ExecuteReader()
+                Assert.True(r.Read())
+                Assert.Equal({"CLIENTE", "PROVA", "WWSTDY07", "MAG1", matricola, "0042"}, Enumerable.Range(0, 6).Select(Function(i) r.GetString(i)))
+            End Using
         End Using
     End Sub
 End Class

@@ -342,11 +342,11 @@ CAZZO:
        Private Sub Timprog_Timer() Handles TimProg.Tick
            TimProg.Enabled = False
            If IdLeggiScriviGlobale = LeggiScrivi.Constscrivi Then
-               ' DateDiff gives the seconds since prgstart; "@@@@" right-aligns them in four
+               ' DateDiff gives the seconds since prgstart; PadLeft right-aligns them in four
                ' characters, e.g. 7 becomes "   7".
-               Me.LblTempoProg.Text = LeggiStr(13, nometabpag) & " : " & Format(DateDiff("s", prgstart, Now), "@@@@") & " " & LeggiStr(14, nometabpag)
+               Me.LblTempoProg.Text = LeggiStr(13, nometabpag) & " : " & CStr(DateDiff("s", prgstart, Now)).PadLeft(4) & " " & LeggiStr(14, nometabpag)
            Else
-               Me.LblTempoProg.Text = LeggiStr(19, nometabpag) & " : " & Format(DateDiff("s", prgstart, Now), "@@@@") & " " & LeggiStr(14, nometabpag)
+               Me.LblTempoProg.Text = LeggiStr(19, nometabpag) & " : " & CStr(DateDiff("s", prgstart, Now)).PadLeft(4) & " " & LeggiStr(14, nometabpag)
            End If
            TimProg.Enabled = True
        End Sub
