@@ -6,7 +6,7 @@ Imports MySql.Data.MySqlClient
 
 ''' <summary>
 ''' Programming and reading a radio through the plug-in's own forms, opened from MdiFrm's tree,
-''' against the stand-in radio (RadioDiProva) on ports 11 to 17, which no other test class uses.
+''' against the stand-in radio (RadioDiProva) on ports 11 to 20, which no other test class uses.
 ''' Each test begins behind the activation check as PluginFormsTests does, in a program folder
 ''' holding the shipped plug-in folder (with its BDM tool) and both firmware; a timer answers the
 ''' modal windows (message boxes with Risposta, the others with the next queued action, else it
@@ -179,20 +179,27 @@ Public Class ProgrammingTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub Ward_ReadAsksThePasswordAndLoadsTheRadioIntoTheConfiguration()
-        Avvia("WWSTDY07", 12)
-        Using radio As New RadioDiProva(12, Con(Immagine("WWSTDY07")), "ward")
+    ''' <summary>Reads a programmed Ward radio from node 33, typing this password when the radio asks it; the configuration's password was 54321.</summary>
+    Private Sub LeggiWard(ByVal porta As Integer, ByVal password As String)
+        Avvia("WWSTDY07", porta)
+        Using radio As New RadioDiProva(porta, Con(Immagine("WWSTDY07")), "ward")
+            cf.parametri.Password = "54321"
             azioni.Enqueue(Avvio(Nothing))
             azioni.Enqueue(Sub(f)
                                Dim p As FrmPsw = CType(f, FrmPsw)
-                               p.TxtPSW.Text = "12345"
+                               p.TxtPSW.Text = password
                                p.CmdOK.PerformClick()
                            End Sub)
             Clicca(33)
-            Assert.Equal({"Reading done."}, messaggi)
-            Verifica(cf)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub Ward_ReadAsksThePasswordAndLoadsTheRadioIntoTheConfiguration()
+        LeggiWard(12, "12345")
+        Assert.Equal({"Reading done."}, messaggi)
+        Verifica(cf)
+        Assert.Equal("12345", cf.parametri.Password)
     End Sub
 
     <Fact>
@@ -274,20 +281,10 @@ Public Class ProgrammingTests
 
     <Fact>
     Public Sub Ward_ReadWithAWrongPasswordReadsNothingAndKeepsTheConfiguration()
-        Avvia("WWSTDY07", 17)
-        Using radio As New RadioDiProva(17, Con(Immagine("WWSTDY07")), "ward")
-            cf.parametri.Password = "54321"
-            azioni.Enqueue(Avvio(Nothing))
-            azioni.Enqueue(Sub(f)
-                               Dim p As FrmPsw = CType(f, FrmPsw)
-                               p.TxtPSW.Text = "11111"
-                               p.CmdOK.PerformClick()
-                           End Sub)
-            Clicca(33)
-            Assert.Equal({"Wrong password.", "Reading failed."}, messaggi)
-            Assert.Equal("54321", cf.parametri.Password)
-            Assert.Equal(0, CInt(cf.Canali(1).canale_abilitato.Value))
-        End Using
+        LeggiWard(17, "11111")
+        Assert.Equal({"Wrong password.", "Reading failed."}, messaggi)
+        Assert.Equal("54321", cf.parametri.Password)
+        Assert.Equal(0, CInt(cf.Canali(1).canale_abilitato.Value))
     End Sub
 
     <Fact>
