@@ -148,12 +148,7 @@ Public Class FrmAssPerCH
             Next
             If elenco <> "" Then tabella.Rows.Add(New Object() {CStr(i + 1), localstrutt(i + 1).NomeCH, elenco})
         Next
-        DSTotal.Tables.Add(tabella)
-        If Not SoloAdd Then
-            Dim FormStampa As New FrmStampa
-            FormStampa.inizializza(DSTotal)
-            FormStampa.ShowDialog(Me)
-        End If
+        AggiungiEStampa(DSTotal, tabella, SoloAdd, Me)
     End Sub
 
     Private Sub FrmAssPerCH_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown

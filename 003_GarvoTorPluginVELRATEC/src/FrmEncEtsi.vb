@@ -275,12 +275,7 @@ Public Class FrmEncEtsi
         For i = ds.Tables(0).Rows.Count - 1 To 0 Step -1
             If ds.Tables(0).Rows(i).Item(ColChiamato) = "" And ds.Tables(0).Rows(i).Item(ColChiamante) = "" Then ds.Tables(0).Rows.RemoveAt(i)
         Next
-        DSTotal.Tables.Add(ds.Tables(0).Copy)
-        If Not SoloAdd Then
-            Dim FormStampa As New FrmStampa
-            FormStampa.inizializza(DSTotal)
-            FormStampa.ShowDialog(Me)
-        End If
+        AggiungiEStampa(DSTotal, ds.Tables(0).Copy, SoloAdd, Me)
     End Sub
 
     Private Sub FrmEncEtsi_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown

@@ -258,12 +258,7 @@ Public Class FrmFrequenze
         For i = NumCanali - 1 To 0 Step -1
             If localstrutt(i + 1).freq_tx.Value = 0 And localstrutt(i + 1).freq_rx.Value = 0 Then ds.Tables(0).Rows.RemoveAt(i)
         Next
-        DSTotal.Tables.Add(ds.Tables(0).Copy)
-        If Not SoloAdd Then
-            Dim FormStampa As New FrmStampa
-            FormStampa.inizializza(DSTotal)
-            FormStampa.ShowDialog(Me)
-        End If
+        AggiungiEStampa(DSTotal, ds.Tables(0).Copy, SoloAdd, Me)
     End Sub
 
     Private Sub FrmFrequenze_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown

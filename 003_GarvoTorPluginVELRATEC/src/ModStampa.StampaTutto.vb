@@ -31,4 +31,17 @@ Partial Module ModStampa
         End If
     End Sub
 
+    ''' <summary>
+    ''' The end of a page's Stampa: adds the page's table to DSTotal and, unless SoloAdd, shows
+    ''' DSTotal in FrmStampa over the page.
+    ''' </summary>
+    Friend Sub AggiungiEStampa(ByVal DSTotal As DataSet, ByVal tabella As DataTable, ByVal SoloAdd As Boolean, ByVal pagina As Form)
+        DSTotal.Tables.Add(tabella)
+        If Not SoloAdd Then
+            Dim FormStampa As New FrmStampa
+            FormStampa.inizializza(DSTotal)
+            FormStampa.ShowDialog(pagina)
+        End If
+    End Sub
+
 End Module
