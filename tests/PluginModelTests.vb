@@ -17,7 +17,7 @@ Public Class PluginModelTests
         Return d
     End Function
 
-    Private Shared Sub Prepara()
+    Friend Shared Sub Prepara()
         ModPlugFirmVeicolare.lingua = "ENG"
         ModPlugFirmVeicolare.DirFirmwares = Path.Combine(Radice(), "install", "Firmware") & Path.DirectorySeparatorChar
         ModPlugFirmVeicolare.Nomefirmware = "WWSTDY07"

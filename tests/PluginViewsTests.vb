@@ -15,28 +15,34 @@ Public Class PluginViewsTests
     Private ReadOnly Finestra As New Form
 
     Public Sub New()
-        ModPlugFirmVeicolare.lingua = "ENG"
-        ModPlugFirmVeicolare.DirFirmwares = Path.Combine(Radice(), "install", "Firmware") & Path.DirectorySeparatorChar
-        ModPlugFirmVeicolare.Nomefirmware = "WWSTDY07"
-        ModulePrinc.ClsConf = New ClsCfg
-        ModulePrinc.CaricaCostanti()
-        ModPlugFirmVeicolare.CambioFirmware()
-        ModulePrinc.cf.NuovoCassetto()
+        PluginModelTests.Prepara()
     End Sub
-
-    Private Shared Function Radice() As String
-        Dim d As String = AppDomain.CurrentDomain.BaseDirectory
-        While Not File.Exists(Path.Combine(d, "GarvoTor.sln"))
-            d = Path.GetDirectoryName(d.TrimEnd(Path.DirectorySeparatorChar))
-        End While
-        Return d
-    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Finestra.Dispose()
+        If MdiFrmPrinc IsNot Nothing Then MdiFrmPrinc.Dispose()
+        MdiFrmPrinc = Nothing
     End Sub
 
-    ''' <summary>Shows the control in a window, as its page does, so that its grids take a current cell.</summary>
+    ''' <summary>Opens page numero as a click on its tree node does, in the plug-in's window.</summary>
+    Private Function ApriPagina(ByVal numero As Integer) As Form
+        If MdiFrmPrinc Is Nothing Then
+            ModPlugFirmVeicolare.DirCorrente = Path.Combine(PluginModelTests.Radice(), "install", "Plugin", "VELRATEC") & Path.DirectorySeparatorChar
+            ModulePrinc.nomefileini = "front.dat"
+            Program.rslingua.InizializzaDbStr(ModPlugFirmVeicolare.DirCorrente & "lng.dat", 3, "ENG")
+            MdiFrmPrinc = New MdiFrm
+            MdiFrmPrinc.Show()
+            Application.DoEvents()
+        End If
+        GestForm.ApriForm(numero, 0, 0, 0, True, False)
+        Application.DoEvents()
+        Return MdiFrmPrinc.MdiChildren.First(Function(f) CStr(f.Tag) = CStr(numero))
+    End Function
+
+    ''' <summary>
+    ''' Shows a detail editor in a window as its page holds it (FrmDecAnalog and FrmEncAnalog
+    ''' themselves stop in ApriForm under Mono: their grid takes a current row before it has a handle).
+    ''' </summary>
     Private Function Mostra(Of T As Control)(ByVal vista As T) As T
         vista.Dock = DockStyle.Fill
         Finestra.Controls.Add(vista)
@@ -93,14 +99,14 @@ Public Class PluginViewsTests
     Public Sub DecEtsi_DigitsSkipTheFirstCellOfFiveDigitAddresses()
         Dim cf As Parametri_Radio_Cassetto = ModulePrinc.cf
         Dim dec As StrDecEtsi = cf.dec_etsi(1)
-        Dim vista As DecEtsi = Mostra(New DecEtsi)
-        vista.inizializza(Program.rslingua, cf)
-        vista.AggiornaDecoder(dec)
+        Dim pagina As FrmDecEtsi = ApriPagina(GestForm.FormNumber.ConstFrmDecEtsi)
+        Dim vista As DecEtsi = pagina.UCDecEtsi
         ' Addressing type 1: five digits, the first cell stays blank.
         cf.parametri.etsi_tipo_indirizzamento.Value = 1
         vista.SpostaSuPrimaColChiamato()
         Tasti(AddressOf vista.TblUCDecChiamato_KeyPress, "12")
         Assert.Equal(New Integer() {0, 1, 2}, New Integer() {dec.dec_etsi_chiamato.Item(0), dec.dec_etsi_chiamato.Item(1), dec.dec_etsi_chiamato.Item(2)})
+        Assert.Equal("12", pagina.DataTableDec.Rows(0).Item(1))
         ' Addressing type 2: six digits from the first cell.
         cf.parametri.etsi_tipo_indirizzamento.Value = 2
         vista.SpostaSuPrimaColChiamante()
@@ -108,7 +114,7 @@ Public Class PluginViewsTests
         Assert.Equal(dec.ConstNoteVisuChiamante.FindCar("9"), CInt(dec.dec_etsi_chiamante.Item(0)))
         vista.ComboAttrib.SelectedIndex = 10
         Assert.Equal(10, CInt(dec.dec_etsi_attributo.Value))
-        Assert.Equal("10", vista.lista_attributi.Item(11))
+        Assert.Equal("10", pagina.DataTableDec.Rows(0).Item(3))
     End Sub
 
     <Fact>
@@ -142,6 +148,67 @@ Public Class PluginViewsTests
         ModStampa.AddColumnNameaDataSet(ds, griglia)
         Assert.Equal(New String() {"N.", "Name"}, ds.Tables(0).Columns.Cast(Of DataColumn).Select(Function(c) c.Caption).ToArray())
         Assert.Equal("Page", ds.Tables(0).ExtendedProperties("CaptionTable"))
+    End Sub
+
+    <Fact>
+    Public Sub FrmEncEtsi_TypedAddressAndAttributeGoIntoTheEncoder()
+        Dim enc As StrEncEtsi = ModulePrinc.cf.enc_etsi(3)
+        Dim pagina As FrmEncEtsi = ApriPagina(GestForm.FormNumber.ConstFrmencEtsi)
+        pagina.TblEncETSI.CurrentCell = New DataGridCell(2, 1)
+        Tasti(AddressOf pagina.TblUCEncChiamato_KeyPress, "123")
+        Assert.Equal(New Integer() {0, 1, 2, 3}, New Integer() {enc.enc_etsi_chiamato.Item(0), enc.enc_etsi_chiamato.Item(1), enc.enc_etsi_chiamato.Item(2), enc.enc_etsi_chiamato.Item(3)})
+        pagina.ComboAttrib.SelectedIndex = 56
+        Assert.Equal(56, CInt(enc.enc_etsi_attributo.Value))
+        Dim ds As New DataSet
+        pagina.Stampa(ds, True)
+        Assert.Equal("123", ds.Tables(0).Rows(0).Item(1))
+    End Sub
+
+    <Fact>
+    Public Sub FrmFrequenze_TypedFrequencyGoesIntoTheChannel()
+        Dim cf As Parametri_Radio_Cassetto = ModulePrinc.cf
+        Dim pagina As FrmFrequenze = ApriPagina(GestForm.FormNumber.ConstFrmFrequenze)
+        pagina.TblFrequenze.CurrentRowIndex = 4
+        pagina.TxtFreqTx.Text = "145.5125"
+        pagina.TxtFreq_Leave(pagina.TxtFreqTx, EventArgs.Empty)
+        Assert.Equal(145512500L, CLng(cf.Canali(5).freq_tx.Value))
+        ' Out of the band (VHF high) the channel keeps its frequency.
+        pagina.TxtFreqTx.Text = "430"
+        pagina.TxtFreq_Leave(pagina.TxtFreqTx, EventArgs.Empty)
+        Assert.Equal(145512500L, CLng(cf.Canali(5).freq_tx.Value))
+        Dim ds As New DataSet
+        pagina.Stampa(ds, True)
+        Assert.Equal("5", ds.Tables(0).Rows(0).Item(0))
+    End Sub
+
+    <Fact>
+    Public Sub FrequenzaDaTesto_ReadsTheBandDigitsRoundsDownTo6250AndKeepsToTheBand()
+        Dim f As Long = -1
+        Assert.True(FrmFrequenze.FrequenzaDaTesto("145.5", 1, f))
+        Assert.Equal(145500000L, f)
+        Assert.True(FrmFrequenze.FrequenzaDaTesto("14551", 1, f))
+        Assert.Equal(145506250L, f)
+        Assert.True(FrmFrequenze.FrequenzaDaTesto("45", 0, f))
+        Assert.Equal(45000000L, f)
+        Assert.True(FrmFrequenze.FrequenzaDaTesto("", 1, f))
+        Assert.Equal(0L, f)
+        Assert.False(FrmFrequenze.FrequenzaDaTesto("45", 1, f))
+        Assert.False(FrmFrequenze.FrequenzaDaTesto("14a", 1, f))
+        Assert.Equal(0L, f)
+    End Sub
+
+    <Fact>
+    Public Sub FrmAssPerCH_SwitchesAnAssociationOnTheCurrentChannel()
+        Dim cf As Parametri_Radio_Cassetto = ModulePrinc.cf
+        Dim pagina As FrmAssPerCH = ApriPagina(GestForm.FormNumber.ConstFrmAssPerCH)
+        pagina.TblCanali.CurrentRowIndex = 2
+        ' Row 2 of the list is association 64, the first key association in use.
+        Assert.Equal("64", pagina.TblAss(2, 1))
+        pagina.CambiaAssociazione(2)
+        Assert.Equal(1, CInt(Binary.LeggiBitStringa(cf.Canali(3).Associazione, 64, 1)))
+        Assert.Equal("X", pagina.TblAss(2, 0))
+        pagina.CambiaAssociazione(2)
+        Assert.Equal(0, CInt(Binary.LeggiBitStringa(cf.Canali(3).Associazione, 64, 1)))
     End Sub
 
 End Class
