@@ -21,9 +21,9 @@ Public Class DecAnalog
         TxtNome.MaxLength = 20
         NumPrimaNota.Maximum = 255
         NumFermaCicli.Maximum = 255
-        DisponiRiga(5, LblNome, TxtNome)
-        DisponiRiga(35, LblPrimaNota, NumPrimaNota)
-        DisponiRiga(65, LblFermaCicli, NumFermaCicli)
+        DisponiRiga(0, 0, LblNome, TxtNome)
+        DisponiRiga(0, 1, LblPrimaNota, NumPrimaNota)
+        DisponiRiga(1, 0, LblFermaCicli, NumFermaCicli)
     End Sub
 
     Public ReadOnly Property TblUserDecAn() As GridEx

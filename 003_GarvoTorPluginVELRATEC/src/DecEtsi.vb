@@ -102,10 +102,11 @@ Public Class DecEtsi
 
     Public Sub inizializza(ByVal rs As RdBStringhe, ByVal strutt As Parametri_Radio_Cassetto)
         StruttGen = strutt
-        TblUCDecChiamato.CaptionText = rs.LeggiStr(300, nometabpag)
-        TblUCDecChiamante.CaptionText = rs.LeggiStr(301, nometabpag)
-        LblAttrib.Text = rs.LeggiStr(302, nometabpag)
-        LblStringa.Text = rs.LeggiStr(303, nometabpag)
+        ' The captions of the page's own columns.
+        TblUCDecChiamato.CaptionText = rs.LeggiStr(11, nometabpag)
+        TblUCDecChiamante.CaptionText = rs.LeggiStr(12, nometabpag)
+        LblAttrib.Text = rs.LeggiStr(13, nometabpag)
+        LblStringa.Text = rs.LeggiStr(17, nometabpag)
     End Sub
 
     ''' <summary>Shows the decoder passed (a StrDecEtsi); later edits go into it.</summary>

@@ -18,8 +18,8 @@ Public Class EncAnalog
         MyBase.New()
         CreaGrigliaNote("TableUserEnc", RadioStrutture.ConstEncAnalog.NumNoteMax)
         NumCondizInvio.Maximum = 255
-        DisponiRiga(5, LblAltoparlante, ChkAltoparlante)
-        DisponiRiga(35, LblCondizInvio, NumCondizInvio)
+        DisponiRiga(0, 0, LblAltoparlante, ChkAltoparlante)
+        DisponiRiga(1, 0, LblCondizInvio, NumCondizInvio)
     End Sub
 
     Public ReadOnly Property TblUCEncAnalog() As GridEx

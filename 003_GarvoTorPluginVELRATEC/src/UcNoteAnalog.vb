@@ -39,7 +39,7 @@ Public Class UcNoteAnalog
         Next
         Griglia = CreaGriglia(nometabella, larghezze, 2)
         Griglia.Dock = DockStyle.Top
-        Griglia.Height = 105
+        Griglia.Height = 95
         For i = 1 To numeronote
             Griglia.TableStyles(0).GridColumnStyles(i).HeaderText = CStr(i)
         Next
@@ -50,9 +50,9 @@ Public Class UcNoteAnalog
         Size = New Size(800, 200)
     End Sub
 
-    ''' <summary>Places a caption and its box on one line of the panel.</summary>
-    Protected Sub DisponiRiga(ByVal y As Integer, ByVal etichetta As Label, ByVal casella As Control)
-        DisponiCampo(Pannello, etichetta, casella, 5, y, 220)
+    ''' <summary>Places a caption and its box in the panel, in column 0 or 1 of line riga.</summary>
+    Protected Sub DisponiRiga(ByVal colonna As Integer, ByVal riga As Integer, ByVal etichetta As Label, ByVal casella As Control)
+        DisponiCampo(Pannello, etichetta, casella, 5 + 355 * colonna, 5 + 27 * riga, 170)
     End Sub
 
     ''' <summary>The grid's caption and the names of its two rows.</summary>
