@@ -328,6 +328,52 @@ Public Class GridEx
         ' VB names are case-insensitive, so every CambiaCella call ends up here.
         CurrentCell = cella
     End Sub
+
+    ' Mono's DataGrid takes a current cell or a selected row only once it has its window handle,
+    ' and on creating the handle it binds its rows again and goes back to the first cell. A page
+    ' fills its grids while hidden, so what it sets before then is kept and set on creation.
+    Private CellaInAttesa As DataGridCell
+    Private CellaAttesa As Boolean
+    Private RigaInAttesa As Integer = -1
+
+    Public Shadows Property CurrentCell() As DataGridCell
+        Get
+            If CellaAttesa Then Return CellaInAttesa
+            Return MyBase.CurrentCell
+        End Get
+        Set(ByVal value As DataGridCell)
+            If IsHandleCreated Then
+                MyBase.CurrentCell = value
+            Else
+                CellaInAttesa = value
+                CellaAttesa = True
+            End If
+        End Set
+    End Property
+
+    Public Shadows Property CurrentRowIndex() As Integer
+        Get
+            If CellaAttesa Then Return CellaInAttesa.RowNumber
+            Return MyBase.CurrentRowIndex
+        End Get
+        Set(ByVal value As Integer)
+            If IsHandleCreated Then MyBase.CurrentRowIndex = value Else CurrentCell = New DataGridCell(value, CurrentCell.ColumnNumber)
+        End Set
+    End Property
+
+    Public Overloads Sub [Select](ByVal row As Integer)
+        If IsHandleCreated Then MyBase.Select(row) Else RigaInAttesa = row
+    End Sub
+
+    Protected Overrides Sub OnHandleCreated(ByVal e As System.EventArgs)
+        MyBase.OnHandleCreated(e)
+        If CellaAttesa Then
+            CellaAttesa = False
+            MyBase.CurrentCell = CellaInAttesa
+        End If
+        If RigaInAttesa >= 0 Then MyBase.Select(RigaInAttesa)
+        RigaInAttesa = -1
+    End Sub
     Private Sub GridEx_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Enter
         ' The caption colour must be saved before the highlight overwrites it, because Leave
         ' restores the saved value.
