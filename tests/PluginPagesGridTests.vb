@@ -11,17 +11,44 @@ Imports GarvoTor.Plugin_VELRATEC
 Public Class PluginPagesGridTests
     Inherits PluginFinestra
 
+    ''' <summary>Starts behind the check and opens page n from the tree.</summary>
+    Private Function Pagina(Of T As Form)(ByVal n As Integer) As T
+        Avvia()
+        Clicca(Nodo(n))
+        Return CType(Figlio(n), T)
+    End Function
+
+    ''' <summary>Runs a page's own handler as its control's event does.</summary>
+    Private Shared Sub Gestore(ByVal o As Object, ByVal nome As String, ByVal ParamArray a() As Object)
+        o.GetType.GetMethod(nome, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(o, a)
+    End Sub
+
+    ''' <summary>A key the grid takes as a command key (copy, paste, clear) or as a dialog key.</summary>
+    Private Shared Sub Tasto(ByVal g As GridEx, ByVal k As Keys, Optional ByVal metodo As String = "ProcessCmdKey")
+        Dim m As Reflection.MethodInfo = GetType(GridEx).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        m.Invoke(g, If(m.GetParameters.Length = 2, New Object() {New Message, k}, New Object() {k}))
+    End Sub
+
     ''' <summary>
     ''' A page sets its grid's current cell while it is still hidden, before Mono's DataGrid has its
     ''' handle: the page opens with no error box, on the cell the page chose.
     ''' </summary>
     <Fact>
     Public Sub GridEx_TheCellAPageSetsBeforeItIsShownHolds()
-        Avvia()
-        Clicca(Nodo(21))
-        Dim p As FrmScannerGr = CType(Figlio(21), FrmScannerGr)
+        Dim p As FrmScannerGr = Pagina(Of FrmScannerGr)(21)
         Assert.Empty(messaggi)
         ' inizializza goes to row 1, Load to the first group column.
         Assert.Equal(New DataGridCell(1, 5), p.TblGrScan.CurrentCell)
+    End Sub
+
+    ''' <summary>
+    ''' Before its handle Mono's DataGrid has no current row (-1), and the sounds page reads it while
+    ''' hidden: the grid answers the row of its current cell, and the page opens with no error box.
+    ''' </summary>
+    <Fact>
+    Public Sub GridEx_BeforeItsHandleTheGridIsOnTheRowOfItsCurrentCell()
+        Dim p As FrmSuoni = Pagina(Of FrmSuoni)(24)
+        Assert.Empty(messaggi)
+        Assert.Equal("NOTONE", CStr(p.DTSuoni.Rows(0)(1)))
     End Sub
 End Class

@@ -329,9 +329,10 @@ Public Class GridEx
         CurrentCell = cella
     End Sub
 
-    ' Mono's DataGrid takes a current cell or a selected row only once it has its window handle,
-    ' and on creating the handle it binds its rows again and goes back to the first cell. A page
-    ' fills its grids while hidden, so what it sets before then is kept and set on creation.
+    ' Mono's DataGrid takes a current cell or a selected row only once it has its window handle
+    ' (before it, its current row is -1), and on creating the handle it binds its rows again and
+    ' goes back to the first cell. A page fills its grids while hidden, so what it sets before
+    ' then is kept and set on creation.
     Private CellaInAttesa As DataGridCell
     Private CellaAttesa As Boolean
     Private RigaInAttesa As Integer = -1
@@ -353,8 +354,8 @@ Public Class GridEx
 
     Public Shadows Property CurrentRowIndex() As Integer
         Get
-            If CellaAttesa Then Return CellaInAttesa.RowNumber
-            Return MyBase.CurrentRowIndex
+            If IsHandleCreated Then Return MyBase.CurrentRowIndex
+            Return CurrentCell.RowNumber
         End Get
         Set(ByVal value As Integer)
             If IsHandleCreated Then MyBase.CurrentRowIndex = value Else CurrentCell = New DataGridCell(value, CurrentCell.ColumnNumber)
