@@ -51,4 +51,22 @@ Public Class PluginPagesGridTests
         Assert.Empty(messaggi)
         Assert.Equal("NOTONE", CStr(p.DTSuoni.Rows(0)(1)))
     End Sub
+
+    <Fact>
+    Public Sub Page17_OperatorMessages_TheTextTypedIsStoredAndDefaultsRestoreIt()
+        Dim p As FrmMsg = Pagina(Of FrmMsg)(17)
+        Dim k As Integer = Array.IndexOf(cf.MsgOperativi.stringa, "SELECTIVE SENT")
+        p.TblMsg.CurrentCell = New DataGridCell(2, 1)
+        Assert.Equal("SELECTIVE SENT", p.TxtScelta.Text)
+        p.TxtScelta.Text = "CALL SENT"
+        Assert.Equal("CALL SENT", cf.MsgOperativi.stringa(k))
+        Assert.Equal("CALL SENT", CStr(p.DTMsg.Rows(2)(1)))
+        ' The other group fills the grid again, which still follows the cell chosen.
+        p.ListGroup.SelectedIndex = 1
+        p.TblMsg.CurrentCell = New DataGridCell(3, 1)
+        Assert.Equal(CStr(p.DTMsg.Rows(3)(1)), p.TxtScelta.Text)
+        p.Command1.PerformClick()
+        Assert.Equal("SELECTIVE SENT", cf.MsgOperativi.stringa(k))
+        Assert.Single(messaggi)
+    End Sub
 End Class

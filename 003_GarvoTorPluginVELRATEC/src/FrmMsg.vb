@@ -250,6 +250,9 @@ Public Class FrmMsg
 		Dim testo As String
 		
 		'INIZIALIZZO LA TABELLA CONTENENTE I MESSAGGI OPERATIVI
+        ' The grid is unbound while the table refills: Mono's DataGrid, shown, takes no current
+        ' cell any more once its emptied list gets a first row.
+        TblMsg.DataSource = Nothing
         DTMsg.Clear()
 
         Dim MyDataRow As DataRow
@@ -274,6 +277,7 @@ Public Class FrmMsg
                 DTMsg.Rows.Add(MyDataRow)
             End If
         Next k
+        TblMsg.DataSource = DTMsg
 		nr = 0
 
         ' CollIndex is a 1-based Collection that maps grid row r to a message index through Item(r

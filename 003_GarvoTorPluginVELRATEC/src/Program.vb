@@ -767,7 +767,7 @@ Module Program
     Public Function ModificaStringaSeNecessario(ByVal StrPass As String, ByVal MatricePass As Object) As String
         Dim Lin As Long
         Dim StrRit As String = ""
-        Dim ProvModifics As String
+        Dim ProvModifics As String = ""
         Try
             ' Only the characters of StrPass found in MatricePass are kept, in their original
             ' order.
