@@ -53,6 +53,28 @@ Public Class PluginPagesGridTests
     End Sub
 
     <Fact>
+    Public Sub Page24_Sounds_TheChosenNoteIsStoredPlayWritesItsToneAndDeleteClearsTheSound()
+        Dim wav As String = Path.Combine(d, "suono.wav")
+        Environment.SetEnvironmentVariable("GARVOTOR_WINBEEP", wav)
+        Dim p As FrmSuoni = Pagina(Of FrmSuoni)(24)
+        ' Sound 2 (cf.Suoni(6)), third note: 930 Hz for 50 ms.
+        p.TblListaSuoni.CurrentCell = New DataGridCell(5, 0)
+        p.TblNote.CurrentCell = New DataGridCell(2, 1)
+        Gestore(p, "RenrilioComboBoxColumn1_ComboChanged", 5)
+        Gestore(p, "RenrilioComboBoxColumn2_ComboChanged", 1)
+        Dim s As StrSuoni = cf.Suoni(6)
+        Assert.Equal(5, CInt(s.suono.Item(2)))
+        Assert.Equal(1, CInt(s.durata_suono.Item(2)))
+        Assert.Equal("930", CStr(p.DTSuoni.Rows(2)(1)))
+        p.Play.PerformClick()
+        Environment.SetEnvironmentVariable("GARVOTOR_WINBEEP", Nothing)
+        ' 50 ms at 8000 samples a second, two bytes a sample, after the 44 bytes of the header.
+        Assert.Equal(44 + 800, New FileInfo(wav).Length)
+        Gestore(p, "TblListaSuoni_KeyDown", p.TblListaSuoni, New KeyEventArgs(Keys.Delete))
+        Assert.Equal(0, CInt(s.suono.Item(2)))
+    End Sub
+
+    <Fact>
     Public Sub Page17_OperatorMessages_TheTextTypedIsStoredAndDefaultsRestoreIt()
         Dim p As FrmMsg = Pagina(Of FrmMsg)(17)
         Dim k As Integer = Array.IndexOf(cf.MsgOperativi.stringa, "SELECTIVE SENT")
