@@ -53,6 +53,33 @@ Public Class PluginPagesGridTests
     End Sub
 
     <Fact>
+    Public Sub Page21_ScannerGroups_XJoinsTheGroupSpaceMakesItThePriorityAndTheLockTypeIsStored()
+        Dim p As FrmScannerGr = Pagina(Of FrmScannerGr)(21)
+        Dim ch As StrCh = cf.Canali(3)
+        ch.canale_abilitato.Value = 1
+        ch.freq_tx.Value = 145500000
+        ch.freq_rx.Value = 145500000
+        p.Aggiorna()
+        ' Channel 3, group 3.
+        p.TblGrScan.CurrentCell = New DataGridCell(2, 7)
+        Tasto(p.TblGrScan, Keys.X, "ProcessDialogKey")
+        Assert.Equal(1L, LeggiBitStringa(ch.ScannerGruppi, 2, 1))
+        Assert.Equal("X", p.DTGrScan.Rows(2)(7))
+        Tasto(p.TblGrScan, Keys.Space, "ProcessDialogKey")
+        Assert.Equal(1L, LeggiBitStringa(ch.ScannerPriorita, 2, 1))
+        Assert.Equal("P", p.DTGrScan.Rows(2)(7))
+        p.TblGrScan.CurrentCell = New DataGridCell(2, 3)
+        Gestore(p, "EmcComboBoxColumn4_ComboChanged", 2)
+        Assert.Equal(2, CInt(ch.tipo_aggancio_scanner.Value))
+        ' The print keeps the enabled channel only, and ends on a row it cannot read.
+        p.DTGrScan.Rows(5)(1) = DBNull.Value
+        Dim ds As New DataSet
+        Assert.True(Threading.Tasks.Task.Run(Sub() p.Stampa(ds, True)).Wait(10000))
+        Assert.Equal(2, ds.Tables(0).Rows.Count)
+        Assert.Empty(messaggi)
+    End Sub
+
+    <Fact>
     Public Sub Page24_Sounds_TheChosenNoteIsStoredPlayWritesItsToneAndDeleteClearsTheSound()
         Dim wav As String = Path.Combine(d, "suono.wav")
         Environment.SetEnvironmentVariable("GARVOTOR_WINBEEP", wav)

@@ -218,8 +218,8 @@ Public Class FrmScannerGr
         DSTemp = ds.Copy()
         AddColumnNameaDataSet(DSTemp, dt)
         i = 0
-        ' i is not advanced after Delete, so the row that moves into index i is checked next. With
-        ' an empty table, Rows(0) throws, i stays 0 and the loop ends.
+        ' i is not advanced after Delete, so the row that moves into index i is checked next. A row
+        ' that cannot be read is kept.
         While True
             Try
                 freq_t = DSTemp.Tables(0).Rows(i).Item(1)
@@ -234,9 +234,9 @@ Public Class FrmScannerGr
                 End If
                 i = i + 1
             Catch ex As Exception
-
+                i = i + 1
             End Try
-            If i = DSTemp.Tables(0).Rows.Count Then Exit While
+            If i >= DSTemp.Tables(0).Rows.Count Then Exit While
         End While
 
         Return DSTemp
