@@ -118,4 +118,31 @@ Public Class PluginPagesGridTests
         Assert.Equal("SELECTIVE SENT", cf.MsgOperativi.stringa(k))
         Assert.Single(messaggi)
     End Sub
+
+    <Fact>
+    Public Sub Page27_Displays_TheLinesTypedAreStoredAndCopyPasteAndDeleteWorkOnTheGrid()
+        Dim p As FrmVisu = Pagina(Of FrmVisu)(27)
+        Dim v As StrVisu = cf.visualizzazioni
+        p.TblVisu.CurrentCell = New DataGridCell(1, 0)
+        p.Displ0.Text = "HELLO"
+        p.Displ1.Text = "WORLD"
+        Assert.Equal("HELLO", v.visualizzazione_S(1))
+        Assert.Equal("WORLD", v.visualizzazione_I(1))
+        ' A key typed on the grid starts the upper line.
+        p.TblVisu.CurrentCell = New DataGridCell(4, 0)
+        Gestore(p, "TblVisu_KeyDown", p.TblVisu, New KeyEventArgs(Keys.A))
+        Assert.Equal("A", v.visualizzazione_S(4))
+        p.TblVisu.CurrentCell = New DataGridCell(1, 0)
+        Tasto(p.TblVisu, Keys.Control Or Keys.C)
+        p.TblVisu.CurrentCell = New DataGridCell(3, 0)
+        Tasto(p.TblVisu, Keys.Control Or Keys.V)
+        Assert.Equal("HELLO", v.visualizzazione_S(3))
+        Assert.Equal("WORLD", v.visualizzazione_I(3))
+        Tasto(p.TblVisu, Keys.Delete)
+        Assert.Equal("", v.visualizzazione_S(3))
+        ' The error list opens the page on a display.
+        ApriForm(27, 6, 0, 0, True, False)
+        Assert.Equal(6, p.TblVisu.CurrentRowIndex)
+        Assert.Empty(messaggi)
+    End Sub
 End Class

@@ -184,7 +184,7 @@ Public Class FrmVisu
         Try
             ' posfinestra is untyped. An empty string leaves the position alone, and a value that
             ' fails conversion or is out of range is ignored.
-            If posfinestra <> "" Then
+            If CStr(posfinestra) <> "" Then
                 TblVisu.CurrentRowIndex = posfinestra
                 TblVisu.Select(TblVisu.CurrentRowIndex)
                 AggiornaDispl()
@@ -362,7 +362,8 @@ Public Class FrmVisu
             Case Else
                 If (e.Control Or e.Shift) = False Then
                     Displ0.Focus()
-                    EseguicomandiScrittura(Chr(e.KeyCode))
+                    Displ0.Text = EseguicomandiScrittura(Chr(e.KeyCode))
+                    Displ0.SelectionStart = Displ0.TextLength
                 End If
         End Select
     End Sub
