@@ -145,4 +145,54 @@ Public Class PluginPagesGridTests
         Assert.Equal(6, p.TblVisu.CurrentRowIndex)
         Assert.Empty(messaggi)
     End Sub
+
+    <Fact>
+    Public Sub Page18_HardwareParameters_FieldsAndThePowerTableAreStoredWithinTheirLimits()
+        Dim p As FrmParamHar = Pagina(Of FrmParamHar)(18)
+        Dim s As StrSingle = cf.parametri
+        p.CmbTipoFront.SelectedIndex = 3
+        Assert.Equal(3, CInt(s.tipo_frontale.Value))
+        p.TxtTimerAudio.Text = "300"
+        Assert.Equal(255, CInt(s.PRESET_TIMER_AUDIO_NO_CODA.Value))
+        p.SSTab1.SelectedIndex = 4
+        Application.DoEvents()
+        p.TblPot.CurrentCell = New DataGridCell(2, 4)
+        Gestore(p, "RENRILIOEditTextBoxColumn9_TextChanged", "200")
+        Assert.Equal(200, Asc(Mid(s.tab_imp_pot_25W, 3, 1)))
+        Assert.Equal(200, CInt(p.DTPot.Rows(2)(4)))
+        Assert.Empty(messaggi)
+    End Sub
+
+    ''' <summary>
+    ''' Copy puts the two power tables on the clipboard and paste reads them back; both run on a
+    ''' thread of their own, whose message boxes get Yes here.
+    ''' </summary>
+    <Fact>
+    Public Sub Page18_HardwareParameters_ThePowerTablesGoToTheClipboardAndComeBack()
+        Dim p As FrmParamHar = Pagina(Of FrmParamHar)(18)
+        Dim s As StrSingle = cf.parametri
+        Dim filo = Function() CType(GetType(FrmParamHar).GetField("th", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(p), Threading.Thread)
+        p.SSTab1.SelectedIndex = 4
+        Application.DoEvents()
+        p.Button2.PerformClick()
+        Assert.True(filo().Join(10000))
+        Dim testo() As String = Clipboard.GetText().Split(";"c)
+        Assert.Equal({"GarvoTorClipboard10W", CStr(Asc(s.tab_imp_pot_10W)), "25W", CStr(Asc(s.tab_imp_pot_25W))}, {testo(0), testo(1), testo(9), testo(10)})
+        testo(1) = "81"
+        testo(30) = "31"
+        Clipboard.SetText(String.Join(";", testo))
+        p.Button1.PerformClick()
+        Dim fine As Date = Now.AddSeconds(10)
+        While filo().IsAlive And Now < fine
+            For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.InvokeRequired).ToList()
+                f.BeginInvoke(Sub() f.DialogResult = DialogResult.Yes)
+            Next
+            Application.DoEvents()
+            Threading.Thread.Sleep(100)
+        End While
+        Assert.False(filo().IsAlive)
+        Assert.Equal(81, Asc(Mid(s.tab_imp_pot_10W, 1, 1)))
+        Assert.Equal(31, Asc(Mid(s.tab_imp_pot_25W, 21, 1)))
+        Assert.Equal(81, CInt(p.DTPot.Rows(0)(1)))
+    End Sub
 End Class

@@ -279,7 +279,6 @@ Partial Public Class FrmParamHar
         Catch errObj As Exception
             MessageBox.Show(errObj.Message, "Error", MessageBoxButtons.OK)
         End Try
-        Thread.CurrentThread.Join()
 
     End Sub
     <STAThread()> _
@@ -360,8 +359,6 @@ Partial Public Class FrmParamHar
         Else
             MessageBox.Show("Dati Importati correttamente", "Error", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
-
-        Thread.CurrentThread.Join()
 
     End Sub
 
