@@ -80,6 +80,20 @@ Public Class PluginPagesGridTests
     End Sub
 
     <Fact>
+    Public Sub Page25_Timers_TheValueTypedIsStoredInStepsUpToItsMaximum()
+        Dim p As FrmTimer = Pagina(Of FrmTimer)(25)
+        p.TblTimer.CurrentCell = New DataGridCell(2, 1)
+        Gestore(p, "EMCEditTextBoxColumn2_TextChanged", "2345")
+        Assert.Equal(2300, CInt(cf.Timer.Timer.Item(2)))
+        Assert.Equal("2300", CStr(p.DTTimer.Rows(2)(1)))
+        ' GPS time: steps of 10 ms up to 655350.
+        p.TblTimer.CurrentCell = New DataGridCell(20, 1)
+        Gestore(p, "EMCEditTextBoxColumn2_TextChanged", "999999")
+        Assert.Equal(655350, CInt(cf.Timer.Timer.Item(20)))
+        Assert.Empty(messaggi)
+    End Sub
+
+    <Fact>
     Public Sub Page24_Sounds_TheChosenNoteIsStoredPlayWritesItsToneAndDeleteClearsTheSound()
         Dim wav As String = Path.Combine(d, "suono.wav")
         Environment.SetEnvironmentVariable("GARVOTOR_WINBEEP", wav)
@@ -144,6 +158,39 @@ Public Class PluginPagesGridTests
         ApriForm(27, 6, 0, 0, True, False)
         Assert.Equal(6, p.TblVisu.CurrentRowIndex)
         Assert.Empty(messaggi)
+    End Sub
+
+    <Fact>
+    Public Sub Page23_Subtones_TheChosenSubtoneIsStored()
+        Dim p As FrmSubt = Pagina(Of FrmSubt)(23)
+        p.TblSubt.CurrentCell = New DataGridCell(3, 2)
+        Gestore(p, "RenrilioComboBoxColumn3_ComboChanged", 12)
+        Assert.Equal(12, CInt(cf.SubtoniDecoder.Subtono.Item(3)))
+        Assert.Equal("100.0", CStr(p.DTSubt.Rows(3)(2)))
+        ' The print leaves out the slots with no subtone.
+        Dim ds As New DataSet
+        p.Stampa(ds, True)
+        Assert.Equal("100.0", CStr(ds.Tables(0).Rows.Cast(Of DataRow).Single()(2)))
+        Assert.Empty(messaggi)
+    End Sub
+
+    <Fact>
+    Public Sub Page26_ToneSets_APresetTheToneNameAndDurationAreStored()
+        Dim p As FrmToneSet = Pagina(Of FrmToneSet)(26)
+        Dim t As StrToneSet = cf.ToneSet(1)
+        p.CmdZVEI1.PerformClick()
+        Dim z As New StrToneSet
+        z.InizializzaZVEI1()
+        Assert.Equal(z.TabellaToni.Item(z.tone.Item(1)), t.TabellaToni.Item(t.tone.Item(1)))
+        p.TblToneSet.CurrentCell = New DataGridCell(4, 1)
+        Gestore(p, "EmcComboBoxColumn2_ComboChanged", 3)
+        Assert.Equal(p.EmcComboBoxColumn2.ComboBx.Items(3), t.TabellaToni.Item(t.tone.Item(4)))
+        p.TxtDurata.Text = "70000"
+        Assert.Equal(65535, CInt(t.durata_tone.Value))
+        p.TxtNome.Text = "MIO"
+        Assert.Equal("MIO", t.name_toneset)
+        Assert.Equal("MIO", p.LstTonSet.Items(0))
+        Assert.Single(messaggi)
     End Sub
 
     <Fact>
