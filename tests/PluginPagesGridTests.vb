@@ -79,16 +79,25 @@ Public Class PluginPagesGridTests
         Assert.Empty(messaggi)
     End Sub
 
+    ''' <summary>
+    ''' The value typed in a cell reaches the page when the box loses focus (the read-only grid on
+    ''' Mono ends the edit with no commit), and is stored in the timer's steps up to its maximum.
+    ''' </summary>
     <Fact>
     Public Sub Page25_Timers_TheValueTypedIsStoredInStepsUpToItsMaximum()
         Dim p As FrmTimer = Pagina(Of FrmTimer)(25)
-        p.TblTimer.CurrentCell = New DataGridCell(2, 1)
-        Gestore(p, "EMCEditTextBoxColumn2_TextChanged", "2345")
+        Dim scrivi = Sub(riga As Integer, testo As String)
+                         p.TblTimer.CurrentCell = New DataGridCell(riga, 1)
+                         Dim box As TextBox = p.EMCEditTextBoxColumn2.TextMod
+                         Gestore(p.EMCEditTextBoxColumn2, "TextMod_KeyPress", box, New KeyPressEventArgs(testo(0)))
+                         box.Text = testo
+                         p.TblTimer.Focus()
+                     End Sub
+        scrivi(2, "2345")
         Assert.Equal(2300, CInt(cf.Timer.Timer.Item(2)))
         Assert.Equal("2300", CStr(p.DTTimer.Rows(2)(1)))
         ' GPS time: steps of 10 ms up to 655350.
-        p.TblTimer.CurrentCell = New DataGridCell(20, 1)
-        Gestore(p, "EMCEditTextBoxColumn2_TextChanged", "999999")
+        scrivi(20, "999999")
         Assert.Equal(655350, CInt(cf.Timer.Timer.Item(20)))
         Assert.Empty(messaggi)
     End Sub

@@ -263,4 +263,15 @@ Public Class RENRILIOEditTextBoxColumn
         isEditing = True
     End Sub
 
+    ''' <summary>
+    ''' As in the combo column, the change is also raised when focus leaves the box: Mono's
+    ''' DataGrid, when read-only, ends an edit with Abort instead of Commit.
+    ''' </summary>
+    Private Sub TextMod_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TextMod.Validating
+        If isEditing AndAlso tmptext <> TextMod.Text Then
+            tmptext = TextMod.Text
+            RaiseEvent TextChanged(TextMod.Text)
+        End If
+    End Sub
+
 End Class
