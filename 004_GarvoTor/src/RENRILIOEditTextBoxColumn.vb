@@ -265,9 +265,10 @@ Public Class RENRILIOEditTextBoxColumn
 
     ''' <summary>
     ''' As in the combo column, the change is also raised when focus leaves the box: Mono's
-    ''' DataGrid, when read-only, ends an edit with Abort instead of Commit.
+    ''' DataGrid, when read-only, ends an edit with Abort instead of Commit (on leaving the grid,
+    ''' before the box validates).
     ''' </summary>
-    Private Sub TextMod_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TextMod.Validating
+    Private Sub TextMod_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextMod.Leave
         If isEditing AndAlso tmptext <> TextMod.Text Then
             tmptext = TextMod.Text
             RaiseEvent TextChanged(TextMod.Text)
