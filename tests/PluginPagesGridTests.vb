@@ -52,6 +52,20 @@ Public Class PluginPagesGridTests
         Assert.Equal("NOTONE", CStr(p.DTSuoni.Rows(0)(1)))
     End Sub
 
+    ''' <summary>
+    ''' Once a column's box has started an edit, the arrow keys stay with the box: the columns tell
+    ''' the grid themselves, as Mono's DataGridColumnStyle does not.
+    ''' </summary>
+    <Fact>
+    Public Sub GridEx_TheArrowKeysStayWithTheBoxThatStartedAnEdit()
+        Dim p As FrmSubt = Pagina(Of FrmSubt)(23)
+        p.TblSubt.CurrentCell = New DataGridCell(4, 1)
+        Dim colonna As RENRILIOComboBoxColumn = p.RenrilioComboBoxColumn2
+        Gestore(colonna, "ComboBx_DropDown", colonna.ComboBx, EventArgs.Empty)
+        Tasto(p.TblSubt, Keys.Down)
+        Assert.Equal(4, p.TblSubt.CurrentRowIndex)
+    End Sub
+
     <Fact>
     Public Sub Page21_ScannerGroups_XJoinsTheGroupSpaceMakesItThePriorityAndTheLockTypeIsStored()
         Dim p As FrmScannerGr = Pagina(Of FrmScannerGr)(21)

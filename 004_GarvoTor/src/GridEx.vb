@@ -301,6 +301,14 @@ Public Class GridEx
         MyBase.ColumnStartedEditing(editingControl)
     End Sub
 
+    ''' <summary>
+    ''' The RENRILIO columns tell the grid here that an edit began: Mono's
+    ''' DataGridColumnStyle.ColumnStartedEditing does not pass it on to the grid as .NET's does.
+    ''' </summary>
+    Friend Sub ColonnaInModifica(ByVal editingControl As System.Windows.Forms.Control)
+        ColumnStartedEditing(editingControl)
+    End Sub
+
     Private Sub GridEx_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         Dim Htinf As HitTestInfo
         Htinf = HitTest(e.X, e.Y)

@@ -278,7 +278,7 @@ Public Class RENRILIOComboBoxColumn
     Private Sub ComboBx_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ComboBx.KeyPress
         Dim dg As DataGrid = Me.DataGridTableStyle.DataGrid
         If Not isEditing Then
-            Me.ColumnStartedEditing(ComboBx)
+            CType(Me.DataGridTableStyle.DataGrid, GridEx).ColonnaInModifica(ComboBx)
         End If
         isEditing = True
         ' Space or double quote opens the list.
@@ -293,7 +293,7 @@ Public Class RENRILIOComboBoxColumn
 
     Private Sub ComboBx_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBx.DropDown
         If Not isEditing Then
-            Me.ColumnStartedEditing(ComboBx)
+            CType(Me.DataGridTableStyle.DataGrid, GridEx).ColonnaInModifica(ComboBx)
         End If
         isEditing = True
     End Sub

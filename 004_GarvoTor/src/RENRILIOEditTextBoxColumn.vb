@@ -258,7 +258,7 @@ Public Class RENRILIOEditTextBoxColumn
 
         ' Only the first key press notifies the grid that the cell is being edited.
         If Not isEditing Then
-            Me.ColumnStartedEditing(TextMod)
+            CType(Me.DataGridTableStyle.DataGrid, GridEx).ColonnaInModifica(TextMod)
         End If
         isEditing = True
     End Sub
