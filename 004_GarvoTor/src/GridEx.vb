@@ -301,6 +301,14 @@ Public Class GridEx
         MyBase.ColumnStartedEditing(editingControl)
     End Sub
 
+    ''' <summary>
+    ''' The RENRILIO columns tell the grid here that an edit began: Mono's
+    ''' DataGridColumnStyle.ColumnStartedEditing does not pass it on to the grid as .NET's does.
+    ''' </summary>
+    Friend Sub ColonnaInModifica(ByVal editingControl As System.Windows.Forms.Control)
+        ColumnStartedEditing(editingControl)
+    End Sub
+
     Private Sub GridEx_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         Dim Htinf As HitTestInfo
         Htinf = HitTest(e.X, e.Y)
@@ -327,6 +335,53 @@ Public Class GridEx
     Private Sub cambiacella(ByRef cella As DataGridCell)
         ' VB names are case-insensitive, so every CambiaCella call ends up here.
         CurrentCell = cella
+    End Sub
+
+    ' Mono's DataGrid takes a current cell or a selected row only once it has its window handle
+    ' (before it, its current row is -1), and on creating the handle it binds its rows again and
+    ' goes back to the first cell. A page fills its grids while hidden, so what it sets before
+    ' then is kept and set on creation.
+    Private CellaInAttesa As DataGridCell
+    Private CellaAttesa As Boolean
+    Private RigaInAttesa As Integer = -1
+
+    Public Shadows Property CurrentCell() As DataGridCell
+        Get
+            If CellaAttesa Then Return CellaInAttesa
+            Return MyBase.CurrentCell
+        End Get
+        Set(ByVal value As DataGridCell)
+            If IsHandleCreated Then
+                MyBase.CurrentCell = value
+            Else
+                CellaInAttesa = value
+                CellaAttesa = True
+            End If
+        End Set
+    End Property
+
+    Public Shadows Property CurrentRowIndex() As Integer
+        Get
+            If IsHandleCreated Then Return MyBase.CurrentRowIndex
+            Return CurrentCell.RowNumber
+        End Get
+        Set(ByVal value As Integer)
+            If IsHandleCreated Then MyBase.CurrentRowIndex = value Else CurrentCell = New DataGridCell(value, CurrentCell.ColumnNumber)
+        End Set
+    End Property
+
+    Public Overloads Sub [Select](ByVal row As Integer)
+        If IsHandleCreated Then MyBase.Select(row) Else RigaInAttesa = row
+    End Sub
+
+    Protected Overrides Sub OnHandleCreated(ByVal e As System.EventArgs)
+        MyBase.OnHandleCreated(e)
+        If CellaAttesa Then
+            CellaAttesa = False
+            MyBase.CurrentCell = CellaInAttesa
+        End If
+        If RigaInAttesa >= 0 Then MyBase.Select(RigaInAttesa)
+        RigaInAttesa = -1
     End Sub
     Private Sub GridEx_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Enter
         ' The caption colour must be saved before the highlight overwrites it, because Leave
