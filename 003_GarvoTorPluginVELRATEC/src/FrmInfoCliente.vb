@@ -118,7 +118,7 @@ Public Class FrmInfoCliente
   End Sub
 
   ''' <summary>
-  ''' Keeps only ASCII digits (48 to 57), so "12a3" becomes "123" and the record gets 123. When
+  ''' Keeps only ASCII digits (48 to 57), so "12a3" becomes "123" and the record gets "123". When
   ''' nothing is left, IsNumeric fails and the record gets an empty string. The designer caps this
   ''' box at 8 characters.
   ''' </summary>
@@ -140,7 +140,7 @@ Public Class FrmInfoCliente
       ' the already filtered text.
       TxTCodADHOC.Text = newstr
       If IsNumeric(TxTCodADHOC.Text) Then
-        localstrutt.codice_adhoc = Val(TxTCodADHOC.Text)
+        localstrutt.codice_adhoc = TxTCodADHOC.Text
       Else
         localstrutt.codice_adhoc = ""
       End If

@@ -346,7 +346,7 @@ Public Class FrmSetCom
     Private Sub SSTab1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SSTab1.Click
 
         Try
-            If Me.SSTab1.TabPages(0).Focus = True Then
+            If Me.SSTab1.SelectedIndex = 0 Then
                 Me.Frame2.Visible = True
                 Me.Frame3.Visible = False
             Else
@@ -423,8 +423,8 @@ Public Class FrmSetCom
                 End If
 
                 ' Stop bits follow data bits and parity (parity index 0 = none). 7 data bits with
-                ' no parity force 2 stop bits, 7 with parity force 1, 8 with parity store 0, and
-                ' only 8 with no parity leaves the stop combo to the user.
+                ' no parity force 2 stop bits, 7 or 8 with parity force 1, and only 8 with no
+                ' parity leaves the stop combo to the user.
                 If localstrutt.ser_bit_dati.Value = 7 Then
                     If localstrutt.ser_parita.Value = 0 Then
                         localstrutt.ser_bit_stop.Value = 2
@@ -437,7 +437,7 @@ Public Class FrmSetCom
                     If localstrutt.ser_parita.Value = 0 Then
                         Me.CmbStop.Enabled = True
                     Else
-                        localstrutt.ser_bit_stop.Value = 0
+                        localstrutt.ser_bit_stop.Value = 1
                         Me.CmbStop.Enabled = False
                     End If
                 End If

@@ -123,6 +123,8 @@ Public Class GridEx
                     Return True
                 End If
             Case Keys.Tab
+                ' The cell's edit ends as focus leaves the grid (Mono's grid does not end it then).
+                If editcell Then Me.CancelEditing()
                 Dim controlli As Control
                 Dim contr As Control
                 contr = Me.Parent
@@ -299,6 +301,10 @@ Public Class GridEx
     Protected Overrides Sub ColumnStartedEditing(ByVal editingControl As System.Windows.Forms.Control)
         editcell = True
         MyBase.ColumnStartedEditing(editingControl)
+    End Sub
+    ''' <summary>A column of this library tells the grid that its editor has changed the cell.</summary>
+    Friend Sub ColonnaInModifica(ByVal editingControl As System.Windows.Forms.Control)
+        ColumnStartedEditing(editingControl)
     End Sub
 
     Private Sub GridEx_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove

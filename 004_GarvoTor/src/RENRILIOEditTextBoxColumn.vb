@@ -122,7 +122,13 @@ Public Class RENRILIOEditTextBoxColumn
             tmpBackColor = Value
         End Set
     End Property
+    ''' <summary>
+    ''' Mono's DataGrid aborts the edit where .NET's commits it (when the cell of a read-only grid,
+    ''' as the pages' grids are, is left, and in CancelEditing), so the edit is committed and the
+    ''' text box put away.
+    ''' </summary>
     Protected Overrides Sub Abort(ByVal rowNum As Integer)
+        Commit(Nothing, rowNum)
         isEditing = False
         Me.Invalidate()
     End Sub
@@ -256,9 +262,11 @@ Public Class RENRILIOEditTextBoxColumn
     End Property
     Private Sub TextMod_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextMod.KeyPress
 
-        ' Only the first key press notifies the grid that the cell is being edited.
+        ' Only the first key press notifies the grid that the cell is being edited (Mono's
+        ' DataGridColumnStyle passes nothing on to the grid, so a GridEx is told directly).
         If Not isEditing Then
             Me.ColumnStartedEditing(TextMod)
+            If TypeOf DataGridTableStyle.DataGrid Is GridEx Then CType(DataGridTableStyle.DataGrid, GridEx).ColonnaInModifica(TextMod)
         End If
         isEditing = True
     End Sub
