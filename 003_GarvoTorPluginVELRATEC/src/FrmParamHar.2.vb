@@ -290,11 +290,10 @@ Private Sub impostazioni()
 End Sub
 
 ''' <summary>
-''' Each frame's visibility follows the Enabled state of its own tab page, not which tab is
-''' selected.
+''' Only the frames of the selected tab page are visible.
 ''' </summary>
 Private Sub SSTab1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SSTab1.SelectedIndexChanged
-	Select Case SSTab1.TabPages(0).Enabled
+	Select Case SSTab1.SelectedIndex = 0
 		Case True
 			Frame2.Visible = True
 			RichTextBox1.Visible = True
@@ -302,19 +301,19 @@ Private Sub SSTab1_SelectedIndexChanged(ByVal sender As Object, ByVal e As Syste
 			Frame2.Visible = False
 			RichTextBox1.Visible = False
 	End Select
-	Select Case SSTab1.TabPages(1).Enabled
+	Select Case SSTab1.SelectedIndex = 1
 		Case True
 			Frame4.Visible = True
 		Case False
 			Frame4.Visible = False
 	End Select
-	Select Case SSTab1.TabPages(2).Enabled
+	Select Case SSTab1.SelectedIndex = 2
 		Case True
 			Frame5.Visible = True
 		Case False
 			Frame5.Visible = False
 	End Select
-	Select Case SSTab1.TabPages(3).Enabled
+	Select Case SSTab1.SelectedIndex = 3
 		Case True
 			Frame6.Visible = True
 			Frame7.Visible = True
@@ -322,7 +321,7 @@ Private Sub SSTab1_SelectedIndexChanged(ByVal sender As Object, ByVal e As Syste
 			Frame6.Visible = False
 			Frame7.Visible = False
 	End Select
-	Select Case SSTab1.TabPages(4).Enabled
+	Select Case SSTab1.SelectedIndex = 4
 		Case True
 			Frame8.Visible = True
 		Case False
