@@ -123,8 +123,6 @@ Public Class GridEx
                     Return True
                 End If
             Case Keys.Tab
-                ' The cell's edit ends as focus leaves the grid (Mono's grid does not end it then).
-                If editcell Then Me.CancelEditing()
                 Dim controlli As Control
                 Dim contr As Control
                 contr = Me.Parent
