@@ -121,9 +121,10 @@ Public Class PluginPagesParamTests
     ''' <summary>The ADHOC code keeps its digits as typed, leading zeros too (super-user only).</summary>
     <Fact>
     Public Sub Page14_CustomerHeadingAndADHOCCodeGoIntoTheConfigurationAndComeBack()
-        ModPlugFirmVeicolare.Superutente = 1
         Avvia()
+        ModPlugFirmVeicolare.Superutente = 1
         Dim p As FrmInfoCliente = Apri(Of FrmInfoCliente)(14)
+        Assert.True(p.TxTCodADHOC.Visible)
         p.TxtIntest.Text = "ROSSI TRASPORTI"
         p.TxTCodADHOC.Text = "00a4512"
         Assert.Equal("ROSSI TRASPORTI", cf.parametri.cliente_s)
