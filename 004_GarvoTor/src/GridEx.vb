@@ -300,7 +300,11 @@ Public Class GridEx
         editcell = True
         MyBase.ColumnStartedEditing(editingControl)
     End Sub
-    ''' <summary>A column of this library tells the grid that its editor has changed the cell.</summary>
+
+    ''' <summary>
+    ''' The RENRILIO columns tell the grid here that an edit began: Mono's
+    ''' DataGridColumnStyle.ColumnStartedEditing does not pass it on to the grid as .NET's does.
+    ''' </summary>
     Friend Sub ColonnaInModifica(ByVal editingControl As System.Windows.Forms.Control)
         ColumnStartedEditing(editingControl)
     End Sub

@@ -262,11 +262,9 @@ Public Class RENRILIOEditTextBoxColumn
     End Property
     Private Sub TextMod_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextMod.KeyPress
 
-        ' Only the first key press notifies the grid that the cell is being edited (Mono's
-        ' DataGridColumnStyle passes nothing on to the grid, so a GridEx is told directly).
+        ' Only the first key press notifies the grid that the cell is being edited.
         If Not isEditing Then
-            Me.ColumnStartedEditing(TextMod)
-            If TypeOf DataGridTableStyle.DataGrid Is GridEx Then CType(DataGridTableStyle.DataGrid, GridEx).ColonnaInModifica(TextMod)
+            CType(Me.DataGridTableStyle.DataGrid, GridEx).ColonnaInModifica(TextMod)
         End If
         isEditing = True
     End Sub
