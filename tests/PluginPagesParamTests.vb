@@ -215,6 +215,8 @@ Public Class PluginPagesParamTests
         Assert.True(p.LstPowerOn.GetItemChecked(2))
         Assert.Equal("10", p.CmbCanPartP.Text)
         Assert.Equal("AB12", p.TxtPassword.Text)
+        Assert.Same(p, Apri(Of FrmPowerOn)(20))
+        Assert.DoesNotContain(messaggi, Function(m) m.StartsWith("Error"))
     End Sub
 
     ''' <summary>

@@ -1149,7 +1149,7 @@ Module Program
                 RicorsCercaControllo(controllo.Controls(Lin3), PosizControllo, PosizIndice)
             End If
             'cerca il controllo
-            If controllo.Name = PosizControllo Then
+            If controllo.Name = CStr(PosizControllo) Then
                 controllo.TabIndex = 0
                 Try
                     controllo.Select()
