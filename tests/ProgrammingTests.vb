@@ -7,73 +7,22 @@ Imports MySql.Data.MySqlClient
 ''' <summary>
 ''' Programming and reading a radio through the plug-in's own forms, opened from MdiFrm's tree,
 ''' against the stand-in radio (RadioDiProva) on ports 11 to 20, which no other test class uses.
-''' Each test begins behind the activation check as PluginFormsTests does, in a program folder
-''' holding the shipped plug-in folder (with its BDM tool) and both firmware; a timer answers the
-''' modal windows (message boxes with Risposta, the others with the next queued action, else it
-''' closes them) and keeps what the message boxes said.
+''' The tests start as PluginFinestra says; their program folder also holds the plug-in's BDM tool
+''' and dbMatr.ini, as the build puts them.
 ''' </summary>
 <Collection("Plug-in 003")>
 Public Class ProgrammingTests
-    Implements IDisposable
-
-    Private ReadOnly d As String = TestDir.Nuova() & Path.DirectorySeparatorChar
-    Private ReadOnly xdg As String = Environment.GetEnvironmentVariable("XDG_DATA_HOME")
-    Private ReadOnly messaggi As New List(Of String)
-    Private ReadOnly azioni As New Queue(Of Action(Of Form))
-    Private ReadOnly visti As New HashSet(Of Form)
-    Private Risposta As DialogResult = DialogResult.OK
-    Private WithEvents Chiudi As New Timer With {.Interval = 100, .Enabled = True}
+    Inherits PluginFinestra
 
     Public Sub New()
-        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(d, "utente"))
         Dim uscita As String = Path.GetDirectoryName(Path.GetDirectoryName(Path.GetDirectoryName(PluginModelTests.FileImmagine())))
-        PluginFormsTests.Copia(Path.Combine(PluginModelTests.Radice(), "install", "Plugin", "VELRATEC"), Path.Combine(d, "Plugin", "VELRATEC"))
-        PluginFormsTests.Copia(Path.Combine(uscita, "Plugin", "VELRATEC", "BDM"), Path.Combine(d, "Plugin", "VELRATEC", "BDM"))
-        File.Copy(GetType(MdiFrm).Assembly.Location, Path.Combine(d, "Plugin", "VELRATEC", "GarvoTorPluginVELRATEC.DLL"))
-        PluginFormsTests.Copia(Path.Combine(uscita, "Firmware"), Path.Combine(d, "Firmware"))
+        Copia(Path.Combine(uscita, "Plugin", "VELRATEC", "BDM"), Path.Combine(d, "Plugin", "VELRATEC", "BDM"))
         File.Copy(Path.Combine(uscita, "dbMatr.ini"), d & "dbMatr.ini")
-        Directory.CreateDirectory(Path.Combine(d, "Cfg"))
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If MdiFrmPrinc IsNot Nothing Then MdiFrmPrinc.Dispose()
-        MdiFrmPrinc = Nothing
-        Chiudi.Dispose()
-        ModPlugFirmVeicolare.Superutente = 0
-        Environment.SetEnvironmentVariable("XDG_DATA_HOME", xdg)
-    End Sub
-
-    Private Sub Chiudi_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Chiudi.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.Modal OrElse f.IsDisposed OrElse visti.Contains(f) Then Continue For
-            visti.Add(f)
-            Dim testo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            If testo IsNot Nothing Then
-                messaggi.Add(CStr(testo.GetValue(f)))
-                Dim tasti = CType(f.GetType.GetField("msgbox_buttons", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), MessageBoxButtons)
-                f.DialogResult = If(tasti = MessageBoxButtons.YesNo, If(Risposta = DialogResult.OK, DialogResult.Yes, DialogResult.No), Risposta)
-            Else
-                f.BeginInvoke(If(azioni.Count > 0, azioni.Dequeue(), Sub(x As Form) x.Close()), f)
-            End If
-            Exit For
-        Next
-    End Sub
-
-    ''' <summary>InizializzaPlugin up to its activation check with this firmware current, then what follows it; the window shown.</summary>
-    Private Sub Avvia(ByVal firmware As String, ByVal porta As Integer, Optional ByVal superutente As Integer = 0)
-        Dim frm As New FirmPlugUtil.ClsFrm
-        Call New FirmPlugUtil().CaricaFirmware(d & "Firmware\", frm, "ENG")
-        Assert.False(New ClsInterface().InizializzaPlugin(d, d & "Plugin\", d & "Plugin\VELRATEC\", d & "Firmware\", d & "Cfg\", "ENG", firmware, "0", "1", 1, "", "", "", Nothing, frm))
-        ModPlugFirmVeicolare.UserName = "PROVA"
-        CreaLeggiIniCFGUtente()
-        NomeFileCfgTemp = Path.GetTempFileName
-        InizializzaFirmwaresperPlugin()
-        CambioFirmware()
-        DRNome = Program.LeggiStr(500, "PagFrmPrinc")
-        MdiFrmPrinc = New MdiFrm
-        MdiFrmPrinc.Name = "MdiFrmPrinc"
-        cf.inizializza()
-        File.Delete(NomeFileCfgTemp)
+    ''' <summary>The window shown with this firmware current, port n chosen (RS-232), as the user or the superuser.</summary>
+    Private Overloads Sub Avvia(ByVal firmware As String, ByVal porta As Integer, Optional ByVal superutente As Integer = 0)
+        MyBase.Avvia(False, firmware)
         ModPlugFirmVeicolare.ComPort = porta
         ModPlugFirmVeicolare.TipoSeriale = 0
         ModPlugFirmVeicolare.Superutente = superutente
@@ -136,22 +85,6 @@ Public Class ProgrammingTests
         Return cf
     End Function
 
-    ''' <summary>The tree node of page n, clicked as the mouse does.</summary>
-    Private Sub Clicca(ByVal numero As Integer)
-        For Each g As TreeNode In MdiFrmPrinc.TreeListForm.Nodes
-            g.Expand()
-            For Each n As TreeNode In g.Nodes
-                If CStr(n.Tag) <> CStr(numero) Then Continue For
-                n.EnsureVisible()
-                Dim b As Drawing.Rectangle = n.Bounds
-                GetType(MdiFrm).GetMethod("TreeListForm_MouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
-                    .Invoke(MdiFrmPrinc, New Object() {MdiFrmPrinc.TreeListForm, New MouseEventArgs(MouseButtons.Left, 1, b.X + b.Width \ 2, b.Y + b.Height \ 2, 0)})
-                Return
-            Next
-        Next
-        Assert.Fail("no node " & numero)
-    End Sub
-
     ''' <summary>The dialog's Start, then its exit button.</summary>
     Private Shared Function Avvio(ByVal prima As Action(Of Form)) As Action(Of Form)
         Return Sub(f)
@@ -170,7 +103,7 @@ Public Class ProgrammingTests
             Configura(cf)
             cf.Canali(1).NomeCH = "PROG"
             azioni.Enqueue(Avvio(Nothing))
-            Clicca(31)
+            Clicca(Nodo(31))
             Assert.Equal({"Programming done."}, messaggi)
             Assert.True(MdiFrmPrinc.Enabled)
             Dim letto As Parametri_Radio_Cassetto = InMemoria(radio, "WWSTDY07")
@@ -190,7 +123,7 @@ Public Class ProgrammingTests
                                p.TxtPSW.Text = password
                                p.CmdOK.PerformClick()
                            End Sub)
-            Clicca(33)
+            Clicca(Nodo(33))
         End Using
     End Sub
 
@@ -211,7 +144,7 @@ Public Class ProgrammingTests
             Configura(cf)
             cf.Canali(1).NomeCH = "BDM"
             azioni.Enqueue(Avvio(Nothing))
-            Clicca(40)
+            Clicca(Nodo(40))
             Assert.Equal({"Record the serial number of this radio?"}, messaggi)
             Assert.Equal("BDM", Trim(InMemoria(radio, "WWSTDY07").Canali(1).NomeCH))
         End Using
@@ -239,7 +172,7 @@ Public Class ProgrammingTests
                                trovate.AddRange(lista.DataTable1.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
                                lista.Button2.PerformClick()
                            End Sub)
-            Clicca(31)
+            Clicca(Nodo(31))
             Assert.Equal({"5"}, trovate)
             Assert.Single(messaggi)
             Assert.StartsWith("Programming done in", messaggi(0))
@@ -255,7 +188,7 @@ Public Class ProgrammingTests
         Avvia("CFSTDY01", 15)
         Using radio As New RadioDiProva(15, Con(Immagine("CFSTDY01")), "coldfire", "6", MappaColdFire())
             azioni.Enqueue(Avvio(Sub(f) CType(f, FrmReadColdFire).UcSceltaCom1.TxtIDPerif.Text = "6"))
-            Clicca(33)
+            Clicca(Nodo(33))
             Assert.Equal({"Reading done."}, messaggi)
             Verifica(cf)
         End Using
@@ -274,7 +207,7 @@ Public Class ProgrammingTests
                                      GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyEventArgs(Keys.Escape)})
                                  End Sub
             azioni.Enqueue(Avvio(Sub(f) esc.Start()))
-            Clicca(31)
+            Clicca(Nodo(31))
             Assert.Equal({"The radio does not answer."}, messaggi)
         End Using
     End Sub
@@ -293,7 +226,7 @@ Public Class ProgrammingTests
         Using radio As New RadioDiProva(18, Nothing, "none")
             Configura(cf)
             azioni.Enqueue(Avvio(Nothing))
-            Clicca(31)
+            Clicca(Nodo(31))
             Assert.Equal({"Programming failed."}, messaggi)
         End Using
     End Sub
@@ -316,7 +249,7 @@ Public Class ProgrammingTests
                                m.CmdConferma.PerformClick()
                                If m.Visible Then m.Close()
                            End Sub)
-            Clicca(31)
+            Clicca(Nodo(31))
             Assert.Equal({"Record the serial number of this radio?", "Programming done."}, messaggi)
         End Using
         Dim ini As New cInifile With {.Path = d & "dbMatr.ini", .Section = "DB"}
@@ -333,5 +266,7 @@ Public Class ProgrammingTests
                 Assert.Equal({"CLIENTE", "PROVA", "WWSTDY07", "MAG1", matricola, "0042"}, Enumerable.Range(0, 6).Select(Function(i) r.GetString(i)))
             End Using
         End Using
+        ' No pooled connection left open when the test run ends.
+        MySqlConnection.ClearAllPools()
     End Sub
 End Class

@@ -767,7 +767,7 @@ Module Program
     Public Function ModificaStringaSeNecessario(ByVal StrPass As String, ByVal MatricePass As Object) As String
         Dim Lin As Long
         Dim StrRit As String = ""
-        Dim ProvModifics As String
+        Dim ProvModifics As String = ""
         Try
             ' Only the characters of StrPass found in MatricePass are kept, in their original
             ' order.
@@ -1149,7 +1149,7 @@ Module Program
                 RicorsCercaControllo(controllo.Controls(Lin3), PosizControllo, PosizIndice)
             End If
             'cerca il controllo
-            If controllo.Name = PosizControllo Then
+            If controllo.Name = CStr(PosizControllo) Then
                 controllo.TabIndex = 0
                 Try
                     controllo.Select()

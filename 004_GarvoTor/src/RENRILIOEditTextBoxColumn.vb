@@ -122,7 +122,13 @@ Public Class RENRILIOEditTextBoxColumn
             tmpBackColor = Value
         End Set
     End Property
+    ''' <summary>
+    ''' Mono's DataGrid aborts the edit where .NET's commits it (when the cell of a read-only grid,
+    ''' as the pages' grids are, is left, and in CancelEditing), so the edit is committed and the
+    ''' text box put away.
+    ''' </summary>
     Protected Overrides Sub Abort(ByVal rowNum As Integer)
+        Commit(Nothing, rowNum)
         isEditing = False
         Me.Invalidate()
     End Sub
@@ -258,9 +264,21 @@ Public Class RENRILIOEditTextBoxColumn
 
         ' Only the first key press notifies the grid that the cell is being edited.
         If Not isEditing Then
-            Me.ColumnStartedEditing(TextMod)
+            CType(Me.DataGridTableStyle.DataGrid, GridEx).ColonnaInModifica(TextMod)
         End If
         isEditing = True
+    End Sub
+
+    ''' <summary>
+    ''' As in the combo column, the change is also raised when focus leaves the box: Mono's
+    ''' DataGrid, when read-only, ends an edit with Abort instead of Commit (on leaving the grid,
+    ''' before the box validates).
+    ''' </summary>
+    Private Sub TextMod_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextMod.Leave
+        If isEditing AndAlso tmptext <> TextMod.Text Then
+            tmptext = TextMod.Text
+            RaiseEvent TextChanged(TextMod.Text)
+        End If
     End Sub
 
 End Class
