@@ -157,8 +157,8 @@ Public Class FrmDecAnalog
 
                     End If
                 Next
+                TblDecAnalogici.CurrentRowIndex = ultima
             End If
-            TblDecAnalogici.CurrentRowIndex = ultima
         Catch
             ControllaErrori("Sub IncollaDecAn of From FrmDecAnalog")
         End Try

@@ -203,9 +203,9 @@ Public Class FrmDecEtsi
                         EseguiComandiCambioCella()
                     End If
                 Next
+                'riporto la barra sulla riga corrente 
+                TblDecETSI.CurrentRowIndex = CurrRow
             End If
-            'riporto la barra sulla riga corrente 
-            TblDecETSI.CurrentRowIndex = CurrRow
         Catch
             ControllaErrori("Sub IncollaDecEtsi of Form FrmDecEtsi")
         End Try
@@ -382,7 +382,7 @@ Public Class FrmDecEtsi
         If Me.StruttGen.parametri.etsi_tipo_indirizzamento.Value < 2 Then
             UCDecEtsi.TblUCDecChiamato_KeyPress(sender, e)
         Else
-            UCDecEtsi.TblUCDecChiamato_KeyPress(sender, e)
+            UCDecEtsi.TblUCDecChiamante_KeyPress(sender, e)
         End If
     End Sub
 

@@ -193,9 +193,8 @@ Public Class FrmEncAnalog
                 End If
             Next
 
+            TblEncAnalogici.CurrentRowIndex = iold
         End If
-
-        TblEncAnalogici.CurrentRowIndex = iold
     End Sub
 
     Public Sub CancellaEncAn()

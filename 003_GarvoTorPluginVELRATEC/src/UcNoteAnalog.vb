@@ -47,6 +47,10 @@ Public Class UcNoteAnalog
         Pannello.Dock = DockStyle.Fill
         Controls.Add(Pannello)
         Controls.Add(Griglia)
+        ' The grid comes first in the tab order, so focusing the editor (as its page does when a
+        ' key is typed on its list) focuses the grid and the next keys go on writing notes.
+        Griglia.TabIndex = 0
+        Pannello.TabIndex = 1
         Size = New Size(800, 200)
     End Sub
 
