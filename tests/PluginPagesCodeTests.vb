@@ -185,4 +185,27 @@ Public Class PluginPagesCodeTests
         Assert.Empty(messaggi)
         Assert.Equal({"Analog encoders 1", "Analog encoders 1,ETSI decoders 0"}, stampati)
     End Sub
+
+    ''' <summary>A click on the tree node of a page already open brings that page to the front.</summary>
+    <Fact>
+    Public Sub Tree_ThePageOfANodeAlreadyOpenComesToTheFront()
+        Avvia()
+        Clicca(Nodo(3))
+        Clicca(Nodo(4))
+        Clicca(Nodo(3))
+        Assert.Empty(messaggi)
+        Assert.Equal("3", CStr(MdiFrmPrinc.ActiveMdiChild.Tag))
+        Assert.Equal(FormWindowState.Maximized, MdiFrmPrinc.ActiveMdiChild.WindowState)
+    End Sub
+
+    ''' <summary>New closes every page, those built in code too (pages 1, 6, 12), so none shows the old configuration.</summary>
+    <Fact>
+    Public Sub New_ClosesEveryPage()
+        Avvia()
+        For Each n As Integer In {1, 3, 6, 12}
+            Clicca(Nodo(n))
+        Next
+        MdiFrmPrinc.MnuNew.PerformClick()
+        Assert.Empty(MdiFrmPrinc.MdiChildren)
+    End Sub
 End Class

@@ -43,6 +43,8 @@ Public Class FrmAssPerCH
         Controls.Add(TblCanali)
         Size = New Size(1100, 600)
         KeyPreview = True
+        ' GestForm.CloseAllChild (New, Open, Close) leaves a page with no Name open.
+        Name = "FrmAssPerCH"
         GestForm.AggiungiFormDaLista(Me)
     End Sub
 

@@ -65,6 +65,8 @@ Public Class FrmEncEtsi
         Controls.Add(Frame2)
         Size = New Size(900, 600)
         KeyPreview = True
+        ' GestForm.CloseAllChild (New, Open, Close) leaves a page with no Name open.
+        Name = "FrmEncEtsi"
         GestForm.AggiungiFormDaLista(Me)
     End Sub
 

@@ -74,6 +74,8 @@ Public Class FrmFrequenze
         Controls.Add(Frame2)
         Size = New Size(950, 650)
         KeyPreview = True
+        ' GestForm.CloseAllChild (New, Open, Close) leaves a page with no Name open.
+        Name = "FrmFrequenze"
         GestForm.AggiungiFormDaLista(Me)
     End Sub
 

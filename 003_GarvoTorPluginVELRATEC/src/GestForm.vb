@@ -312,6 +312,8 @@ Public Module GestForm
                 ' repositioned only when ForzaRiposizionamento is set, and maximized.
                 If ControllaSeAperto(CStr(frmPassata.tag)) = True Then
                     frmPassata.Posiziona(PosizFin, PosizCtrl, PosizIndice)
+                    ' Focus below does not bring a page already open to the front under Mono.
+                    If PortainPrimoPiano Then frmPassata.Activate()
                 Else
                     frmPassata.Visible = True
                     If ForzaRiposizionamento Then frmPassata.Posiziona(PosizFin, PosizCtrl, PosizIndice)
