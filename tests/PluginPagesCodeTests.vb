@@ -152,10 +152,10 @@ Public Class PluginPagesCodeTests
 
     ''' <summary>
     ''' The toolbar's print button prints the active page, and the table list prints the pages
-    ''' ticked in it, each in the print preview FrmStampa.
+    ''' ticked in it, each in the print preview FrmStampa; its Print sends the job to the printer.
     ''' </summary>
     <Fact>
-    Public Sub Print_TheToolbarAndTheTableListShowThePagesInThePrintPreview()
+    Public Sub Print_ThePagesShowInThePreviewAndItsPrintSendsTheJobToThePrinter()
         Dim stampati As New List(Of String)
         ' Keeps the tables FrmStampa shows and closes it (and whatever else came instead).
         Dim anteprima As Action(Of Form) = Sub(f)
@@ -165,7 +165,13 @@ Public Class PluginPagesCodeTests
         Avvia()
         cf.enc_analogici(2).note.Item(0) = 3
         Clicca(Nodo(5))
-        azioni.Enqueue(anteprima)
+        ' In the preview, Print and OK in the print dialog send the job to the printer.
+        azioni.Enqueue(Sub(f)
+                           If TypeOf f Is FrmStampa Then CType(f, FrmStampa).CmdStampa.PerformClick()
+                           anteprima(f)
+                       End Sub)
+        azioni.Enqueue(Sub(f) f.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control)).Concat(f.Controls.Cast(Of Control)).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
+        Dim lavori As Integer = LavoriStampati()
         GetType(MdiFrm).GetMethod("ToolBar1_ButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(MdiFrmPrinc, New Object() {MdiFrmPrinc.ToolBar1, New ToolBarButtonClickEventArgs(MdiFrmPrinc.ToolBar1.Buttons(8))})
         azioni.Clear()
         azioni.Enqueue(Sub(f)
@@ -184,7 +190,17 @@ Public Class PluginPagesCodeTests
         MdiFrmPrinc.MnuTableList.PerformClick()
         Assert.Empty(messaggi)
         Assert.Equal({"Analog encoders 1", "Analog encoders 1,ETSI decoders 0"}, stampati)
+        Assert.Equal(lavori + 1, LavoriStampati())
     End Sub
+
+    ''' <summary>The jobs the printers have had (lpstat).</summary>
+    Private Shared Function LavoriStampati() As Integer
+        Using p As Process = Process.Start(New ProcessStartInfo("lpstat", "-W all -o") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim righe As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return righe.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length
+        End Using
+    End Function
 
     ''' <summary>A click on the tree node of a page already open brings that page to the front.</summary>
     <Fact>

@@ -334,6 +334,8 @@ Public Class FrmStampa
         PrintDocument1.DefaultPageSettings = PPrew.Document.DefaultPageSettings
         ' PrintPage counts pages up from NumPage, so it starts at 1 for the print run.
         NumPage = 1
+        ' Mono's preview leaves its own print controller on the document; the job goes to the printer.
+        PrintDocument1.PrintController = New StandardPrintController
         PrintDocument1.Print()
       Catch
         'usciamo da qui senza nessuna gestione particolare
