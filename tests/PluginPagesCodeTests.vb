@@ -202,7 +202,7 @@ Public Class PluginPagesCodeTests
         End Using
     End Function
 
-    ''' <summary>A click on the tree node of a page already open brings that page to the front.</summary>
+    ''' <summary>A click on the tree node of a page already open, or ApriForm with a position, brings that page to the front.</summary>
     <Fact>
     Public Sub Tree_ThePageOfANodeAlreadyOpenComesToTheFront()
         Avvia()
@@ -212,6 +212,10 @@ Public Class PluginPagesCodeTests
         Assert.Empty(messaggi)
         Assert.Equal("3", CStr(MdiFrmPrinc.ActiveMdiChild.Tag))
         Assert.Equal(FormWindowState.Maximized, MdiFrmPrinc.ActiveMdiChild.WindowState)
+        ' As the error list opens a page on an entry: the page comes to the front on that row.
+        ApriForm(4, 5, 0, 0, True, False)
+        Assert.Equal("4", CStr(MdiFrmPrinc.ActiveMdiChild.Tag))
+        Assert.Equal(New DataGridCell(5, 1), CType(Figlio(4), FrmDecEtsi).TblDecETSI.CurrentCell)
     End Sub
 
     ''' <summary>New closes every page, those built in code too (pages 1, 6, 12), so none shows the old configuration.</summary>

@@ -311,9 +311,10 @@ Public Module GestForm
                 ' A form built in this call gets its Tag only afterwards, so it is made visible,
                 ' repositioned only when ForzaRiposizionamento is set, and maximized.
                 If ControllaSeAperto(CStr(frmPassata.tag)) = True Then
-                    frmPassata.Posiziona(PosizFin, PosizCtrl, PosizIndice)
-                    ' Focus below does not bring a page already open to the front under Mono.
+                    ' Focus below does not bring a page already open to the front under Mono. Its
+                    ' activation reloads it (MdiChildActivate), so it comes before Posiziona.
                     If PortainPrimoPiano Then frmPassata.Activate()
+                    frmPassata.Posiziona(PosizFin, PosizCtrl, PosizIndice)
                 Else
                     frmPassata.Visible = True
                     If ForzaRiposizionamento Then frmPassata.Posiziona(PosizFin, PosizCtrl, PosizIndice)
