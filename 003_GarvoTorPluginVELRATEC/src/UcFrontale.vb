@@ -23,16 +23,18 @@ Public Class UcFrontale
         Dim Visible As Boolean
     End Structure
 
-    Private Structure StructPulsDetails
-        Dim x, y As Single
-        Dim Size, W, H As Long
-        Dim img As String
-        Dim evento As Long
-        Dim Colore As System.Drawing.Color
-        Dim Visible As Boolean
-        Dim selezionato As Boolean
-        Dim Grap As Graphics
-    End Structure
+    ' A class, not a structure: the keys are held in Collections, and a late-bound write to a
+    ' field of an item (PulsDetails(k).selezionato = True) changes the item only if it is a reference.
+    Private Class StructPulsDetails
+        Public x, y As Single
+        Public Size, W, H As Long
+        Public img As String
+        Public evento As Long
+        Public Colore As System.Drawing.Color
+        Public Visible As Boolean
+        Public selezionato As Boolean
+        Public Grap As Graphics
+    End Class
 
     Private PulsDetailsOrig As New Collection
     Private PulsDetails As New Collection
@@ -618,8 +620,8 @@ Public Class UcFrontale
             Puls = Split(stringa, ";")
             'Le prime VirtualKeyStart righe della tabella corrispondono
             'alle icone da visualizzare
-            Dim ButOneMemb As StructPulsDetails
-            Dim ButOneMembOrig As StructPulsDetails
+            Dim ButOneMemb As New StructPulsDetails
+            Dim ButOneMembOrig As New StructPulsDetails
             'Leggo le immagini dei pulsanti numerici e delle funzioni
             If i < VirtualKeyStart Then
                 Try
