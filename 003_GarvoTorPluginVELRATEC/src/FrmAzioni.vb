@@ -41,9 +41,9 @@ Public Class FrmAzioni
     Private Sub FrmAzioni_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ImageList1.Images.Clear()
         ' The order sets the indexes used below: 0 closed folder, 1 open folder, 2 action.
-        ImageList1.Images.Add(Image.FromFile(Plugin_VELRATEC.ModPlugFirmVeicolare.DirCorrente & "img\fldclosedXp.ico"))
-        ImageList1.Images.Add(Image.FromFile(Plugin_VELRATEC.ModPlugFirmVeicolare.DirCorrente & "img\fldopenXp.ico"))
-        ImageList1.Images.Add(Image.FromFile(Plugin_VELRATEC.ModPlugFirmVeicolare.DirCorrente & "img\azioni.ico"))
+        ImageList1.Images.Add(Image.FromFile((Plugin_VELRATEC.ModPlugFirmVeicolare.DirCorrente & "img\fldclosedXp.ico").Replace("\", IO.Path.DirectorySeparatorChar)))
+        ImageList1.Images.Add(Image.FromFile((Plugin_VELRATEC.ModPlugFirmVeicolare.DirCorrente & "img\fldopenXp.ico").Replace("\", IO.Path.DirectorySeparatorChar)))
+        ImageList1.Images.Add(Image.FromFile((Plugin_VELRATEC.ModPlugFirmVeicolare.DirCorrente & "img\azioni.ico").Replace("\", IO.Path.DirectorySeparatorChar)))
 
         Me.Text = Program.LeggiStr(100, nometabpag)
         CmdOK.Text = Program.LeggiStr(102, nometabpag)
@@ -78,12 +78,12 @@ Public Class FrmAzioni
     End Sub
     Private Sub CmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdOK.Click
         ' OK keeps whatever choice is current, which may still be -1.
-        Visible = False
+        Close()
     End Sub
 
     Private Sub CmdAnnulla_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdAnnulla.Click
         AzioneSelezionata = -1
-        Visible = False
+        Close()
     End Sub
 
     Private Sub TreeView1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TreeView1.MouseMove
@@ -110,7 +110,7 @@ Public Class FrmAzioni
     ''' </summary>
     Private Sub TreeView1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TreeView1.MouseUp
         If AzioneSelezionata <> -1 Then
-            Visible = False
+            Close()
         End If
     End Sub
 
@@ -137,7 +137,7 @@ Public Class FrmAzioni
 
             Case Keys.Escape
                 AzioneSelezionata = -1
-                Visible = False
+                Close()
 
         End Select
     End Sub
@@ -148,7 +148,7 @@ Public Class FrmAzioni
     ''' </summary>
     Private Sub TreeView1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TreeView1.KeyUp
         If AzioneSelezionata <> -1 Then
-            Visible = False
+            Close()
         End If
     End Sub
     ''' <summary>

@@ -27,9 +27,9 @@ Public Class FrmEventi
         ImageList1.Images.Clear()
         ' The order sets the image indices used by inizializza: 0 is the closed folder, 1 the open
         ' folder and 2 an event. Adding a picture before these shifts every node's icon.
-        ImageList1.Images.Add(Image.FromFile(DirCorrente & "img\fldclosedXp.ico"))
-        ImageList1.Images.Add(Image.FromFile(DirCorrente & "img\fldopenXp.ico"))
-        ImageList1.Images.Add(Image.FromFile(DirCorrente & "img\eventi.ico"))
+        ImageList1.Images.Add(Image.FromFile((DirCorrente & "img\fldclosedXp.ico").Replace("\", IO.Path.DirectorySeparatorChar)))
+        ImageList1.Images.Add(Image.FromFile((DirCorrente & "img\fldopenXp.ico").Replace("\", IO.Path.DirectorySeparatorChar)))
+        ImageList1.Images.Add(Image.FromFile((DirCorrente & "img\eventi.ico").Replace("\", IO.Path.DirectorySeparatorChar)))
         Me.Text = LeggiStr(100, nometabpag)
         CmdOK.Text = LeggiStr(102, nometabpag)
         CmdAnnulla.Text = LeggiStr(101, nometabpag)
@@ -40,23 +40,24 @@ Public Class FrmEventi
     End Sub
 
     Private Sub CmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdOK.Click
-        ' The dialog is hidden, not closed, so the caller can still read EventoSelezionato. This
+        ' The modal dialog is closed, not disposed, so the caller can still read EventoSelezionato
+        ' (closed rather than hidden: under Mono a hidden dialog leaves its owner disabled). This
         ' may still be -1.
-        Me.Visible = False
+        Me.Close()
     End Sub
 
     Private Sub CmdAnnulla_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdAnnulla.Click
         EventoSelezionato = -1
-        Me.Visible = False
+        Me.Close()
     End Sub
 
     ''' <summary>
-    ''' The choice is made on KeyDown. Hiding waits for the key release and happens only if a leaf
+    ''' The choice is made on KeyDown. Closing waits for the key release and happens only if a leaf
     ''' event was chosen.
     ''' </summary>
     Private Sub TreeView1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TreeView1.KeyUp
         If EventoSelezionato <> -1 Then
-            Me.Visible = False
+            Me.Close()
         End If
     End Sub
 
@@ -74,7 +75,7 @@ Public Class FrmEventi
 
             Case Keys.Escape
                 EventoSelezionato = -1
-                Me.Visible = False
+                Me.Close()
         End Select
     End Sub
 
@@ -93,7 +94,7 @@ Public Class FrmEventi
     ''' </summary>
     Private Sub TreeView1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TreeView1.MouseUp
         If EventoSelezionato <> -1 Then
-            Me.Visible = False
+            Me.Close()
         End If
     End Sub
 

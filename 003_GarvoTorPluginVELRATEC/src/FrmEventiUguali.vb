@@ -88,7 +88,7 @@ Public Class FrmEventiUguali
         AssSelez = CLng(Associazioni.Item(TblAss.CurrentRowIndex))
         EvSelez = LocalEventi.Item(AssSelez + 1).evento
         DialogResult = DialogResult.OK
-        Hide()
+        Close()
     End Sub
 
     Private Sub CmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmdOK.Click
@@ -99,7 +99,7 @@ Public Class FrmEventiUguali
         AssSelez = -1
         EvSelez = -1
         DialogResult = DialogResult.Cancel
-        Hide()
+        Close()
     End Sub
 
     Private Sub TblAss_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TblAss.DoubleClick

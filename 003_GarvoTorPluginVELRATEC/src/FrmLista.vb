@@ -79,21 +79,21 @@ Public Class FrmLista
     Private Sub CmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdOK.Click
         ' With the third row selected, SelectedIndex 2 gives 3.
         ElementoSelez = List1.SelectedIndex + 1
-        Me.Visible = False
+        Me.Close()
     End Sub
 
     ''' <summary>
     ''' Leaves ElementoSelez as it is, which is -1 after inizializza.
     ''' </summary>
     Private Sub CmdAnnulla_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdAnnulla.Click
-        Me.Visible = False
+        Me.Close()
 
 
     End Sub
 
     Private Sub List1_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles List1.DoubleClick
         ElementoSelez = List1.SelectedIndex + 1
-        Me.Visible = False
+        Me.Close()
     End Sub
 
 

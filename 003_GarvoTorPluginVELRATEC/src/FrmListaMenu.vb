@@ -71,7 +71,7 @@ Public Class FrmListaMenu
     End Sub
     Private Sub LstAzMenu_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LstAzMenu.DoubleClick
         EseguiComandiElementoSelezionato()
-        Me.Visible = False
+        Me.Close()
     End Sub
     Private Sub LstAzMenu_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles LstAzMenu.KeyDown
         Dim KeyCode As System.Windows.Forms.Keys = eventArgs.KeyCode
@@ -79,22 +79,22 @@ Public Class FrmListaMenu
         Select Case KeyCode
             Case System.Windows.Forms.Keys.Enter
                 EseguiComandiElementoSelezionato()
-                Me.Visible = False
+                Me.Close()
             Case System.Windows.Forms.Keys.Delete 'Canc
                 ElementoSelezionato = -1
-                Me.Visible = False
+                Me.Close()
 
         End Select
     End Sub
     Private Sub CmdAnnulla_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdAnnulla.Click
         ElementoSelezionato = -1
-        Me.Visible = False
+        Me.Close()
     End Sub
 
     ''' <summary>
     ''' OK keeps the value stored by the last click or Enter, or -1 if there was none.
     ''' </summary>
     Private Sub CmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdOK.Click
-        Me.Visible = False
+        Me.Close()
     End Sub
 End Class

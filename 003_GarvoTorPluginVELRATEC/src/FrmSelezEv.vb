@@ -49,7 +49,7 @@ Partial Public Class FrmSelezEv
         Else
             Selezione = TipoEvSelez.EventiTast
         End If
-        ' Selezione is set before Dispose so it can still be read afterwards.
-        Me.Dispose()
+        ' Selezione is set before Close; the caller reads it and disposes the form.
+        Me.Close()
     End Sub
 End Class
