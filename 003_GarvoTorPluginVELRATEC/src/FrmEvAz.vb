@@ -228,7 +228,7 @@ Public Class FrmEvAz
         ListEv.SelezionaPrimoElemento()
         ListEv.ShowDialog(Me)
         ' -1 means the dialog was closed without a choice; 0 means the slot should be emptied,
-        ' which asks for confirmation only when the slot is in use.
+        ' which asks for confirmation only when the slot is in use, and ends there.
         If ListEv.EventoSelezionato <> -1 Then
             If ListEv.EventoSelezionato = 0 Then
                 If Loc_strutt.Eventi(evento + 1).evento <> 0 Then
@@ -242,6 +242,7 @@ Public Class FrmEvAz
                         Exit Sub
                     End If
                 End If
+                Exit Sub
             End If
             ' If the chosen event is already in another slot, the user must confirm before it is
             ' assigned again.
@@ -277,8 +278,8 @@ Public Class FrmEvAz
     Private Sub AggiungiEvento(ByVal Numero As Long)
         'Ricerca il primo evento disponibile
         Dim i As Long
-        ' Takes the first empty slot. If none is found, evento ends at 64 and the "no free slot"
-        ' message is shown.
+        ' Takes the first empty slot. If none is found, evento ends at 64, goes back to the row
+        ' shown and the "no free slot" message is shown.
         For i = 0 To 63
             If Loc_strutt.Eventi(i + 1).evento = 0 Then
                 evento = i
@@ -294,6 +295,7 @@ Public Class FrmEvAz
             evento = i
             Exit Sub
         End If
+        evento = TblEventi.CurrentRowIndex
         MessageBox.Show(LeggiStr(212, nometabpag), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
     Private Function RicercaSeGiaUsata(ByVal Evpass As Long) As CollectionRENRILIO

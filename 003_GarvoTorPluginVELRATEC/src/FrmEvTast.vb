@@ -522,7 +522,7 @@ Public Class FrmEvTast
                 AssociazioneCorrente = temp
                 ' This must run before evento is written, because it checks whether the slot is
                 ' still 0 before enabling the channels.
-                AbilitaDisabilitaAssSeNecessario(StringaPulsante(Numero), AssociazioneCorrente)
+                AbilitaDisabilitaAssSeNecessario(CStr(Numero), AssociazioneCorrente)
                 Loc_strutt.Eventi.Item(temp + 1).evento = Numero
                 DTEvent.Rows(temp - 64).Item(1) = StringaPulsante(Numero)
                 AggiornaElencoEventi()
@@ -700,7 +700,7 @@ Public Class FrmEvTast
         Else
             ' se premo un pulsante in modalita ricerca lo attiva e esce
             EventoSelezionato = posillum
-            Visible = False
+            Close()
         End If
     End Sub
 
@@ -863,7 +863,7 @@ Public Class FrmEvTast
         Dim evsameass As FrmEventiUguali
         Dim PosAz As Long
         Dim VecColl As CollectionRENRILIO
-        Dim EventSel As Long
+        Dim EventSel As Long = -1
 
         AzSelCorrSup = New FrmAzioni
         evsameass = New FrmEventiUguali
@@ -916,9 +916,8 @@ Public Class FrmEvTast
         evsameass = Nothing
         AzSelCorrSup = Nothing
 
-        If EventSel <> -1 Then
-            front1.VisualizzaPulsanteDaEvento(EventSel, True)
-        End If
+        If EventSel = -1 Then Exit Sub
+        front1.VisualizzaPulsanteDaEvento(EventSel, True)
 
         front1.Enable = False
         StatoFrameUc(True)
@@ -933,7 +932,7 @@ Public Class FrmEvTast
         Dim temp As Long
         Dim PosAz As Long
         Dim VecColl, CollSing As CollectionRENRILIO
-        Dim EventSel As Long
+        Dim EventSel As Long = -1
 
 
         Dim TSingTimer, TPeriodTimer As String
@@ -1009,9 +1008,8 @@ Public Class FrmEvTast
         VecColl = Nothing
         CollSing = Nothing
 
-        If EventSel <> -1 Then
-            front1.VisualizzaPulsanteDaEvento(EventSel, True)
-        End If
+        If EventSel = -1 Then Exit Sub
+        front1.VisualizzaPulsanteDaEvento(EventSel, True)
 
         front1.Enable = False
         StatoFrameUc(True)

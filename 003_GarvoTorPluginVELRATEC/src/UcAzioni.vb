@@ -557,15 +557,15 @@ Public Class UcAzioni
         'Mostra nel tooltip descrittivo il tipo di timer ------------------------
         If cella = 4 Then
             '
-            If DataSet1.Tables(0).Rows(TblUcAzioni.CurrentCell.RowNumber).Item(4) = "A" Then
-                ' A tooltip appears only when the type cell text is exactly "A", "B" or "C"; any
+            If DataSet1.Tables(0).Rows(TblUcAzioni.CurrentCell.RowNumber).Item(4) = LeggiStr(100, nometabpag) Then
+                ' A tooltip appears only when the type cell holds one of the three type texts; any
                 ' other text leaves the previous tooltip in place.
                 TTipTipoTIMER.SetToolTip(TblUcAzioni, LeggiStr(90, nometabpag))
                 '
-            ElseIf DataSet1.Tables(0).Rows(TblUcAzioni.CurrentCell.RowNumber).Item(4) = "B" Then
+            ElseIf DataSet1.Tables(0).Rows(TblUcAzioni.CurrentCell.RowNumber).Item(4) = LeggiStr(101, nometabpag) Then
                 TTipTipoTIMER.SetToolTip(TblUcAzioni, LeggiStr(91, nometabpag))
                 '
-            ElseIf DataSet1.Tables(0).Rows(TblUcAzioni.CurrentCell.RowNumber).Item(4) = "C" Then
+            ElseIf DataSet1.Tables(0).Rows(TblUcAzioni.CurrentCell.RowNumber).Item(4) = LeggiStr(102, nometabpag) Then
                 TTipTipoTIMER.SetToolTip(TblUcAzioni, LeggiStr(92, nometabpag))
                 '
             End If
