@@ -301,6 +301,14 @@ Public Class GridEx
         MyBase.ColumnStartedEditing(editingControl)
     End Sub
 
+    ''' <summary>
+    ''' The RENRILIO columns tell the grid here that an edit began: Mono's
+    ''' DataGridColumnStyle.ColumnStartedEditing does not pass it on to the grid as .NET's does.
+    ''' </summary>
+    Friend Sub ColonnaInModifica(ByVal editingControl As System.Windows.Forms.Control)
+        ColumnStartedEditing(editingControl)
+    End Sub
+
     Private Sub GridEx_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         Dim Htinf As HitTestInfo
         Htinf = HitTest(e.X, e.Y)
@@ -329,9 +337,10 @@ Public Class GridEx
         CurrentCell = cella
     End Sub
 
-    ' Mono's DataGrid takes a current cell or a selected row only once it has its window handle,
-    ' and on creating the handle it binds its rows again and goes back to the first cell. A page
-    ' fills its grids while hidden, so what it sets before then is kept and set on creation.
+    ' Mono's DataGrid takes a current cell or a selected row only once it has its window handle
+    ' (before it, its current row is -1), and on creating the handle it binds its rows again and
+    ' goes back to the first cell. A page fills its grids while hidden, so what it sets before
+    ' then is kept and set on creation.
     Private CellaInAttesa As DataGridCell
     Private CellaAttesa As Boolean
     Private RigaInAttesa As Integer = -1
@@ -353,8 +362,8 @@ Public Class GridEx
 
     Public Shadows Property CurrentRowIndex() As Integer
         Get
-            If CellaAttesa Then Return CellaInAttesa.RowNumber
-            Return MyBase.CurrentRowIndex
+            If IsHandleCreated Then Return MyBase.CurrentRowIndex
+            Return CurrentCell.RowNumber
         End Get
         Set(ByVal value As Integer)
             If IsHandleCreated Then MyBase.CurrentRowIndex = value Else CurrentCell = New DataGridCell(value, CurrentCell.ColumnNumber)

@@ -258,9 +258,21 @@ Public Class RENRILIOEditTextBoxColumn
 
         ' Only the first key press notifies the grid that the cell is being edited.
         If Not isEditing Then
-            Me.ColumnStartedEditing(TextMod)
+            CType(Me.DataGridTableStyle.DataGrid, GridEx).ColonnaInModifica(TextMod)
         End If
         isEditing = True
+    End Sub
+
+    ''' <summary>
+    ''' As in the combo column, the change is also raised when focus leaves the box: Mono's
+    ''' DataGrid, when read-only, ends an edit with Abort instead of Commit (on leaving the grid,
+    ''' before the box validates).
+    ''' </summary>
+    Private Sub TextMod_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextMod.Leave
+        If isEditing AndAlso tmptext <> TextMod.Text Then
+            tmptext = TextMod.Text
+            RaiseEvent TextChanged(TextMod.Text)
+        End If
     End Sub
 
 End Class
