@@ -109,6 +109,18 @@ Public Class PluginPagesEventsTests
     End Sub
 
     <Fact>
+    Public Sub EvAz_DuplicateCopiesTheEventIntoTheFirstFreeSlotAndGoesThere()
+        Dim p As FrmEvAz = Apri(Of FrmEvAz)(7)
+        p.TblEventi.CurrentCell = New DataGridCell(1, 1)
+        p.CmdDuplica.PerformClick()
+        Assert.Equal(3, cf.Eventi(3).evento)
+        Assert.Equal(2, p.TblEventi.CurrentRowIndex)
+        p.TxtDescrAss.Text = "Copia"
+        Assert.Equal("Copia", cf.Eventi(3).Descrizione)
+        Assert.Equal("", cf.Eventi(2).Descrizione & "")
+    End Sub
+
+    <Fact>
     Public Sub EvAz_DuplicateWithNoFreeSlotLeavesTheDescriptionToTheSlotShown()
         Dim p As FrmEvAz = Apri(Of FrmEvAz)(7)
         For i As Integer = 3 To 64

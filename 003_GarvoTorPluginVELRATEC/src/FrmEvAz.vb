@@ -290,9 +290,11 @@ Public Class FrmEvAz
             End If
             evento = i + 1
         Next i
-        ' evento is below 64 only when Exit For ran, so i still holds the free slot.
+        ' evento is below 64 only when Exit For ran, so i still holds the free slot: the grid goes
+        ' to it, as the key page goes to its copy, so the description and actions shown are its.
         If evento < 64 Then
-            evento = i
+            TblEventi.CurrentRowIndex = i
+            EseguiAzioniCambioRiga()
             Exit Sub
         End If
         evento = TblEventi.CurrentRowIndex

@@ -98,7 +98,9 @@ Public Class FrmEvTast
 
     Private Sub FrmEvTast_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         'Elimina finestra attiva dalla lista delle finestre
-        RimuoviFormDaLista(Me)
+        ' As the modal key picker its caller reads EventoSelezionato and disposes it: disposed here,
+        ' while Mono ends its modal loop, it leaves the editor's window with no keyboard focus.
+        If Not Modal Then RimuoviFormDaLista(Me)
         Exit Sub
     End Sub
 
