@@ -43,6 +43,8 @@ Public Class FrmAssPerCH
         Controls.Add(TblCanali)
         Size = New Size(1100, 600)
         KeyPreview = True
+        ' GestForm.CloseAllChild (New, Open, Close) leaves a page with no Name open.
+        Name = "FrmAssPerCH"
         GestForm.AggiungiFormDaLista(Me)
     End Sub
 
@@ -148,12 +150,7 @@ Public Class FrmAssPerCH
             Next
             If elenco <> "" Then tabella.Rows.Add(New Object() {CStr(i + 1), localstrutt(i + 1).NomeCH, elenco})
         Next
-        DSTotal.Tables.Add(tabella)
-        If Not SoloAdd Then
-            Dim FormStampa As New FrmStampa
-            FormStampa.inizializza(DSTotal)
-            FormStampa.ShowDialog(Me)
-        End If
+        AggiungiEStampa(DSTotal, tabella, SoloAdd, Me)
     End Sub
 
     Private Sub FrmAssPerCH_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown

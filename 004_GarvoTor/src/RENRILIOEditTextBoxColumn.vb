@@ -122,7 +122,13 @@ Public Class RENRILIOEditTextBoxColumn
             tmpBackColor = Value
         End Set
     End Property
+    ''' <summary>
+    ''' Mono's DataGrid aborts the edit where .NET's commits it (when the cell of a read-only grid,
+    ''' as the pages' grids are, is left, and in CancelEditing), so the edit is committed and the
+    ''' text box put away.
+    ''' </summary>
     Protected Overrides Sub Abort(ByVal rowNum As Integer)
+        Commit(Nothing, rowNum)
         isEditing = False
         Me.Invalidate()
     End Sub
