@@ -228,7 +228,7 @@ Public Class FrmEvAz
         ListEv.SelezionaPrimoElemento()
         ListEv.ShowDialog(Me)
         ' -1 means the dialog was closed without a choice; 0 means the slot should be emptied,
-        ' which asks for confirmation only when the slot is in use.
+        ' which asks for confirmation only when the slot is in use, and ends there.
         If ListEv.EventoSelezionato <> -1 Then
             If ListEv.EventoSelezionato = 0 Then
                 If Loc_strutt.Eventi(evento + 1).evento <> 0 Then
@@ -242,6 +242,7 @@ Public Class FrmEvAz
                         Exit Sub
                     End If
                 End If
+                Exit Sub
             End If
             ' If the chosen event is already in another slot, the user must confirm before it is
             ' assigned again.
@@ -277,8 +278,8 @@ Public Class FrmEvAz
     Private Sub AggiungiEvento(ByVal Numero As Long)
         'Ricerca il primo evento disponibile
         Dim i As Long
-        ' Takes the first empty slot. If none is found, evento ends at 64 and the "no free slot"
-        ' message is shown.
+        ' Takes the first empty slot. If none is found, evento ends at 64, goes back to the row
+        ' shown and the "no free slot" message is shown.
         For i = 0 To 63
             If Loc_strutt.Eventi(i + 1).evento = 0 Then
                 evento = i
@@ -289,11 +290,14 @@ Public Class FrmEvAz
             End If
             evento = i + 1
         Next i
-        ' evento is below 64 only when Exit For ran, so i still holds the free slot.
+        ' evento is below 64 only when Exit For ran, so i still holds the free slot: the grid goes
+        ' to it, as the key page goes to its copy, so the description and actions shown are its.
         If evento < 64 Then
-            evento = i
+            TblEventi.CurrentRowIndex = i
+            EseguiAzioniCambioRiga()
             Exit Sub
         End If
+        evento = TblEventi.CurrentRowIndex
         MessageBox.Show(LeggiStr(212, nometabpag), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
     Private Function RicercaSeGiaUsata(ByVal Evpass As Long) As CollectionRENRILIO
