@@ -28,8 +28,7 @@ Public MustInherit Class PluginFinestra
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(d, "utente"))
         Copia(Path.Combine(PluginModelTests.Radice(), "install", "Plugin", "VELRATEC"), Path.Combine(d, "Plugin", "VELRATEC"))
         File.Copy(GetType(MdiFrm).Assembly.Location, Path.Combine(d, "Plugin", "VELRATEC", "GarvoTorPluginVELRATEC.DLL"))
-        Copia(Path.Combine(PluginModelTests.Radice(), "install", "Firmware"), Path.Combine(d, "Firmware"))
-        File.Copy(PluginModelTests.FileImmagine(), Path.Combine(d, "Firmware", "WWSTDY07", "WWSTDY07.cry"))
+        Copia(Path.GetDirectoryName(Path.GetDirectoryName(PluginModelTests.FileImmagine())), Path.Combine(d, "Firmware"))
         Directory.CreateDirectory(Path.Combine(d, "Cfg"))
     End Sub
 
@@ -82,11 +81,11 @@ Public MustInherit Class PluginFinestra
                End Sub
     End Function
 
-    ''' <summary>InizializzaPlugin up to its activation check, then what follows it.</summary>
-    Protected Function Avvia(Optional ByVal mostra As Boolean = True) As MdiFrm
+    ''' <summary>InizializzaPlugin up to its activation check (with this firmware current), then what follows it.</summary>
+    Protected Function Avvia(Optional ByVal mostra As Boolean = True, Optional ByVal firmware As String = "WWSTDY07") As MdiFrm
         Dim frm As New FirmPlugUtil.ClsFrm
         Call New FirmPlugUtil().CaricaFirmware(d & "Firmware\", frm, "ENG")
-        Assert.False(plug.InizializzaPlugin(d, d & "Plugin\", d & "Plugin\VELRATEC\", d & "Firmware\", d & "Cfg\", "ENG", "WWSTDY07", "0", "1", 1, "", "", "", Nothing, frm))
+        Assert.False(plug.InizializzaPlugin(d, d & "Plugin\", d & "Plugin\VELRATEC\", d & "Firmware\", d & "Cfg\", "ENG", firmware, "0", "1", 1, "", "", "", Nothing, frm))
         ModPlugFirmVeicolare.UserName = "PROVA"
         CreaLeggiIniCFGUtente()
         NomeFileCfgTemp = Path.GetTempFileName
@@ -135,6 +134,7 @@ Public MustInherit Class PluginFinestra
 
     ''' <summary>The tree's mouse handler, raised at the middle of the node.</summary>
     Protected Sub Clicca(ByVal n As TreeNode)
+        n.EnsureVisible()
         Dim b As Drawing.Rectangle = n.Bounds
         GetType(MdiFrm).GetMethod("TreeListForm_MouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
             .Invoke(MdiFrmPrinc, New Object() {MdiFrmPrinc.TreeListForm, New MouseEventArgs(MouseButtons.Left, 1, b.X + b.Width \ 2, b.Y + b.Height \ 2, 0)})

@@ -176,7 +176,7 @@ Public Class PluginFormsTests
                        End Sub)
         cf.ParCass.nomecassetto = "VECCHIO"
         MdiFrmPrinc.MnuFirmList.PerformClick()
-        Assert.Equal({"WWSTDY07"}, voci)
+        Assert.Equal({"WWSTDY07", "CFSTDY01"}, voci)
         Assert.Equal("Timers", modali(0).Text)
         Assert.Equal("WWSTDY07", Nomefirmware)
         Assert.NotEqual("VECCHIO", cf.ParCass.nomecassetto)

@@ -213,6 +213,7 @@ Public Class FrmMatricola
             gcomando.ExecuteNonQuery()
         Catch ex As Exception
             MessageBox.Show("Query Error", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            c_connection.Close()
             Cursor.Current = Cursors.Default
             Return False
         End Try
@@ -241,6 +242,8 @@ Public Class FrmMatricola
         End Try
     End Function
     Private Sub CmdAnnulla_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdAnnulla.Click
+        ' Closed first: a modal dialog only disposed leaves its owner disabled under Mono.
+        Me.Close()
         Dispose(True)
     End Sub
     Private Sub CmdConferma_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdConferma.Click
@@ -256,6 +259,8 @@ Public Class FrmMatricola
                     'nop
                 End Try
             End If
+            ' Closed first: a modal dialog only hidden leaves its owner disabled under Mono.
+            Close()
             Visible = False
         End If
     End Sub

@@ -213,7 +213,7 @@ Public Class FrmPrgBDMWard
             PrgWard.ChiudiSerProg()
         End Try
     End Sub
-    Private Sub Timprog_Timer()
+    Private Sub Timprog_Timer() Handles TimProg.Tick
         ' The timer is stopped while the label is rebuilt and restarted afterwards.
         TimProg.Enabled = False
         If IdLeggiScriviGlobale = GestForm.LeggiScrivi.Constscrivi Then
@@ -413,6 +413,8 @@ Public Class FrmPrgBDMWard
 
     Private Sub CmdEsci_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdEsci.Click
         ' Disposing the form also disposes its components, including both timers.
+        ' Closed first: a modal dialog only disposed leaves its owner disabled under Mono.
+        Me.Close()
         Dispose(True)
     End Sub
 
@@ -486,7 +488,7 @@ Public Class FrmPrgBDMWard
         End Try
     End Sub
 
-    Private Sub TimConness_Timer()
+    Private Sub TimConness_Timer() Handles TimConness.Tick
         TimConness.Enabled = False
         ' Advances the bar by one step per tick and stops re-arming itself once the bar reaches
         ' Maximum.

@@ -9,10 +9,6 @@ Public Class FrmPsw
 
         'This call is required by the Windows Form Designer.
         InitializeComponent()
-
-        ' Gives TextChanged a target if the text changes before inizializza supplies the caller's
-        ' settings.
-        Loc_Str = New Parametri_Radio_Cassetto
     End Sub
 
     Public Sub inizializza(ByVal locstrutt As Parametri_Radio_Cassetto)
@@ -29,19 +25,18 @@ Public Class FrmPsw
         CmdOK.Text = LeggiStr(10, nometabpag)
         CmdAnnulla.Text = LeggiStr(11, nometabpag)
     End Sub
-    Private Sub TxtPSW_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtPSW.TextChanged
-        ' Each edit reaches the caller's settings at once, even if Annulla closes the dialog.
-        Loc_Str.parametri.Password = TxtPSW.Text
-    End Sub
     Private Sub TxtPSW_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtPSW.Enter
         TxtPSW.SelectAll()
     End Sub
     Private Sub CmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdOK.Click
         ' StrPassw is set only here.
         StrPassw = TxtPSW.Text
+        ' Closed first: a modal dialog only disposed leaves its owner disabled under Mono.
+        Me.Close()
         Me.Dispose(True)
     End Sub
     Private Sub CmdAnnulla_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdAnnulla.Click
+        Me.Close()
         Me.Dispose(True)
     End Sub
 End Class

@@ -122,6 +122,8 @@ Public Class FrmReadColdFire
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 appo = LeggiStr(101, nometabpag)
                 MessageBox.Show(appo, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Me.Enabled = True
+                Exit Sub
             End If
 
             Try
@@ -129,6 +131,7 @@ Public Class FrmReadColdFire
                 Loc485 = New Rs485_232_ColdFire
             Catch ex As Exception
                 Program.ControllaErrori("License Problem")
+                Me.Enabled = True
                 Exit Sub
             End Try
 
@@ -236,6 +239,8 @@ Public Class FrmReadColdFire
 
     Private Sub CmdExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmdExit.Click
         Loc485 = Nothing
+        ' Closed first: a modal dialog only disposed leaves its owner disabled under Mono.
+        Me.Close()
         Dispose()
     End Sub
 

@@ -179,10 +179,13 @@ Public Class FrmProgColdFire
                 End If
             End If
 
-            Me.Loc485.CloseCom()
-            Me.Loc485.Dispose()
-            GC.ReRegisterForFinalize(Me.Loc485)
-            Me.Loc485 = Nothing
+            ' Loc485 is Nothing when CompilaSrec failed.
+            If Me.Loc485 IsNot Nothing Then
+                Me.Loc485.CloseCom()
+                Me.Loc485.Dispose()
+                GC.ReRegisterForFinalize(Me.Loc485)
+                Me.Loc485 = Nothing
+            End If
             SrecdaScaricare = Nothing
             Me.Enabled = True
 
@@ -412,6 +415,8 @@ Public Class FrmProgColdFire
 #Region "GESTIONE FINESTRA AVANZATA"
     Private Sub CmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdExit.Click
         Me.Loc485 = Nothing
+        ' Closed first: a modal dialog only disposed leaves its owner disabled under Mono.
+        Me.Close()
         Me.Dispose(True)
     End Sub
 #End Region
@@ -552,10 +557,13 @@ Public Class FrmProgColdFire
                 End If
             End If
 
-            Me.Loc485.CloseCom()
-            Me.Loc485.Dispose()
-            GC.ReRegisterForFinalize(Me.Loc485)
-            Me.Loc485 = Nothing
+            ' Loc485 is Nothing when CompilaSrec failed.
+            If Me.Loc485 IsNot Nothing Then
+                Me.Loc485.CloseCom()
+                Me.Loc485.Dispose()
+                GC.ReRegisterForFinalize(Me.Loc485)
+                Me.Loc485 = Nothing
+            End If
             SrecdaScaricare = Nothing
             Me.Enabled = True
 
