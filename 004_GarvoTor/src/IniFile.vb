@@ -19,8 +19,9 @@ Public Class IniFile
         Next
         ini.Section = Section
         ini.Key = Key
-        If ini.Value = "" Then Return Predefinito
-        Return ini.Value
+        Dim valore As String = ini.Value
+        If valore = "" Then Return Predefinito
+        Return valore
     End Function
 
     Public Sub AddKey(ByVal Key As String, ByVal Value As String, ByVal Section As String, Optional ByVal Salva As Boolean = False)

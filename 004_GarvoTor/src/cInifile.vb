@@ -16,11 +16,9 @@ Public Class cInifile
             For Each riga As String In File.ReadAllLines(Path)
                 Dim t As String = riga.Trim
                 If t.StartsWith("[") Then
-                    inSection = String.Compare(t.Trim("["c, "]"c), Section, True) = 0
-                ElseIf inSection AndAlso t.Contains("=") Then
-                    If String.Compare(t.Substring(0, t.IndexOf("="c)).Trim, Key, True) = 0 Then
-                        Return t.Substring(t.IndexOf("="c) + 1)
-                    End If
+                    inSection = ESezione(t)
+                ElseIf inSection AndAlso EChiave(t) Then
+                    Return t.Substring(t.IndexOf("="c) + 1)
                 End If
             Next
             Return ""
@@ -33,8 +31,8 @@ Public Class cInifile
                 Dim t As String = righe(i).Trim
                 If t.StartsWith("[") Then
                     If inizio >= 0 Then fine = i : Exit For
-                    If String.Compare(t.Trim("["c, "]"c), Section, True) = 0 Then inizio = i
-                ElseIf inizio >= 0 AndAlso t.Contains("=") AndAlso String.Compare(t.Substring(0, t.IndexOf("="c)).Trim, Key, True) = 0 Then
+                    If ESezione(t) Then inizio = i
+                ElseIf inizio >= 0 AndAlso EChiave(t) Then
                     righe(i) = Key & "=" & valore
                     File.WriteAllLines(Path, righe.ToArray)
                     Return
@@ -48,4 +46,14 @@ Public Class cInifile
             File.WriteAllLines(Path, righe.ToArray)
         End Set
     End Property
+
+    ''' <summary>True when the trimmed line t is the header of Section.</summary>
+    Private Function ESezione(ByVal t As String) As Boolean
+        Return String.Compare(t.Trim("["c, "]"c), Section, True) = 0
+    End Function
+
+    ''' <summary>True when the trimmed line t sets Key.</summary>
+    Private Function EChiave(ByVal t As String) As Boolean
+        Return t.Contains("=") AndAlso String.Compare(t.Substring(0, t.IndexOf("="c)).Trim, Key, True) = 0
+    End Function
 End Class
