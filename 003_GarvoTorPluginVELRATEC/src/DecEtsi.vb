@@ -82,12 +82,8 @@ Public Class DecEtsi
         e.Handled = True
         If colonna < primacol Then colonna = primacol
         If colonna > cifre.Count - 1 Then Return False
-        If e.KeyChar = " "c Or e.KeyChar = ControlChars.Back Then
-            pos = 0
-        Else
-            pos = visu.FindCar(CStr(UCase(e.KeyChar)))
-            If pos <= 0 Then Return False
-        End If
+        pos = PosizioneTasto(visu, e.KeyChar)
+        If pos < 0 Then Return False
         cifre.Item(colonna) = pos
         CaricaCifre(griglia, cifre, visu)
         If colonna < cifre.Count - 1 Then griglia.CurrentCell = New DataGridCell(0, colonna + 1)

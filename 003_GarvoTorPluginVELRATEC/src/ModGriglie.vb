@@ -47,6 +47,17 @@ Friend Module ModGriglie
         Next
     End Sub
 
+    ''' <summary>
+    ''' The position in visu of the key typed on a grid of notes or digits: 0 (blank) for space or
+    ''' backspace, -1 for a key that is no character of visu.
+    ''' </summary>
+    Friend Function PosizioneTasto(ByVal visu As CollectionRENRILIO, ByVal tasto As Char) As Integer
+        If tasto = " "c Or tasto = ControlChars.Back Then Return 0
+        Dim pos As Integer = visu.FindCar(CStr(UCase(tasto)))
+        If pos <= 0 Then Return -1
+        Return pos
+    End Function
+
     ''' <summary>Places a caption at (x, y) and its box after it, in contenitore.</summary>
     Friend Sub DisponiCampo(ByVal contenitore As Control, ByVal etichetta As Label, ByVal casella As Control, ByVal x As Integer, ByVal y As Integer, ByVal larghezza As Integer)
         etichetta.SetBounds(x, y + 3, larghezza, 20)

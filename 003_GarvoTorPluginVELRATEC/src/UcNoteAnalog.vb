@@ -93,12 +93,8 @@ Public Class UcNoteAnalog
             durata.Item(colonna - 1) = NuovaDurata(CLng(durata.Item(colonna - 1)), e.KeyChar, NuovaCella)
             NuovaCella = False
         Else
-            If e.KeyChar = " "c Or e.KeyChar = ControlChars.Back Then
-                pos = 0
-            Else
-                pos = ConstNoteVisu.FindCar(CStr(UCase(e.KeyChar)))
-                If pos <= 0 Then Exit Sub
-            End If
+            pos = PosizioneTasto(ConstNoteVisu, e.KeyChar)
+            If pos < 0 Then Exit Sub
             note.Item(colonna - 1) = pos
         End If
         CaricaCella(colonna - 1)
