@@ -23,10 +23,7 @@ Public Class ProgramTests
         Dim app As String = AppDomain.CurrentDomain.BaseDirectory
         File.Copy(Path.Combine(app, "lng.dat"), Path.Combine(d, "lng.dat"))
         For Each cartella As String In {"img", "Help"}
-            Directory.CreateDirectory(Path.Combine(d, cartella))
-            For Each f As String In Directory.GetFiles(Path.Combine(app, cartella))
-                File.Copy(f, Path.Combine(d, cartella, Path.GetFileName(f)))
-            Next
+            PluginFinestra.Copia(Path.Combine(app, cartella), Path.Combine(d, cartella))
         Next
         Firmware("FWPROVA")
         PlugIn("PROVA", "PROVA1", "0", "FWPROVA")
