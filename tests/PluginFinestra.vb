@@ -119,6 +119,42 @@ Public MustInherit Class PluginFinestra
         Return f
     End Function
 
+    Protected Function Apri(Of T As Form)(ByVal pagina As Integer) As T
+        Clicca(Nodo(pagina))
+        Return CType(Figlio(pagina), T)
+    End Function
+
+    ''' <summary>File > Save, File > New, File > Open of the saved file, then the page again.</summary>
+    Protected Function Riapri(Of T As Form)(ByVal pagina As Integer) As T
+        azioni.Enqueue(Scegli(MdiFrmPrinc.SaveFileDialog1, Path.Combine(d, "Cfg", "pagine")))
+        MdiFrmPrinc.MnuSave.PerformClick()
+        MdiFrmPrinc.MnuNew.PerformClick()
+        azioni.Enqueue(Scegli(MdiFrmPrinc.OpenFileDialog1, Path.Combine(d, "Cfg", "pagine_V07.WARD")))
+        MdiFrmPrinc.MnuOpen.PerformClick()
+        Return Apri(Of T)(pagina)
+    End Function
+
+    ''' <summary>Raises a control's event as Windows Forms does, through its protected On method.</summary>
+    Protected Shared Sub Evento(ByVal c As Control, ByVal metodo As String, ByVal e As EventArgs)
+        c.GetType.GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, New Object() {e})
+    End Sub
+
+    ''' <summary>
+    ''' Types the text into a cell of an edit column and leaves the cell with the key (Enter, Tab)
+    ''' or, with none, by choosing another cell: each commits the text.
+    ''' </summary>
+    Protected Shared Sub ScriviCella(ByVal griglia As GridEx, ByVal riga As Integer, ByVal colonna As Integer, ByVal testo As String, Optional ByVal tasto As Keys = Keys.None)
+        griglia.CurrentCell = New DataGridCell(riga, colonna)
+        Dim casella As TextBox = CType(griglia.TableStyles(0).GridColumnStyles(colonna), RENRILIOEditTextBoxColumn).TextMod
+        casella.Text = testo
+        Evento(casella, "OnKeyPress", New KeyPressEventArgs(testo(0)))
+        If tasto = Keys.None Then
+            griglia.CurrentCell = New DataGridCell(If(riga = 0, 1, 0), colonna)
+        Else
+            GetType(GridEx).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(griglia, New Object() {tasto})
+        End If
+    End Sub
+
     Protected Function Figlio(ByVal tag As Integer) As Form
         Return MdiFrmPrinc.MdiChildren.FirstOrDefault(Function(f) CStr(f.Tag) = CStr(tag))
     End Function

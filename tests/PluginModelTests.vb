@@ -54,6 +54,9 @@ Public Class PluginModelTests
         cf.MsgOperativi.stringa(4) = "CANALE"
         cf.visualizzazioni.visualizzazione_S(0) = "HELLO"
         cf.parametri.Password = "12345"
+        cf.messaggiSMS.SMS(14) = "AT BASE"
+        cf.Targa.ListaMezzi(7) = "TRUCK"
+        cf.Targa.CodiceMezzi(7) = "T"
     End Sub
 
     Private Shared Sub Verifica(ByVal cf As Parametri_Radio_Cassetto)
@@ -66,6 +69,9 @@ Public Class PluginModelTests
         Assert.Equal("HELLO", Trim(cf.visualizzazioni.visualizzazione_S(0)))
         Assert.Equal("12345", cf.parametri.Password)
         Assert.Equal(2, CInt(cf.parametri.banda))
+        Assert.Equal("AT BASE", Trim(cf.messaggiSMS.SMS(14)))
+        Assert.Equal("TRUCK", Trim(cf.Targa.ListaMezzi(7)))
+        Assert.Equal("T", cf.Targa.CodiceMezzi(7))
     End Sub
 
     <Fact>

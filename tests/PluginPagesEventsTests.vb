@@ -13,7 +13,7 @@ Imports GarvoTor.Plugin_VELRATEC
 Public Class PluginPagesEventsTests
     Inherits PluginFinestra
 
-    Private Function Apri(Of T As Form)(ByVal n As Integer) As T
+    Private Shadows Function Apri(Of T As Form)(ByVal n As Integer) As T
         Avvia()
         Clicca(Nodo(n))
         Return CType(Figlio(n), T)

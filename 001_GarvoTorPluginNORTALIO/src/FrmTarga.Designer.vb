@@ -23,9 +23,9 @@ Partial Class FrmTarga
 
     Friend WithEvents DataColumn2 As System.Data.DataColumn
 
-    Friend WithEvents EmcDataGridTableStyle1 As GarvoTor.EMCDataGridTableStyle
-    Friend WithEvents EmcEditTextBoxColumn1 As GarvoTor.EMCEditTextBoxColumn
-    Friend WithEvents EmcEditTextBoxColumn2 As GarvoTor.EMCEditTextBoxColumn
+    Friend WithEvents EmcDataGridTableStyle1 As GarvoTor.RENRILIODataGridTableStyle
+    Friend WithEvents EmcEditTextBoxColumn1 As GarvoTor.RENRILIOEditTextBoxColumn
+    Friend WithEvents EmcEditTextBoxColumn2 As GarvoTor.RENRILIOEditTextBoxColumn
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
@@ -33,9 +33,9 @@ Partial Class FrmTarga
         Me.DTTarga = New System.Data.DataTable
         Me.DataColumn1 = New System.Data.DataColumn
         Me.DataColumn2 = New System.Data.DataColumn
-        Me.EmcDataGridTableStyle1 = New GarvoTor.EMCDataGridTableStyle
-        Me.EmcEditTextBoxColumn1 = New GarvoTor.EMCEditTextBoxColumn
-        Me.EmcEditTextBoxColumn2 = New GarvoTor.EMCEditTextBoxColumn
+        Me.EmcDataGridTableStyle1 = New GarvoTor.RENRILIODataGridTableStyle
+        Me.EmcEditTextBoxColumn1 = New GarvoTor.RENRILIOEditTextBoxColumn
+        Me.EmcEditTextBoxColumn2 = New GarvoTor.RENRILIOEditTextBoxColumn
         Me.Panel3 = New System.Windows.Forms.Panel
         Me.DSTarga = New System.Data.DataSet
         Me.GroupBox1.SuspendLayout()

@@ -90,20 +90,25 @@ Public Class StrTarga
             recnum = LocalMapSrec.cercaindy("lista_mezzi")
 
 
-            For cntr1 = 0 To 7
-                ' Each name has a fixed 20-byte slot, so the eight names span 160 bytes from the
-                ' address of lista_mezzi.
-                LocalMapSrec.ScriviLeggiStringaDaVisuAddr(recnum, ListaMezzi.Item(cntr1), 20, scrivi)
-                recnum = recnum + 20
-            Next
+            ' A firmware whose map lacks the tag (-1) gets nothing, as in StrSMS.
+            If recnum <> -1 Then
+                For cntr1 = 0 To 7
+                    ' Each name has a fixed 20-byte slot, so the eight names span 160 bytes from the
+                    ' address of lista_mezzi.
+                    LocalMapSrec.ScriviLeggiStringaDaVisuAddr(recnum, ListaMezzi.Item(cntr1), 20, scrivi)
+                    recnum = recnum + 20
+                Next
+            End If
 
             recnum = LocalMapSrec.cercaindy("lettera_mezzi")
 
-            For cntr1 = 0 To 7
-                ' Each vehicle code gets a single byte.
-                LocalMapSrec.ScriviLeggiStringaDaVisuAddr(recnum, CodiceMezzi.Item(cntr1), 1, scrivi)
-                recnum = recnum + 1
-            Next
+            If recnum <> -1 Then
+                For cntr1 = 0 To 7
+                    ' Each vehicle code gets a single byte.
+                    LocalMapSrec.ScriviLeggiStringaDaVisuAddr(recnum, CodiceMezzi.Item(cntr1), 1, scrivi)
+                    recnum = recnum + 1
+                Next
+            End If
 
         Catch
             ControllaErrori("Sub WriteReadSrecord of Class StrTarga")

@@ -52,6 +52,9 @@ Public Module GestForm
         ConstFrmStampaLista = 38
         ConstFrmEventiUguali = 39
         ConstPrgBDM = 40
+        ConstFrmSMS = 41
+        ConstFrmTarga = 42
+        ConstFrmStati = 43
     End Enum
     ''' <summary>
     ''' Passed to the programming dialogs to choose a standard programming run or an update.
@@ -231,6 +234,21 @@ Public Module GestForm
                         frmPassata.MdiParent = MdiFrmPrinc
                         frmPassata = DimensionaForm(frmPassata)
                         frmPassata.inizializza(cf.visualizzazioni, 16)
+                    Case FormNumber.ConstFrmSMS
+                        frmPassata = New FrmSMS
+                        frmPassata.MdiParent = MdiFrmPrinc
+                        frmPassata = DimensionaForm(frmPassata)
+                        frmPassata.inizializza(cf.messaggiSMS)
+                    Case FormNumber.ConstFrmTarga
+                        frmPassata = New FrmTarga
+                        frmPassata.MdiParent = MdiFrmPrinc
+                        frmPassata = DimensionaForm(frmPassata)
+                        frmPassata.inizializza(cf.Targa)
+                    Case FormNumber.ConstFrmStati
+                        frmPassata = New FrmStati
+                        frmPassata.MdiParent = MdiFrmPrinc
+                        frmPassata = DimensionaForm(frmPassata)
+                        frmPassata.inizializza()
                     Case FormNumber.ConstFrmParamCassetto
                         frmPassata = New FrmParamCassetto
                         frmPassata.MdiParent = MdiFrmPrinc

@@ -20,6 +20,8 @@ Public Class Parametri_Radio_Cassetto
     Public Timer As StrTimer
     Public FreqShift As StrFreqParticolari
     Public FreqPLL1 As StrFreqParticolari
+    Public messaggiSMS As StrSMS
+    Public Targa As StrTarga
 
     'CREA I PARAMETRI DI DEFAULT DEL CASSETTO
     Public Sub inizializza()
@@ -142,6 +144,11 @@ Public Class Parametri_Radio_Cassetto
             FreqPLL1 = New StrFreqParticolari
             FreqPLL1.Clearall()
             FreqPLL1.inizializza(50)
+
+            messaggiSMS = New StrSMS
+            messaggiSMS.inizializza(15)
+            Targa = New StrTarga
+            Targa.inizializza()
 
             ' CompatibilitaGenerica runs again at the end of Compatibilita, so any check added
             ' there applies both to new modules and to loaded ones.
@@ -350,6 +357,8 @@ Public Class Parametri_Radio_Cassetto
             Me.MenuImpost.WriteReadSrecord(SrecdaScaricare, _
                                            Me.MsgOperativi, _
                                           SelectWrite)
+            Me.messaggiSMS.WriteReadSrecord(SrecdaScaricare, SelectWrite)
+            Me.Targa.WriteReadSrecord(SrecdaScaricare, SelectWrite)
         Catch
             ControllaErrori("Sub LeggiEScriviCassettoinSrecord of Class Parametri_Radio_Cassetto")
         End Try
@@ -462,7 +471,8 @@ Public Class Parametri_Radio_Cassetto
             Dim conta As Boolean
             ' Every table of this module is named "EMC_" & ID & "_" plus a suffix, so two modules
             ' with different IDs can share one DataSet. These suffixes must match the ones checked
-            ' in VerificaCorrettezzaTabelle.
+            ' in VerificaCorrettezzaTabelle, but SMS and Targa: a file saved before them lacks them,
+            ' and their readers then keep the defaults.
             prefix = "EMC_" & ParCass.ID
             prefix = prefix & "_"
             Try
@@ -524,6 +534,10 @@ Public Class Parametri_Radio_Cassetto
                 If conta = True Then conta = Me.FreqShift.SalvaLeggiDBFreqPart(prefix & "FreqShift", ds, Me.FreqShift, salva)
 
                 If conta = True Then conta = Me.FreqPLL1.SalvaLeggiDBFreqPart(prefix & "FreqPLL1", ds, Me.FreqPLL1, salva)
+
+                If conta = True Then conta = Me.messaggiSMS.SalvaLeggiDBSMS(prefix & "SMS", ds, salva)
+
+                If conta = True Then conta = Me.Targa.SalvaLeggiDBTarga(prefix & "Targa", ds, salva)
 
 
                 If conta = True Then
