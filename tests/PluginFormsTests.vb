@@ -23,7 +23,7 @@ Public Class PluginFormsTests
                        End Sub)
         Assert.False(plug.Execute("APRI", ""))
         plug.ScambioForms().ShowDialog()
-        Assert.Equal({"&File|F&irmware|&Options|&Window|&?", "General:3|Channels:5|Events and actions:4|Selective calls:6|Sounds and display:4|Radio settings:5|Radio:3", "Firmware : WWSTDY07|User : PROVA|9"}, visto)
+        Assert.Equal({"&File|F&irmware|&Options|&Window|&?", "General:4|Channels:5|Events and actions:4|Selective calls:8|Sounds and display:4|Radio settings:5|Radio:3", "Firmware : WWSTDY07|User : PROVA|9"}, visto)
         Assert.Equal({"Close the radio editor? Unsaved changes are lost."}, messaggi)
         Assert.False(MdiFrmPrinc.Visible)
     End Sub
