@@ -237,4 +237,47 @@ Public Class PluginFormsTests
             f.Dispose()
         Next
     End Sub
+
+    ''' <summary>File > Import (superuser): the dialog lists the DOS files of Cfg, the chosen one is converted and the General page opens.</summary>
+    <Fact>
+    Public Sub J16_ImportListsTheDosFilesAndConvertsTheChosenOne()
+        ModPlugFirmVeicolare.Superutente = 1
+        Avvia()
+        Dim f As String = Path.Combine(d, "Cfg", "vecchia.0e6")
+        File.Move(PluginModelTests.FileDos("WWSTDY06"), f)
+        FileWard("NUOVO")
+        Dim elencati As New List(Of String)
+        azioni.Enqueue(Sub(x)
+                           Dim vista = CType(GetType(FileDialog).GetField("mwfFileView", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(MdiFrmPrinc.OpenFileDialog1), ListView)
+                           elencati.AddRange(vista.Items.Cast(Of ListViewItem).Select(Function(r) r.Text))
+                           Scegli(MdiFrmPrinc.OpenFileDialog1, f)(x)
+                       End Sub)
+        MdiFrmPrinc.MnuImpCfg.PerformClick()
+        Assert.Equal({"vecchia.0e6"}, elencati)
+        Assert.Equal("BASE", cf.Canali(1).NomeCH)
+        Assert.Equal("CLIENT", cf.parametri.cliente_s)
+        Assert.NotNull(Figlio(29))
+        Assert.Empty(messaggi)
+    End Sub
+
+    ''' <summary>File > Delete: the module erased in the list loses its index row and its data tables in the file.</summary>
+    <Fact>
+    Public Sub J17_DeleteRemovesTheModuleAndItsTablesFromTheFile()
+        Avvia()
+        Dim f As String = FileWard("PRIMO", "SECONDO")
+        azioni.Enqueue(Scegli(MdiFrmPrinc.OpenFileDialog1, f))
+        azioni.Enqueue(Sub(x)
+                           Dim fi As FrmIndiceTabella = CType(x, FrmIndiceTabella)
+                           fi.TblIndice.CurrentCell = New DataGridCell(1, 1)
+                           fi.CmdErase.PerformClick()
+                           fi.CmdEsc.PerformClick()
+                       End Sub)
+        MdiFrmPrinc.MnuCancCfg.PerformClick()
+        Dim ds As New DataSet
+        Assert.True(ClsConf.ApriDB(f, ds))
+        Dim resta As String = CStr(ds.Tables("Indice").Rows.Cast(Of DataRow).Single()("ID"))
+        Assert.Equal("PRIMO", CStr(ds.Tables("Indice").Rows(0)("NomeCassetto")))
+        Assert.All(ds.Tables.Cast(Of DataTable).Where(Function(t) t.TableName.StartsWith("EMC_")), Sub(t) Assert.StartsWith("EMC_" & resta, t.TableName))
+        Assert.Equal(1, messaggi.Count)
+    End Sub
 End Class

@@ -166,7 +166,7 @@ Public Class PluginModelTests
     ''' at 1749, customer at 15), channel records of 639 bytes, message records of 640 bytes from
     ''' record 750 (text at 92).
     ''' </summary>
-    Private Shared Function FileDos(ByVal firmware As String) As String
+    Friend Shared Function FileDos(ByVal firmware As String) As String
         Dim b(640000 + 1920 - 1) As Byte
         Dim metti = Sub(pos As Integer, testo As String) System.Text.Encoding.ASCII.GetBytes(testo).CopyTo(b, pos)
         metti(640000 + 1749, firmware)

@@ -607,7 +607,7 @@ Partial Public Class MdiFrm
         CloseAllChild()
 
         OpenFileDialog1.InitialDirectory = DirFileCfg
-        OpenFileDialog1.Filter = " (*.0e6)|*EstensioneConfig"
+        OpenFileDialog1.Filter = " (*.0e6)|*." & EstensioneConfig
         OpenFileDialog1.DefaultExt = "*.0e6"
         OpenFileDialog1.FileName = "*.0e6"
         OpenFileDialog1.Multiselect = False
@@ -1260,7 +1260,7 @@ Partial Public Class MdiFrm
 
             OpenFileDialog1.InitialDirectory = DirFileCfg
             OpenFileDialog1.Title = LeggiStr(10, nometabpag)
-            OpenFileDialog1.Filter = "(*.RENRILIO)|*& EstensioneFileCfg"
+            OpenFileDialog1.Filter = "(*.RENRILIO)|*" & EstensioneFileCfg
 
             OpenFileDialog1.DefaultExt = ".WARD"
             OpenFileDialog1.FileName = "*.WARD"

@@ -92,7 +92,7 @@ Public Class ClsListaCassetti
 
             ' The table prefix is read from the row before the index rows are removed. Every table
             ' whose name starts with it is dropped.
-            Dim Tmp As String = "RENRILIO_" & CStr(listaCfg(0)("ID"))
+            Dim Tmp As String = "EMC_" & CStr(listaCfg(0)("ID"))
 
             For i As Integer = 0 To listaCfg.Length - 1
                 ds.Tables("Indice").Rows.Remove(listaCfg(i))
