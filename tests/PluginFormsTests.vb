@@ -280,4 +280,19 @@ Public Class PluginFormsTests
         Assert.All(ds.Tables.Cast(Of DataTable).Where(Function(t) t.TableName.StartsWith("EMC_")), Sub(t) Assert.StartsWith("EMC_" & resta, t.TableName))
         Assert.Equal(1, messaggi.Count)
     End Sub
+
+    ''' <summary>F1: the window and its pages point their help at a topic of the shipped help file (Mono's HelpProvider shows none).</summary>
+    <Fact>
+    Public Sub J18_HelpPointsTheWindowAndItsPagesAtTopicsOfTheShippedHelpFile()
+        Dim uscita As String = Path.GetDirectoryName(Path.GetDirectoryName(Path.GetDirectoryName(PluginModelTests.FileImmagine())))
+        Copia(Path.Combine(uscita, "Plugin", "VELRATEC", "Help"), Path.Combine(d, "Plugin", "VELRATEC", "Help"))
+        Avvia()
+        Clicca(Nodo(24))
+        Dim pagina As FrmSuoni = CType(Figlio(24), FrmSuoni)
+        For Each aiuto As KeyValuePair(Of Form, HelpProvider) In {New KeyValuePair(Of Form, HelpProvider)(MdiFrmPrinc, MdiFrmPrinc.HelpProvider1), New KeyValuePair(Of Form, HelpProvider)(pagina, pagina.HelpProvider1)}
+            Dim guida As String = aiuto.Value.HelpNamespace.Replace("\", "/")
+            Assert.Equal(Path.Combine(d, "Plugin", "VELRATEC", "Help", "9SW0YWW4ENG.chm"), guida)
+            Assert.Contains("/" & aiuto.Value.GetHelpKeyword(aiuto.Key), Text.Encoding.ASCII.GetString(File.ReadAllBytes(guida)))
+        Next
+    End Sub
 End Class

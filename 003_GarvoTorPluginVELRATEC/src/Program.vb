@@ -1054,7 +1054,7 @@ Module Program
         'associa l'help dei controlli della form
         If File.Exists(DirCorrente & "Help\9SW0YWW" & CStr(4) & lingua & ".chm") Then
             ' The help file for the current lingua is used if it exists, otherwise the ITA one,
-            ' both named Help\VELRATEC plus the language and .chm under DirCorrente. HProv is late
+            ' both named Help\9SW0YWW4 plus the language and .chm under DirCorrente. HProv is late
             ' bound and needs HelpNamespace, SetHelpNavigator and SetHelpKeyword.
             HProv.HelpNamespace = DirCorrente & "Help\9SW0YWW" & CStr(4) & lingua & ".chm"
         Else
