@@ -37,6 +37,7 @@ Public MustInherit Class PluginFinestra
         MdiFrmPrinc = Nothing
         Chiudi.Dispose()
         ModPlugFirmVeicolare.Superutente = 0
+        NomeFileConfigurazioneTmp = ""
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", xdg)
     End Sub
 
