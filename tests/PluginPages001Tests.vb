@@ -76,7 +76,9 @@ Public Class PluginPages001Tests
         File.WriteAllText(Path.Combine(cartella, "f.s19"), "S325" & New String("0"c, 72) & "DA" & vbLf)
         Dim ms As New MapSrec
         Assert.True(ms.ApriMapSrec(Path.Combine(cartella, "f.map"), Path.Combine(cartella, "f.s19")))
-        Call New StrTarga().WriteReadSrecord(ms, True)
+        Dim targa As New StrTarga
+        targa.inizializza()
+        targa.WriteReadSrecord(ms, True)
         Dim letto As String = ""
         ms.srec.LeggiStringSrec(letto, 0, 32)
         Assert.Equal(New String(Chr(0), 32), letto)
