@@ -28,7 +28,7 @@ Public MustInherit Class PluginFinestra
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(d, "utente"))
         Copia(Path.Combine(PluginModelTests.Radice(), "install", "Plugin", "VELRATEC"), Path.Combine(d, "Plugin", "VELRATEC"))
         File.Copy(GetType(MdiFrm).Assembly.Location, Path.Combine(d, "Plugin", "VELRATEC", "GarvoTorPluginVELRATEC.DLL"))
-        Copia(Path.GetDirectoryName(Path.GetDirectoryName(PluginModelTests.FileImmagine())), Path.Combine(d, "Firmware"))
+        Copia(Path.Combine(PluginModelTests.Uscita(), "Firmware"), Path.Combine(d, "Firmware"))
         Directory.CreateDirectory(Path.Combine(d, "Cfg"))
     End Sub
 

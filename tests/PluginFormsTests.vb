@@ -284,7 +284,7 @@ Public Class PluginFormsTests
     ''' <summary>F1: the window and its pages point their help at a topic of the shipped help file (Mono's HelpProvider shows none).</summary>
     <Fact>
     Public Sub J18_HelpPointsTheWindowAndItsPagesAtTopicsOfTheShippedHelpFile()
-        Dim uscita As String = Path.GetDirectoryName(Path.GetDirectoryName(Path.GetDirectoryName(PluginModelTests.FileImmagine())))
+        Dim uscita As String = PluginModelTests.Uscita()
         Copia(Path.Combine(uscita, "Plugin", "VELRATEC", "Help"), Path.Combine(d, "Plugin", "VELRATEC", "Help"))
         Avvia()
         Clicca(Nodo(24))

@@ -27,10 +27,15 @@ Public Class PluginModelTests
         ModulePrinc.cf.NuovoCassetto()
     End Sub
 
+    ''' <summary>The program's output folder, of the tests' own configuration.</summary>
+    Friend Shared Function Uscita() As String
+        Dim configurazione As String = Path.GetFileName(Path.GetDirectoryName(AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)))
+        Return Path.Combine(Radice(), "002_GarvoTorMdi9SW0PWW0", "src", "bin", configurazione, "net48")
+    End Function
+
     ''' <summary>The .cry image the build writes into the program's output folder.</summary>
     Friend Shared Function FileImmagine() As String
-        Dim configurazione As String = Path.GetFileName(Path.GetDirectoryName(AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)))
-        Return Path.Combine(Radice(), "002_GarvoTorMdi9SW0PWW0", "src", "bin", configurazione, "net48", "Firmware", "WWSTDY07", "WWSTDY07.cry")
+        Return Path.Combine(Uscita(), "Firmware", "WWSTDY07", "WWSTDY07.cry")
     End Function
 
     Private Shared Function ImmagineFirmware() As MapSrec

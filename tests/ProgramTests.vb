@@ -333,7 +333,7 @@ Public Class ProgramTests
     ''' </summary>
     <Fact>
     Public Sub ClickOnTheShippedFirmwareRunsThePlugInOfItsFolderUpToTheActivationCheck()
-        Dim uscita As String = Path.GetDirectoryName(Path.GetDirectoryName(Path.GetDirectoryName(PluginModelTests.FileImmagine())))
+        Dim uscita As String = PluginModelTests.Uscita()
         Dim cartella As String = Path.Combine(uscita, "Plugin", "VELRATEC")
         Assert.True(File.Exists(Path.Combine(cartella, "GarvoTorPluginVELRATEC.DLL")))
         Assert.False(File.Exists(Path.Combine(cartella, "GarvoTor.dll")))

@@ -15,7 +15,7 @@ Public Class ProgrammingTests
     Inherits PluginFinestra
 
     Public Sub New()
-        Dim uscita As String = Path.GetDirectoryName(Path.GetDirectoryName(Path.GetDirectoryName(PluginModelTests.FileImmagine())))
+        Dim uscita As String = PluginModelTests.Uscita()
         Copia(Path.Combine(uscita, "Plugin", "VELRATEC", "BDM"), Path.Combine(d, "Plugin", "VELRATEC", "BDM"))
         File.Copy(Path.Combine(uscita, "dbMatr.ini"), d & "dbMatr.ini")
     End Sub
