@@ -137,7 +137,7 @@ Public MustInherit Class PluginFinestra
 
     ''' <summary>Raises a control's event as Windows Forms does, through its protected On method.</summary>
     Protected Shared Sub Evento(ByVal c As Control, ByVal metodo As String, ByVal e As EventArgs)
-        c.GetType.GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, New Object() {e})
+        c.GetType.GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, New Type() {e.GetType}, Nothing).Invoke(c, New Object() {e})
     End Sub
 
     ''' <summary>

@@ -15,25 +15,19 @@ Public Class PluginPagesEventsTests
 
     Private Shadows Function Apri(Of T As Form)(ByVal n As Integer) As T
         Avvia()
-        Clicca(Nodo(n))
-        Return CType(Figlio(n), T)
+        Return MyBase.Apri(Of T)(n)
     End Function
-
-    ''' <summary>Raises a control's own event through its On... method, as Windows Forms does.</summary>
-    Private Shared Sub Alza(ByVal c As Control, ByVal metodo As String, ByVal e As EventArgs)
-        c.GetType.GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, New Type() {e.GetType}, Nothing).Invoke(c, New Object() {e})
-    End Sub
 
     ''' <summary>A key as the message loop hands it on: PreProcessMessage (command and dialog keys), else KeyDown.</summary>
     Private Shared Sub Premi(ByVal c As Control, ByVal k As Keys)
         Dim m As Message = Message.Create(c.Handle, &H100, New IntPtr(CInt(k)), IntPtr.Zero)
-        If Not c.PreProcessMessage(m) Then Alza(c, "OnKeyDown", New KeyEventArgs(k))
+        If Not c.PreProcessMessage(m) Then Evento(c, "OnKeyDown", New KeyEventArgs(k))
         Application.DoEvents()
     End Sub
 
     Private Shared Sub Mouse(ByVal c As Control, ByVal x As Integer, ByVal y As Integer, ByVal ParamArray metodi() As String)
         For Each metodo As String In metodi
-            Alza(c, metodo, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
+            Evento(c, metodo, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
         Next
     End Sub
 
@@ -306,7 +300,7 @@ Public Class PluginPagesEventsTests
         azioni.Enqueue(Sub(f)
                            Dim lista As FrmListaMenu = CType(f, FrmListaMenu)
                            lista.LstAzMenu.SelectedIndex = 3
-                           Alza(lista.LstAzMenu, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                           Evento(lista.LstAzMenu, "OnKeyDown", New KeyEventArgs(Keys.Enter))
                        End Sub)
         Premi(p.TblImpMenu, Keys.Enter)
         Assert.Equal(203, CInt(cf.MenuImpost.MenuImpostazioni(4)))
