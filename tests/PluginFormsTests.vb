@@ -119,6 +119,41 @@ Public Class PluginFormsTests
         Assert.Equal("ATTUALE", ApriDaLista(Sub(fi) tasto.Invoke(fi.TblIndice, New Object() {Keys.Escape})))
     End Sub
 
+    ''' <summary>
+    ''' In the window shown modal as the program shows it, the module list ends with Return on row 2
+    ''' and with Escape after File > Open, and with Escape after File > Delete: each time the window
+    ''' is enabled again.
+    ''' </summary>
+    <Fact>
+    Public Sub J7_TheWindowIsEnabledAgainAfterTheModuleListEnds()
+        Dim tasto As Reflection.MethodInfo = GetType(GridEx).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim visto As New List(Of String)
+        Avvia(False)
+        Dim f As String = FileWard("PRIMO", "SECONDO", "TERZO")
+        Dim lista = Function(k As Keys) Sub(x As Form)
+                                            Dim fi As FrmIndiceTabella = CType(x, FrmIndiceTabella)
+                                            fi.TblIndice.CurrentCell = New DataGridCell(1, 1)
+                                            tasto.Invoke(fi.TblIndice, New Object() {k})
+                                        End Sub
+        azioni.Enqueue(Sub(m) m.BeginInvoke(New Action(Sub()
+                                                           For Each k As Keys In {Keys.Enter, Keys.Escape}
+                                                               azioni.Enqueue(Scegli(MdiFrmPrinc.OpenFileDialog1, f))
+                                                               azioni.Enqueue(lista(k))
+                                                               MdiFrmPrinc.MnuOpen.PerformClick()
+                                                               visto.Add(cf.ParCass.nomecassetto & " " & MdiFrmPrinc.Enabled)
+                                                           Next
+                                                           azioni.Enqueue(lista(Keys.Escape))
+                                                           MdiFrmPrinc.MnuCancCfg.PerformClick()
+                                                           visto.Add(CStr(MdiFrmPrinc.Enabled))
+                                                           ' A window left disabled would not close.
+                                                           MdiFrmPrinc.Enabled = True
+                                                           MdiFrmPrinc.MnuExit.PerformClick()
+                                                       End Sub)))
+        plug.Execute("APRI", "")
+        plug.ScambioForms().ShowDialog()
+        Assert.Equal({"SECONDO True", "SECONDO True", "True"}, visto)
+    End Sub
+
     <Fact>
     Public Sub J8_SaveAsksANameWithTheFirmwareSuffixAndSaveAsWritesAnother()
         Avvia()

@@ -164,6 +164,17 @@ Public Class PluginViewsTests
         Assert.Equal("123", ds.Tables(0).Rows(0).Item(1))
     End Sub
 
+    ''' <summary>Digits typed after another entry is chosen on the list start at its first digit.</summary>
+    <Fact>
+    Public Sub FrmEncEtsi_ANewEntryTakesItsDigitsFromTheFirst()
+        Dim pagina As FrmEncEtsi = ApriPagina(GestForm.FormNumber.ConstFrmencEtsi)
+        pagina.TblEncETSI.CurrentCell = New DataGridCell(1, 1)
+        Tasti(AddressOf pagina.TblUCEncChiamato_KeyPress, "12345")
+        pagina.TblEncETSI.CurrentCell = New DataGridCell(2, 1)
+        Tasti(AddressOf pagina.TblUCEncChiamato_KeyPress, "90")
+        Assert.Equal({"12345", "90"}, {CStr(pagina.TblEncETSI(1, 1)), CStr(pagina.TblEncETSI(2, 1))})
+    End Sub
+
     <Fact>
     Public Sub FrmFrequenze_TypedFrequencyGoesIntoTheChannel()
         Dim cf As Parametri_Radio_Cassetto = ModulePrinc.cf

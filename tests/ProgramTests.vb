@@ -28,6 +28,7 @@ Public Class ProgramTests
         Firmware("FWPROVA")
         PlugIn("PROVA", "PROVA1", "0", "FWPROVA")
         AppDomain.CurrentDomain.SetData("PlugInProva", Nothing)
+        AppDomain.CurrentDomain.SetData("PlugInProvaRifiuta", Nothing)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -210,6 +211,18 @@ Public Class ProgramTests
         Assert.Single(modali)
     End Sub
 
+    ''' <summary>A plug-in that refuses to start, from a firmware leaf and as a direct start: the program says so and leaves no wait window.</summary>
+    <Fact>
+    Public Sub J4_J5_APlugInThatRefusesToStartLeavesNoWaitWindow()
+        PlugIn("DIRETTO", "DIRETTO2", "1")
+        AppDomain.CurrentDomain.SetData("PlugInProvaRifiuta", True)
+        Avvia()
+        Mouse("TreeView1_MouseDown", Nodo("FWPROVA"))
+        Mouse("TreeView1_MouseDown", Nodo("Plug-in DIRETTO2"))
+        Assert.Equal(2, messaggi.Count)
+        Assert.Empty(Application.OpenForms.OfType(Of FrmWait))
+    End Sub
+
     <Fact>
     Public Sub J6_ClickOnAGroupCollapsesAndExpandsIt()
         Avvia()
@@ -353,7 +366,7 @@ End Class
 ''' <summary>
 ''' The plug-in of the tests' plug-in folders: it keeps what the program hands it in the
 ''' AppDomain's data "PlugInProva" (firmware, user, superuser, port, action) and shows an empty
-''' window when asked to open.
+''' window when asked to open; it refuses to start while the data "PlugInProvaRifiuta" is set.
 ''' </summary>
 Public Class PlugInProva
     Implements ClsGlobalInterfaces.IPlugin
@@ -370,7 +383,7 @@ Public Class PlugInProva
 
     Public Function InizializzaPlugin(ByVal PercorsoGlobalpass As String, ByVal PercorsoPlugINSpass As String, ByVal PercorsoPluginpass As String, ByVal PercorsoFirmwares As String, ByVal PercorsoCfgpass As String, ByVal Linguapass As String, ByVal NOMEFIRMpass As String, ByVal Superuser As String, ByVal compass As String, ByVal SaveEnable As Integer, ByVal UserNamePass As String, ByVal DirGlobalImg As String, ByVal DirGlobalDLL As String, ByVal Listaprg As FirmPlugUtil.ClsPrg, ByVal Listafrm As FirmPlugUtil.ClsFrm) As Boolean Implements ClsGlobalInterfaces.IPlugin.InizializzaPlugin
         dati = {NOMEFIRMpass, UserNamePass, compass, Superuser, ""}
-        Return True
+        Return AppDomain.CurrentDomain.GetData("PlugInProvaRifiuta") Is Nothing
     End Function
 
     Public Function ScambioForms() As Form Implements ClsGlobalInterfaces.IPlugin.ScambioForms

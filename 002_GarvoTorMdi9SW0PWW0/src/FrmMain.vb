@@ -476,6 +476,7 @@ Public Class FrmMain
 
         Try
             If Not objPlugIn.InizializzaPlugin(DirPrinc, DirPlugIns, DirPlugInSelected, DirFirmwares, DirFileCfg, lingua, Nomefirmware, Superutente, ComPort, VerificaSeSalva, UserName, "", "", ListaPrg, ListaFrm) Then
+                FrmWaitObj.Dispose()
                 Return False
             End If
 
@@ -484,6 +485,7 @@ Public Class FrmMain
 
         Catch ex As Exception
             MessageBox.Show("Error performing calculation. Please ensure you have entered two integers in to the textboxes.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            FrmWaitObj.Dispose()
             Return False
         End Try
         FrmWaitObj.Dispose()
@@ -592,10 +594,12 @@ Public Class FrmMain
                 Try
                     If Not EseguiPluginDiretto(Indice1, "APRI", "") Then
                         Me.TreeView1.Enabled = True
+                        FrmWait1.Dispose()
                         Return False
                     End If
                 Catch ex As Exception
                     Me.TreeView1.Enabled = True
+                    FrmWait1.Dispose()
                     Return False
                 End Try
                 FrmWait1.Refresh()

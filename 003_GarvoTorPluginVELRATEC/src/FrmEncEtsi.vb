@@ -163,6 +163,11 @@ Public Class FrmEncEtsi
         If TblEncETSI.CurrentCell.ColumnNumber = 0 Then
             TblEncETSI.CurrentCell = New DataGridCell(TblEncETSI.CurrentCell.RowNumber, ColChiamato)
         End If
+        ' As on FrmDecEtsi, another entry is typed from its first digit.
+        If TblEncETSI.CurrentRowIndex <> riga Then
+            TblUCEncChiamato.CurrentCell = New DataGridCell(0, DecEtsi.PrimaCifra(StruttGen))
+            TblUCEncChiamante.CurrentCell = New DataGridCell(0, DecEtsi.PrimaCifra(StruttGen))
+        End If
         riga = TblEncETSI.CurrentRowIndex
         caricaframe(riga)
     End Sub

@@ -91,8 +91,10 @@ Public Class FrmIndiceTabella
 
 
        Private Sub CmdEsc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdEsc.Click
-           ' The form is disposed first; ListaSelezionata is then reset to -1 to mark that
-           ' nothing was chosen.
+           ' The form is closed and disposed first (a modal dialog only disposed leaves its owner
+           ' disabled under Mono); ListaSelezionata is then reset to -1 to mark that nothing was
+           ' chosen.
+           Me.Close()
            Me.Dispose(True)
            ListaSelezionata = -1
        End Sub
@@ -111,8 +113,10 @@ Public Class FrmIndiceTabella
 
                        ListaSelezionata = CollTemp.Item(TblIndice.CurrentCell.RowNumber) - 1
                        IDCassettoSelezionato = ModPlugFirmVeicolare.ListaCassetti(CollTemp.Item(TblIndice.CurrentCell.RowNumber) - 1).ID
-                       ' The form is hidden, not closed, so the selection stays readable in the
+                       ' Closed first, as a modal dialog only hidden leaves its owner disabled
+                       ' under Mono; hidden, not disposed, so the selection stays readable in the
                        ' public fields.
+                       Me.Close()
                        Me.Visible = False
                    ' Nomefirmware must be set before CambioFirmware so the switch targets this
                    ' configuration's firmware.
@@ -121,12 +125,14 @@ Public Class FrmIndiceTabella
                        ModPlugFirmVeicolare.CambioFirmware()
                        ListaSelezionata = CollTemp.Item(TblIndice.CurrentCell.RowNumber) - 1
                        IDCassettoSelezionato = ModPlugFirmVeicolare.ListaCassetti(CollTemp.Item(TblIndice.CurrentCell.RowNumber) - 1).ID
+                       Me.Close()
                        Me.Visible = False
                    Case ClsListaCassetti.TipoCompatibilita.CompatibileNonDiVersioneESpecifico
                        ModPlugFirmVeicolare.Nomefirmware = ModPlugFirmVeicolare.ListaCassetti(CollTemp.Item(TblIndice.CurrentCell.RowNumber) - 1).Firmware
                        ModPlugFirmVeicolare.CambioFirmware()
                        ListaSelezionata = CollTemp.Item(TblIndice.CurrentCell.RowNumber) - 1
                        IDCassettoSelezionato = ModPlugFirmVeicolare.ListaCassetti(CollTemp.Item(TblIndice.CurrentCell.RowNumber) - 1).ID
+                       Me.Close()
                        Me.Visible = False
 
                End Select
@@ -267,6 +273,7 @@ Public Class FrmIndiceTabella
                Case Keys.Back
                    EliminaCassetto()
                Case Keys.Escape
+                   Close()
                    Dispose(True)
                    ListaSelezionata = -1
            End Select
