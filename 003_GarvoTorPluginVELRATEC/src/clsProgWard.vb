@@ -49,8 +49,9 @@ Public Class ClsProgWard
     Public Sub ChiudiSerProg()
 
         Try
-            ' Errors are ignored, so this can be called when the port was never opened.
-            CommFront.loc485.Close()
+            ' Errors are ignored, so this can be called when the port was never opened. CloseCom
+            ' stops the port's reader before it closes the port, so none is left running.
+            CommFront.CloseCom()
             Try
                 CommFront.Dispose()
             Catch ex As Exception
