@@ -259,6 +259,7 @@ Public Class FrmMatricola
                 .ExecuteNonQuery()
             Catch ex As Exception
                 MessageBox.Show("Query Error", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                dbConConfig.Close()
                 Cursor.Current = Cursors.Default
                 Return False
             End Try
