@@ -449,10 +449,10 @@ Partial Public Class FrmParamHar
         TxtTimerAudio.SelectAll()
     End Sub
     Private Sub TxtTimerAudio_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtTimerAudio.TextChanged
-        ' This field uses CInt instead of Val and passes 255 to SoloNumeri.
+        ' This field passes 255 to SoloNumeri.
         TxtTimerAudio.Text = SoloNumeri(TxtTimerAudio.Text, 255)
         TxtTimerAudio.SelectionStart = TxtTimerAudio.TextLength
-        localstrutt.PRESET_TIMER_AUDIO_NO_CODA.Value = CInt(TxtTimerAudio.Text)
+        localstrutt.PRESET_TIMER_AUDIO_NO_CODA.Value = CInt(VB.Val(TxtTimerAudio.Text))
     End Sub
     Private Sub TxtTimCoda_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtTimCoda.Enter
         TxtTimCoda.SelectAll()
@@ -461,6 +461,6 @@ Partial Public Class FrmParamHar
         ' Passes 65535 to SoloNumeri, the widest of all the fields on this form.
         TxtTimCoda.Text = SoloNumeri(TxtTimCoda.Text, 65535)
         TxtTimCoda.SelectionStart = TxtTimCoda.TextLength
-        localstrutt.preset_timer_let_coda_etsi.value = CInt(TxtTimCoda.Text)
+        localstrutt.preset_timer_let_coda_etsi.value = CInt(VB.Val(TxtTimCoda.Text))
     End Sub
 End Class
