@@ -156,7 +156,7 @@ Partial Public Class FrmPowerOn
 			Call RiempiCombodaDb(CmbAlIn, 230, 231)
 			
 			LblRXConst.Text = LeggiStr(120, nometabpag)
-			Call AssegnaProprietaFont(FontSizeColor.LabelSmall, LblAlIn)
+			Call AssegnaProprietaFont(FontSizeColor.LabelSmall, LblRXConst)
 			CmbRXConst.Items.Clear()
 			Call RiempiCombodaDb(CmbRXConst, 260, 261)
 			
