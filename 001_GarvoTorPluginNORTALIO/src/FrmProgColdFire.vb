@@ -286,9 +286,9 @@ Public Class FrmProgColdFire
 
 
                     Application.DoEvents()
-                    ' The download runs only when fewer than five attempts were used. On USB
-                    ' the loop is skipped and the counter stays 0.
-                    If contatoreTentativi < 5 Then
+                    ' The download runs only when at most five failed attempts were counted. On
+                    ' USB the loop is skipped and the counter stays 0.
+                    If contatoreTentativi <= 5 Then
                         If Not ScaricaFirm(True, True, "", tempMapSrec, VerifyAbil) Then
                             Cursor.Current = Cursors.Default
                             MessageBox.Show(LeggiStr(104, nometabpag), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -307,10 +307,12 @@ Public Class FrmProgColdFire
                     End If
                 End If
             End If
-            Loc485.CloseCom()
-            Loc485.Dispose()
-            GC.ReRegisterForFinalize(Loc485)
-            Loc485 = Nothing
+            If Loc485 IsNot Nothing Then
+                Loc485.CloseCom()
+                Loc485.Dispose()
+                GC.ReRegisterForFinalize(Loc485)
+                Loc485 = Nothing
+            End If
             tempMapSrec = Nothing
             Frame1.Enabled = True
             Cursor.Current = Cursors.Default
@@ -368,7 +370,7 @@ Public Class FrmProgColdFire
             ' Only the first six characters of the name the target reports are compared. Any
             ' name other than WWSBOF switches the target to boot-only mode and resets it
             ' before programming.
-            If Scheda.Substring(0, 6) <> "WWSBOF" Then
+            If Scheda Is Nothing OrElse Scheda.Length < 6 OrElse Scheda.Substring(0, 6) <> "WWSBOF" Then
                 AggiornaMessaggioStato("Rebooting Target....Wait Please")
                 Application.DoEvents()
                 If Not Loc485.GestPerSoloBootProg(True) Then
@@ -499,10 +501,14 @@ Public Class FrmProgColdFire
         Next
         ' metto il goto alla prima routine
         indy = mapSrec.map.CercaCostante("FirstBoot_NormalPrg", tempVal)
-        Loc485.ScriviIndyRAM(indy, RamVuota, tempVal)
+        If indy <> -1 Then
+            Loc485.ScriviIndyRAM(indy, RamVuota, tempVal)
+        End If
         'sposto il vettore di init banco0
         indy = mapSrec.map.CercaCostante("FirstBoot_BootPrg", tempVal)
-        Loc485.ScriviIndyRAM(indy, RamVuota, tempVal)
+        If indy <> -1 Then
+            Loc485.ScriviIndyRAM(indy, RamVuota, tempVal)
+        End If
 
     End Sub
 
@@ -589,8 +595,9 @@ Public Class FrmProgColdFire
                         cf.ParCass.IDCassetto.value = CInt(Arrayattivita(ciclo))
                         Loc485.identif_Periferica = CInt(Arrayattivita(ciclo))
 
-                        CompilaSrec(cf, tempMapSrec)
-                        If Not ScaricaFirm(True, True, "", tempMapSrec, VerifyAbil) Then
+                        Dim compilato As Boolean = CompilaSrec(cf, tempMapSrec)
+                        If Not compilato OrElse Not ScaricaFirm(True, True, "", tempMapSrec, VerifyAbil) Then
+                            MessageBox.Show(LeggiStr(104, nometabpag) & " " & Arrayattivita(ciclo), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End If
                         System.Threading.Thread.Sleep(3000)
                     Next
@@ -599,10 +606,12 @@ Public Class FrmProgColdFire
 
             End If
 
-            Loc485.CloseCom()
-            Loc485.Dispose()
-            GC.ReRegisterForFinalize(Loc485)
-            Loc485 = Nothing
+            If Loc485 IsNot Nothing Then
+                Loc485.CloseCom()
+                Loc485.Dispose()
+                GC.ReRegisterForFinalize(Loc485)
+                Loc485 = Nothing
+            End If
 
             tempMapSrec = Nothing
 
@@ -611,6 +620,14 @@ Public Class FrmProgColdFire
             Cursor.Current = Cursors.Default
 
         Catch ex As Exception
+            Try
+                Loc485.CloseCom()
+            Catch exc As Exception
+            End Try
+            Try
+                Loc485.Dispose()
+            Catch exc As Exception
+            End Try
             Cursor.Current = Cursors.Default
             MessageBox.Show(LeggiStr(104, nometabpag), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Frame1.Enabled = True
