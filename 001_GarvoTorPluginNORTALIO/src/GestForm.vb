@@ -262,6 +262,8 @@ Public Module GestForm
                                         ' This dialog is modal, not an MDI child, so the
                                         ' positioning block below skips it.
                                         frm.ShowDialog(ModulePrinc.MdiFrmPrinc)
+                                        frm.Dispose()
+                                        ApriForm = True
                                     Case ModulePrinc.TypeOfError.Errors
                                 End Select
                             Else
@@ -279,6 +281,8 @@ Public Module GestForm
                                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                                 frm.inizializza()
                                 frm.ShowDialog(ModulePrinc.MdiFrmPrinc)
+                                frm.Dispose()
+                                ApriForm = True
                             Else
                                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                                 Exit Function
@@ -292,7 +296,7 @@ Public Module GestForm
                 End Select
             End If
 
-            If frm.isMDIChild = True Then
+            If Not IsNothing(frm) AndAlso frm.isMDIChild = True Then
                 ' A form that is already open is only repositioned. A new form is shown maximized
                 ' and is repositioned first only when ForzaRiposizionamento is set.
                 If ControllaSeAperto(frm.tag) Then
@@ -308,6 +312,7 @@ Public Module GestForm
                 If PortainPrimoPiano Then
                     frm.Focus()
                 End If
+                ApriForm = True
             End If
 
             Try
@@ -584,6 +589,7 @@ Public Module GestForm
 
             'eseguo il calcolo del crc
             CrcCalcolatoOk = SrecdaScaricare.srec.CalcolaCrc(n, p - 1, CRCCalcolato)
+            If Not CrcCalcolatoOk Then Return False
 
             'metto il quinto byte a 0
             CRCCalcolato(4) = 0
