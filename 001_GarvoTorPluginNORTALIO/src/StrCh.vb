@@ -159,12 +159,12 @@ Public Class StrCh
     'funzioni di compatibilità tra firmware
     Public Sub CorrezioneAutomAbilAss(ByRef strutt As Parametri_Radio_Cassetto)
         ' This clears association bits that point at events whose evento is 0, and clears all 180
-        ' bits of a channel missing either frequency. Only channels 1..128 are visited.
+        ' bits of a channel missing either frequency. Channels 1..256 are visited.
         Dim i As Long
         Dim nser As Long
         Dim temp As String
         Try
-            For i = 0 To 127
+            For i = 0 To 255
                 If i < 256 Then
                     ' A channel counts as programmed only when both rx and tx are non-zero.
                     ' ControllaValidita uses the same test.
