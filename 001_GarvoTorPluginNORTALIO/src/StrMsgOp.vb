@@ -56,7 +56,7 @@ Public Class StrMsgOp
                 Me.Tabella_Strin(i) = MyRdBStringhe.LeggiCampo(i, nometabpag, "NOMEVAR")
                 Me.Tabella_Dimens(i) = MyRdBStringhe.LeggiCampo(i, nometabpag, "LENVAR")
                 Me.Tabella_Gruppo(i) = MyRdBStringhe.LeggiCampo(i, nometabpag, "GROUPVAR")
-                comando = MyRdBStringhe.LeggiCampo(i, nometabpag, "FIX" & lingua.ToUpper)
+                comando = MyRdBStringhe.LeggiCampo(i, nometabpag, "FIX" & linguaPass.ToUpper)
                 ' FIX is a list of entries separated by ";", each holding "chars,type,field". For
                 ' example, "3,1,2;" gives one entry plus one empty entry. The empty entry is
                 ' stored with -1 so positions stay aligned across the three collections.
