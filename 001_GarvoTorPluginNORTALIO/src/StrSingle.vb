@@ -1436,7 +1436,7 @@ RitornoScanner:
             If GruppoPresente = False Then
                 ControllaValidita = False
                 If strutt.parametri.gr_scan_start.Value <> 0 Then
-                    Call Lista.AddError(Program.LeggiStr(55, "PagErrori") & " : " & CStr(gr_scan_start.Value + 1) & " " & Program.LeggiStr(57, "PagErrori"), 20, 1, 1, "CmbGrScanS", 0)
+                    Call Lista.AddError(Program.LeggiStr(55, "PagErrori") & " : " & CStr(strutt.parametri.gr_scan_start.Value) & " " & Program.LeggiStr(57, "PagErrori"), 20, 1, 1, "CmbGrScanS", 0)
                 Else
                     Call Lista.AddError(Program.LeggiStr(56, "PagErrori") & " : " & CStr(gr_scan_default.Value + 1) & " " & Program.LeggiStr(57, "PagErrori"), 20, 1, 1, "CmbGrScanP", 0)
                 End If

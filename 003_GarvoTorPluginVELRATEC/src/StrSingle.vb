@@ -1128,7 +1128,7 @@ lab1:
             If Config1a = False Then
                 ConfiguLocal = False
                 If strutt.parametri.gr_scan_start.Value <> 0 Then
-                    PoiStr(0) = LeggiStr(55, "PagErrori") & " : " & CStr(gr_scan_start.Value + 1) & " " & LeggiStr(57, "PagErrori")
+                    PoiStr(0) = LeggiStr(55, "PagErrori") & " : " & CStr(strutt.parametri.gr_scan_start.Value) & " " & LeggiStr(57, "PagErrori")
                     Lista.AddError(PoiStr(0) & PoiStr(1) & PoiStr(2) & PoiStr(3) & PoiStr(4), 20, 1, 1, "CmbGrScanS", 0)
                 Else
                     PoiStr(0) = LeggiStr(56, "PagErrori") & " : " & CStr(gr_scan_default.Value + 1) & " " & LeggiStr(57, "PagErrori")
