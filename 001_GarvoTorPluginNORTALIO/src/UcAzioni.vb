@@ -220,7 +220,7 @@ Partial Public Class UcAzioni
     End Sub
 
     Public Sub IncollaAzioni()
-        Dim j As Integer
+        Dim j As Integer = TblUcAzioni.CurrentRowIndex
         If ModifyAz = True AndAlso bak_copia > -1 Then
             j = TblUcAzioni.CurrentRowIndex
             For i As Integer = 0 To DTUCAzioni.Rows.Count - 1
@@ -441,6 +441,7 @@ Partial Public Class UcAzioni
             LocalFrmAz.inizializza(LocalListActions, "EnableEvAz")
 
             ApriAzioni()
+            LocalFrmAz.Dispose()
             LocalFrmAz = Nothing
         End If
     End Sub
@@ -495,6 +496,7 @@ Partial Public Class UcAzioni
                 LocalFrmAz = New FrmAzioni()
                 LocalFrmAz.inizializza(LocalListActions, "EnableEvAz")
                 ApriAzioni()
+                LocalFrmAz.Dispose()
                 LocalFrmAz = Nothing
             End If
         End If
