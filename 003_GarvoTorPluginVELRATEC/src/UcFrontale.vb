@@ -181,7 +181,7 @@ Public Class UcFrontale
                 ' Every key after the positional ones shows the image of the first of them.
                 AppoBitmap = New Bitmap(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(DirPic), System.IO.Path.GetFileNameWithoutExtension(DirPic), Trim(PulsDetails(VirtualKeyStart + 1).img)))
             Catch ee
-                AppoBitmap = New Bitmap("")
+                AppoBitmap = Nothing
             End Try
             For i = 0 To elimPuls - 1
                 If i < VirtualKeyStart Then
@@ -498,6 +498,7 @@ Public Class UcFrontale
         Dim bspsel As New SolidBrush(coloresel)
         Dim brushoscura As New SolidBrush(Color.FromArgb(150, 0, 0, 0))
         Dim penBg As Pen
+        Dim g As Graphics = Nothing
 
         Static BackOldRenrilio As Boolean = False
 
@@ -505,12 +506,13 @@ Public Class UcFrontale
 
         Me.SuspendLayout()
         Try
-            Me.CreateGraphics.DrawRectangle(penBg, 0, 0, Me.Width, Me.Height)
+            g = Me.CreateGraphics
+            g.DrawRectangle(penBg, 0, 0, Me.Width, Me.Height)
 
-            Me.CreateGraphics.DrawImage(Bm_dest, 0, 0)
-            Me.CreateGraphics.DrawString(numpos.Text, numpos.Font, brushoscura, numpos.Left, numpos.Top)
-            Me.CreateGraphics.DrawString(rinfpos.Text, rinfpos.Font, brushoscura, rinfpos.Left, rinfpos.Top)
-            Me.CreateGraphics.DrawString(rsuppos.Text, rsuppos.Font, brushoscura, rsuppos.Left, rsuppos.Top)
+            g.DrawImage(Bm_dest, 0, 0)
+            g.DrawString(numpos.Text, numpos.Font, brushoscura, numpos.Left, numpos.Top)
+            g.DrawString(rinfpos.Text, rinfpos.Font, brushoscura, rinfpos.Left, rinfpos.Top)
+            g.DrawString(rsuppos.Text, rsuppos.Font, brushoscura, rsuppos.Left, rsuppos.Top)
         Catch ex As Exception
         End Try
 
@@ -523,9 +525,9 @@ Public Class UcFrontale
                     app.Y = PulsDetails(k).y
 
                     If PulsDetails(k).selezionato = True Then
-                        Me.CreateGraphics.FillEllipse(bspsel, app)
+                        g.FillEllipse(bspsel, app)
                     Else
-                        Me.CreateGraphics.FillEllipse(bsp, app)
+                        g.FillEllipse(bsp, app)
                     End If
                 End If
             Next
@@ -535,23 +537,31 @@ Public Class UcFrontale
                 Dim bspBorder As New SolidBrush(Color.Red)
                 Dim Rect As Rectangle = New Rectangle(0, 0, Me.Width, borderweight)
 
-                Me.CreateGraphics.FillRectangle(bspBorder, Rect)
+                g.FillRectangle(bspBorder, Rect)
 
                 Rect = New Rectangle(Me.Width - borderweight, 0, borderweight, Me.Height)
-                Me.CreateGraphics.FillRectangle(bspBorder, Rect)
+                g.FillRectangle(bspBorder, Rect)
 
 
                 Rect = New Rectangle(0, Me.Height - borderweight, Me.Width, borderweight)
-                Me.CreateGraphics.FillRectangle(bspBorder, Rect)
+                g.FillRectangle(bspBorder, Rect)
 
                 Rect = New Rectangle(0, 0, borderweight, Me.Height)
-                Me.CreateGraphics.FillRectangle(bspBorder, Rect)
+                g.FillRectangle(bspBorder, Rect)
 
+                bspBorder.Dispose()
             End If
 
         Catch ex As Exception
         End Try
 
+        If g IsNot Nothing Then g.Dispose()
+        porr.Dispose()
+        PennaEsterno.Dispose()
+        bsp.Dispose()
+        bspsel.Dispose()
+        brushoscura.Dispose()
+        penBg.Dispose()
         Me.ResumeLayout()
 
     End Sub
@@ -709,7 +719,7 @@ Public Class UcFrontale
         If GridEx1.Visible = False Then
             If pulsanti_attivi Then
                 If e.Button = Windows.Forms.MouseButtons.Left Then
-                    If pulsante <> -1 Then
+                    If pulsante > 0 Then
                         RaiseEvent KeySelected(PulsDetails(pulsante).evento, 1)
                     End If
 
@@ -831,7 +841,7 @@ Public Class UcFrontale
             Select Case e.KeyCode
                 ' Enter chooses the current key, the same as a left click.
                 Case Windows.Forms.Keys.Enter
-                    If pulsante <> -1 Then
+                    If pulsante > 0 Then
                         RaiseEvent KeySelected(PulsDetails(pulsante).evento, 1)
                     End If
             End Select
@@ -909,7 +919,9 @@ Public Class UcFrontale
             If DirPic Is Nothing Then
                 Exit Sub
             End If
-            Dim oldIMG As New Bitmap(Image.FromFile(DirPic))
+            Dim fileIMG As Image = Image.FromFile(DirPic)
+            Dim oldIMG As New Bitmap(fileIMG)
+            fileIMG.Dispose()
             Dim fondino As New Pen(Color.White)
             Me.CreateGraphics.DrawRectangle(fondino, 0, 0, Me.Width, Me.Height)
 
@@ -917,6 +929,7 @@ Public Class UcFrontale
 
             ' Bm_dest deve sempre essere ricreato quando la localita viene cambiata altrimenti e' come per un form, tenderebbe a ridursi.
             Bm_dest = New Bitmap(oldIMG, oldIMG.Width * rapp, oldIMG.Height * rapp)
+            oldIMG.Dispose()
             Me.Width = Me.Height * proporzioni
 
             'NUMERO 1
