@@ -92,7 +92,7 @@ Module ModMain
         ' thread, and it owns the splash and the main window until ShowDialog returns.
         Dim threadAvvio As New Thread(AddressOf nuovothread)
 
-        threadAvvio.ApartmentState = ApartmentState.MTA
+        threadAvvio.ApartmentState = ApartmentState.STA
         Thread.CurrentThread.Priority = ThreadPriority.AboveNormal
         ' Start the new thread.
         threadAvvio.Start()
@@ -438,10 +438,10 @@ Module ModMain
 
                     Tes = ""
                     Tes = ClsConf.LeggiCampoRecordset(TabellaP.Rows(i), "FirmwareList")
-                    ' Splitting an empty string yields one empty element, so a plugin saved with
-                    ' no firmware comes back with a single "" entry. An item that contained a
+                    ' An empty string means no firmware, so a plugin saved with no firmware
+                    ' comes back with an empty list. An item that contained a
                     ' comma comes back as several items.
-                    Compo = Tes.Split(",")
+                    If Tes = "" Then Compo = New String() {} Else Compo = Tes.Split(",")
                     For k = 0 To Compo.Length - 1
                         ListaPrg(iu).FirmwareList.Add(Compo(k))
                     Next
