@@ -79,12 +79,14 @@ Public Class ClsInterface
                     If TipoAz = "PROGRAMMAZIONE" Then
                         ApriForm(31, 0, 0, 0, True, False)
                     End If
+                    Execute = True
 
                 ' LEGGI uses no parameters; any other action does nothing.
                 Case "LEGGI"
                     'Leggere Tastiere e Ev/Az dalla Stazione
                     cf.inizializza()
                     ApriForm(33, 0, 0, 0, True, False)
+                    Execute = True
             End Select
         Catch
             MessageBox.Show("Error Function Execute in Class ClsInterface", "", MessageBoxButtons.OK)
