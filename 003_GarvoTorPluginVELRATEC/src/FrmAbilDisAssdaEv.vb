@@ -262,6 +262,7 @@ Public Class FrmAbilDisAssdaEv
             Dim fst As New FrmStampa
             fst.inizializza(DSTotal)
             fst.ShowDialog(Me)
+            fst.Dispose()
         End If
 
     End Sub
@@ -396,6 +397,7 @@ Public Class FrmAbilDisAssdaEv
             Call AggiornaListaAzioni()
         End If
 
+        FrmAss.Dispose()
         FrmAss = Nothing
     End Sub
 
