@@ -205,6 +205,7 @@ Public Class FrmEvAz
             FormStamp = New FrmStampa()
             FormStamp.inizializza(DSTotal)
             FormStamp.ShowDialog(Me)
+            FormStamp.Dispose()
         End If
     End Sub
     Public Sub Aggiorna()
@@ -224,6 +225,7 @@ Public Class FrmEvAz
         Dim CollEv As CollectionRENRILIO
         Dim AssOk As Long
         Dim ListEv As FrmEventi = New FrmEventi()
+        Try
         ListEv.inizializza(LocalListEvent, "EnableEvAz")
         ListEv.SelezionaPrimoElemento()
         ListEv.ShowDialog(Me)
@@ -261,9 +263,13 @@ Public Class FrmEvAz
             DTEv.Rows(TblEventi.CurrentCell.RowNumber).Item(1) = Trim(LocalListEvent.Name.Item(CType(Loc_strutt.Eventi(evento + 1).evento, String)))
             EseguiAzioniCambioRiga()
             TblEventi.Focus()
+            ListEv.Dispose()
             ListEv = Nothing
 
         End If
+        Finally
+            If ListEv IsNot Nothing Then ListEv.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -484,7 +490,9 @@ Public Class FrmEvAz
                 MessageBox.Show(LeggiStr(210, nometabpag), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         End If
+        FrmUguali.Dispose()
         FrmUguali = Nothing
+        FrmAzione.Dispose()
         FrmAzione = Nothing
         Coll = New CollectionRENRILIO()
     End Sub
@@ -535,7 +543,9 @@ Public Class FrmEvAz
                 MessageBox.Show(LeggiStr(211, nometabpag), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         End If
+        FrmUguali.Dispose()
         FrmUguali = Nothing
+        FrmTim.Dispose()
         FrmTim = Nothing
         Coll = Nothing
         CollUguali = Nothing
