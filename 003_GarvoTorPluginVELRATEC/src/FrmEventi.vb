@@ -68,6 +68,7 @@ Public Class FrmEventi
             Case Keys.Enter
                 With TreeView1
                     nodo = .SelectedNode
+                    If IsNothing(nodo) Then Exit Sub
                     SelezionaEventoDaTreeview(nodo)
                     ' The node is assigned back as the selection after the pick.
                     .SelectedNode = nodo
