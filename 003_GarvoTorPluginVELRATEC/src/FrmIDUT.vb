@@ -132,6 +132,7 @@ Public Class FrmIDUT
             Dim StamForm As New FrmStampa
             StamForm.inizializza(DSTotal)
             StamForm.ShowDialog(Me)
+            StamForm.Dispose()
         End If
 
     End Sub
