@@ -284,6 +284,7 @@ Public Class FrmModemSet
 
                         resp = MessageBox.Show(LeggiStr(401, nometabpag), LeggiStr(402, nometabpag), MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If resp = vbYes Then
+                            OptInvioSpont.Checked = True
                             localstrutt.parametri.modem_etsi_o_trasp.Value = 1
                             ' Switching to transparent forces invio_pacchetto_modem to 1. The
                             ' matching combo is disabled, so the user cannot change this value on
