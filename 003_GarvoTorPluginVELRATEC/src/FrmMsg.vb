@@ -239,6 +239,7 @@ Public Class FrmMsg
             frmstamp = New FrmStampa
             frmstamp.inizializza(DSTotal)
             frmstamp.ShowDialog(Me)
+            frmstamp.Dispose()
         End If
 	End Sub
 	
@@ -481,6 +482,7 @@ Public Class FrmMsg
 
             'compila la Tabella con i messaggi operativi per il gruppo selezionato
             Aggiorna()
+            EseguiComandiCambioCella()
         End If
 	End Sub
 
@@ -522,6 +524,7 @@ Public Class FrmMsg
 	''' key appends instead of overwriting the selection made on Enter.
 	''' </summary>
 	Private Sub TblMsg_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles TblMsg.KeyPress
+		If Char.IsControl(eventArgs.KeyChar) AndAlso eventArgs.KeyChar <> ControlChars.Back Then Exit Sub
 		TxtScelta.Focus()
 		TxtScelta.Text = CStr(eventArgs.KeyChar)
 		
