@@ -68,8 +68,8 @@ Partial Public Class FrmMsgBoxPlus
     End Sub
 
     Private Sub Check1_CheckStateChanged1(ByVal sender As Object, ByVal e As System.EventArgs) Handles Check1.CheckStateChanged
-        ' Set on any change, so it records that the box was touched, not whether it is checked.
-        Statocheck = True
+        ' Follows the box, so it records whether it is currently checked.
+        Statocheck = Check1.Checked
     End Sub
 
     Private Sub Cmd1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Cmd1.Click
