@@ -299,8 +299,8 @@ Public Class FrmPrgBDMWard
     End Sub
     ''' <summary>
     ''' Reads the stored programming details and shows them in Text1. Risposta starts True and is
-    ''' set False only by a firmware mismatch or a rejected programmer name; an exception returns
-    ''' whatever value it held.
+    ''' set False by a failed first read, a firmware mismatch, an image that cannot be opened, a
+    ''' rejected programmer name or an exception.
     ''' </summary>
     Private Function LeggiSettaggiBaseDelProgramma(ByRef SrecdaScaricare As SrecFDL.MapSrec) As Boolean
         Dim ritVB6 As String
@@ -341,6 +341,7 @@ Public Class FrmPrgBDMWard
                         System.Windows.Forms.Cursor.Current = Cursors.Default
                         ' "Attenzione!!!" & vbCrLf & "Impossibile aprire il file"
                         MessageBox.Show(LeggiStr(101, nometabpag), "", MessageBoxButtons.OK)
+                        Return False
                     End If
                     indirizzo = SrecdaScaricare.cercaindy("configurazione")
                     PrgWard.leggi_flash(indirizzo, 9, ritVB6)
@@ -374,8 +375,13 @@ Public Class FrmPrgBDMWard
                     ' "Impossibile compatibilita ' Firmware !!!"
                     MessageBox.Show(LeggiStr(180, nometabpag) & vbCrLf & LeggiStr(181, nometabpag) & " : " & NomeProgCompatibili & vbCrLf & LeggiStr(182, nometabpag) & " : " & Nomefirmware, "", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End If
+            Else
+                Risposta = False
+                ' "Attenzione !!! " + vbNewLine + "Errore nella comunicazione con la radio !!!"
+                MessageBox.Show(LeggiStr(17, nometabpag), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         Catch
+            Risposta = False
             ControllaErrori("Function LeggiSettaggiBaseDelProgramma of Form FrmProgWard")
 
         End Try
