@@ -28,6 +28,7 @@ Partial Public Class FrmPuls
         Dim FrmLista As New FrmLista
         FrmLista.CreaListaSrec(a)
         FrmLista.ShowDialog()
+        FrmLista.Dispose()
         FrmLista = Nothing
     End Sub
 
