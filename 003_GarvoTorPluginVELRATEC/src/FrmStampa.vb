@@ -74,32 +74,32 @@ Public Class FrmStampa
     ' bitmap so the later indices stay in place.
     ImageList1.Images.Clear()
     Try
-      ImageList1.Images.Add(New Bitmap(System.Drawing.Image.FromFile(DirCorrente & "img\Print.ico")))
+      ImageList1.Images.Add(CaricaIcona(DirCorrente & "img\Print.ico"))
     Catch
       ImageList1.Images.Add(New Bitmap(32, 32))
     End Try
     Try
-      ImageList1.Images.Add(New Bitmap(System.Drawing.Image.FromFile(DirCorrente & "img\ARWDWNew.ICO")))
+      ImageList1.Images.Add(CaricaIcona(DirCorrente & "img\ARWDWNew.ICO"))
     Catch
       ImageList1.Images.Add(New Bitmap(32, 32))
     End Try
     Try
-      ImageList1.Images.Add(New Bitmap(System.Drawing.Image.FromFile(DirCorrente & "img\ARWUPNew.ICO")))
+      ImageList1.Images.Add(CaricaIcona(DirCorrente & "img\ARWUPNew.ICO"))
     Catch
       ImageList1.Images.Add(New Bitmap(32, 32))
     End Try
     Try
-      ImageList1.Images.Add(New Bitmap(System.Drawing.Image.FromFile(DirCorrente & "img\Margin.ico")))
+      ImageList1.Images.Add(CaricaIcona(DirCorrente & "img\Margin.ico"))
     Catch
       ImageList1.Images.Add(New Bitmap(32, 32))
     End Try
     Try
-      ImageList1.Images.Add(New Bitmap(System.Drawing.Image.FromFile(DirCorrente & "img\ArrowStartNew.ico")))
+      ImageList1.Images.Add(CaricaIcona(DirCorrente & "img\ArrowStartNew.ico"))
     Catch
       ImageList1.Images.Add(New Bitmap(32, 32))
     End Try
     Try
-      ImageList1.Images.Add(New Bitmap(System.Drawing.Image.FromFile(DirCorrente & "img\ArrowEndNew.ico")))
+      ImageList1.Images.Add(CaricaIcona(DirCorrente & "img\ArrowEndNew.ico"))
     Catch
       ImageList1.Images.Add(New Bitmap(32, 32))
     End Try
@@ -124,6 +124,12 @@ Public Class FrmStampa
   Dim PrimoG As Boolean
   Private MyPageSetting As System.Drawing.Printing.PageSettings
   Private MyPrinterSetting As System.Drawing.Printing.PrinterSettings
+
+  Private Function CaricaIcona(ByVal percorso As String) As Bitmap
+    Using imgFile As System.Drawing.Image = System.Drawing.Image.FromFile(percorso)
+      Return New Bitmap(imgFile)
+    End Using
+  End Function
 
 #End Region
 
@@ -169,6 +175,8 @@ Public Class FrmStampa
     ' calls; they are set back to 0 only after the last table has been laid out.
     Static Indice As Integer
     Static IndRw As Integer
+    Dim PennaLinea As New Pen(Color.Black, 3)
+    Try
 
     Dim Namefile As String
     Dim Namefileconfig As String
@@ -194,14 +202,14 @@ Public Class FrmStampa
       ' Each step is first measured with the draw flag False and only drawn if the resulting y
       ' stays below e.MarginBounds.Height; otherwise the page ends here and the next call repeats
       ' this step.
-      If stampalinea(e, ValoreInizialex, pointy, New Pen(Color.Black, 3), False) >= e.MarginBounds.Height Then
+      If stampalinea(e, ValoreInizialex, pointy, PennaLinea, False) >= e.MarginBounds.Height Then
         e.HasMorePages = True
         ' NumPage is only ever incremented here, so after a full layout it holds the page count;
         ' callers reset it to 1 before the document is rendered again.
         NumPage += 1
         Return
       End If
-      pointy = stampalinea(e, ValoreInizialex, pointy, New Pen(Color.Black, 3), True)
+      pointy = stampalinea(e, ValoreInizialex, pointy, PennaLinea, True)
 
 
       ' IndRw is 0 only when a table starts fresh, so its caption is printed once and not again on
@@ -209,6 +217,7 @@ Public Class FrmStampa
       If IndRw = 0 Then
         ' Any exception from the caption path falls back to the table name in upper case.
         Try 'verifica se esiste la caption della tabella
+          If Loc_ds.Tables(Indice).ExtendedProperties.Item("CaptionTable") Is Nothing Then Throw New ArgumentException("CaptionTable")
           If stampastringa(e, CType(Loc_ds.Tables(Indice).ExtendedProperties.Item("CaptionTable"), String), ValoreInizialex, pointy, BrushIntestazioneTabella, MyFontIntestazioneTabella, False) >= e.MarginBounds.Height Then
             e.HasMorePages = True
             NumPage += 1
@@ -258,11 +267,21 @@ Public Class FrmStampa
       If Loc_ds.Tables(Indice).Rows.Count <> 0 Then
         ' Starting from the stored IndRw resumes at the first row that did not fit on the previous
         ' page.
+        Dim PrimaRigaPagina As Integer = IndRw
         For IndRw = IndRw To Loc_ds.Tables(Indice).Rows.Count - 1
           stringbanale = ""
-          ' The probe text only measures one line of the content font; it sets the space a row
-          ' needs before the page breaks.
-          If stampastringa(e, "prova", ValoreInizialex, pointy, BrushTableContenuto, MyFontTablaContenuto, False) >= e.MarginBounds.Height Then
+          Dim AltezzaRiga As Single = 0
+          For index = 0 To Loc_ds.Tables(Indice).Columns.Count - 1
+            stringbanale = CStr(Loc_ds.Tables(Indice).Rows(IndRw).Item(index))
+            If stringbanale.StartsWith("[EMCIMAGEBITMAP]") Then
+              Using ImmagineRiga As New Bitmap(stringbanale.Replace("[EMCIMAGEBITMAP]", ""))
+                If AltezzaRiga < ImmagineRiga.Height Then AltezzaRiga = ImmagineRiga.Height
+              End Using
+            End If
+          Next
+          ' The probe text measures one line of the content font and image cells add their height;
+          ' together they set the space a row needs before the page breaks.
+          If stampastringa(e, "prova", ValoreInizialex, pointy, BrushTableContenuto, MyFontTablaContenuto, False) >= e.MarginBounds.Height OrElse (IndRw > PrimaRigaPagina AndAlso pointy + AltezzaRiga + 5 >= e.MarginBounds.Height) Then
             e.HasMorePages = True
             NumPage += 1
             Return
@@ -282,6 +301,7 @@ Public Class FrmStampa
               If totaltestata < Immagine.Height Then
                 totaltestata = Immagine.Height
               End If
+              Immagine.Dispose()
             Else
 
               stampastringanoreturn(e, stringbanale, ValoreInizialex, pointy, BrushTableContenuto, MyFontTablaContenuto, True)
@@ -300,15 +320,15 @@ Public Class FrmStampa
 
 
         Next
-        IndRw = 0
+        IndRw = Loc_ds.Tables(Indice).Rows.Count
       End If 'fine table lunga maggiore di 0
 
-      If stampalinea(e, ValoreInizialex, pointy, New Pen(Color.Black, 3), False) >= e.MarginBounds.Height Then
+      If stampalinea(e, ValoreInizialex, pointy, PennaLinea, False) >= e.MarginBounds.Height Then
         e.HasMorePages = True
         NumPage += 1
         Return
       End If
-      pointy = stampalinea(e, ValoreInizialex, pointy, New Pen(Color.Black, 3), True)
+      pointy = stampalinea(e, ValoreInizialex, pointy, PennaLinea, True)
       IndRw = 0
     Next
 
@@ -316,12 +336,27 @@ Public Class FrmStampa
     Indice = 0
     IndRw = 0
     e.HasMorePages = False
+    CurPage = 1
+    PPrew.StartPage = 0
     AggiornaStatoPulsanti()
     ModificaStringaNumeroPagine(CStr(CurPage) + " / " + CStr(NumPage))
-    CurPage = 1
     ' The page buttons stay disabled while a layout is in progress and come back only once the
     ' whole document is done.
     PanFoot.Enabled = True
+    Catch
+      Indice = 0
+      IndRw = 0
+      Throw
+    Finally
+      PennaLinea.Dispose()
+      MyFontIntestazion.Dispose()
+      BrushIntestazione.Dispose()
+      MyFontIntestazioneTabella.Dispose()
+      BrushIntestazioneTabella.Dispose()
+      MyFontTablaContenuto.Dispose()
+      BrushTableContenuto.Dispose()
+      BrushtableNOTHERE.Dispose()
+    End Try
   End Sub
 #End Region
   Private Sub CmdStampa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdStampa.Click
@@ -337,8 +372,9 @@ Public Class FrmStampa
         ' Mono's preview leaves its own print controller on the document; the job goes to the printer.
         PrintDocument1.PrintController = New StandardPrintController
         PrintDocument1.Print()
-      Catch
-        'usciamo da qui senza nessuna gestione particolare
+      Catch ex As Exception
+        'usciamo da qui mostrando il messaggio di errore
+        MessageBox.Show(ex.Message)
       End Try
 
     Catch ex As Exception
@@ -384,6 +420,7 @@ Public Class FrmStampa
             If bitmapimage.Width > tabellavuota2(index) Then
               tabellavuota2(index) = bitmapimage.Width + 5
             End If
+            bitmapimage.Dispose()
           Else
 
             Dim SizeBanale As SizeF
