@@ -94,6 +94,7 @@ Public Class FrmSubt
         Dim FrmStamp As New FrmStampa
         FrmStamp.inizializza(DSTotal)
         FrmStamp.ShowDialog(Me)
+        FrmStamp.Dispose()
 
     End Sub
     Public Sub Posiziona(ByVal posfinestra As Object, ByVal PosizControllo As Object, ByVal PosizIndice As Object)
