@@ -198,7 +198,7 @@ Module Binary
                             strBinTemp2 = Left(strBin, indx - 1)
                             strBinTemp = Right(strBin, Len(strBin) - indx)
                             strBinTemp2 = strBinTemp2 & Left(strBinTemp, nBits)
-                            strBinTemp = Right(strBinTemp & StrDup(nBits, "0"), Len(strBinTemp) - nBits) & StrDup(nBits, "0")
+                            strBinTemp = Right(strBinTemp & StrDup(nBits, "0"), Len(strBinTemp & StrDup(nBits, "0")) - nBits) & StrDup(nBits, "0")
 
                             ShiftBitL = strBinTemp2 & "." & strBinTemp
                         Else
@@ -330,6 +330,7 @@ Module Binary
             messaggio = LeggiStr(81, nometabpag)
             MessageBox.Show(messaggio, "", MessageBoxButtons.OK)
 
+            Return 0
         End If
         reVal = 0
         Try
