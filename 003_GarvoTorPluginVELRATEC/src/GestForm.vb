@@ -279,6 +279,8 @@ Public Module GestForm
                                         Cursor.Current = Cursors.Default
                                         frmPassata.inizializza()
                                         frmPassata.ShowDialog(MdiFrmPrinc)
+                                        frmPassata.Dispose()
+                                        ApriForm = True
                                     Case TypeOfError.Errors
                                 End Select
                             Else
@@ -294,6 +296,8 @@ Public Module GestForm
                                         Cursor.Current = Cursors.Default
                                         frmPassata.inizializza(LeggiScrivi.Constscrivi, TipoProgrammazione.PrgStandard)
                                         frmPassata.ShowDialog(MdiFrmPrinc)
+                                        frmPassata.Dispose()
+                                        ApriForm = True
                                     Case TypeOfError.Errors
                                 End Select
                             Else
@@ -316,6 +320,8 @@ Public Module GestForm
                                 Cursor.Current = Cursors.Default
                                 frmPassata.inizializza()
                                 frmPassata.ShowDialog(MdiFrmPrinc)
+                                frmPassata.Dispose()
+                                ApriForm = True
                             Else
                                 Cursor.Current = Cursors.Default
                                 Exit Function
@@ -327,6 +333,8 @@ Public Module GestForm
                                 Cursor.Current = Cursors.Default
                                 frmPassata.inizializza(LeggiScrivi.ConstLeggi, TipoProgrammazione.PrgStandard)
                                 frmPassata.ShowDialog(MdiFrmPrinc)
+                                frmPassata.Dispose()
+                                ApriForm = True
                             Else
                                 Cursor.Current = Cursors.Default
                                 Exit Function
@@ -357,6 +365,8 @@ Public Module GestForm
                                     ' same consistency check passes.
                                     frmPassata.inizializza(LeggiScrivi.Constscrivi, TipoProgrammazione.PrgAggiornamento)
                                     frmPassata.ShowDialog(MdiFrmPrinc)
+                                    frmPassata.Dispose()
+                                    ApriForm = True
                                 Case TypeOfError.Errors
                             End Select
                         Else
@@ -385,6 +395,7 @@ Public Module GestForm
                 End If
                 frmPassata.Visible = True
                 If PortainPrimoPiano Then frmPassata.Focus()
+                ApriForm = True
             End If
             Try
                 ' The number is stored in Tag after the window is built or found. RitornaForm and
