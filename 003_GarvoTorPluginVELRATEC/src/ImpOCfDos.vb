@@ -1260,8 +1260,8 @@ Module ImpOCfDos
                         ' note and duration are zeroed, so the list ends at its first zero. For
                         ' example, old notes x, 3, 5, 0, 7 give 3, 5, 0, 0.
                         For long_counter1 = 0 To 21
-                            If old_eventi.dec_sel_note(long_counter1) > 33 Then
-                                old_eventi.dec_sel_note(long_counter1) = 0
+                            If old_eventi.dec_sel_note(long_counter1 + 1) > 33 Then
+                                old_eventi.dec_sel_note(long_counter1 + 1) = 0
                             End If
                             If old_eventi.dec_sel_note(long_counter1 + 1) = 0 Then
                                 fine_ciclo = True
