@@ -754,6 +754,8 @@ Module Program
                 Else
                     If Origine > Destinaz Then
                         CalcolaPosiz = Origine - (((Origine - Destinaz) / NumStep) * stepAttuale)
+                    Else
+                        CalcolaPosiz = Origine
                     End If
                 End If
             Else
@@ -969,7 +971,7 @@ Module Program
             TxtBox.SelectionLength = Len(TxtBox.Text)
             TxtBox.SelectionColor = System.Drawing.Color.Red
             lung = Len(TxtBox.Text)
-            TxtBox.Text = TxtBox.Text & Testo
+            TxtBox.AppendText(Testo)
             TxtBox.SelectionStart = lung
             TxtBox.SelectionLength = Len(TxtBox.Text)
             TxtBox.SelectionColor = System.Drawing.Color.Black
