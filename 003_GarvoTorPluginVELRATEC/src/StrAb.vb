@@ -101,6 +101,7 @@ Public Class StrAb
         Dim maxindice As Long
 
         Try
+            ControllaValidita = True
             ' controlli tabella rele
             For i = 0 To 19
                 AccettaIniDat = True
