@@ -414,8 +414,8 @@ Public Class StrCh
                 ' must lie within 16383 steps of 6250 Hz (102,393,750 Hz) above it.
                 Loc_rx_global = Loc_strutt.Canali.Item(1).freq_rx.value
                 For LocApp = 1 To 127
-                    If CBool(Loc_tx_global > Loc_strutt.Canali.Item(LocApp + 1).freq_tx.Value And Not Loc_strutt.Canali.Item(LocApp + 1).freq_tx.Value = 0) Then Loc_tx_global = Loc_strutt.Canali.Item(LocApp + 1).freq_tx.Value
-                    If CBool(Loc_rx_global > Loc_strutt.Canali.Item(LocApp + 1).freq_rx.Value And Not Loc_strutt.Canali.Item(LocApp + 1).freq_rx.Value = 0) Then Loc_rx_global = Loc_strutt.Canali.Item(LocApp + 1).freq_rx.Value
+                    If CBool((Loc_tx_global = 0 Or Loc_tx_global > Loc_strutt.Canali.Item(LocApp + 1).freq_tx.Value) And Not Loc_strutt.Canali.Item(LocApp + 1).freq_tx.Value = 0) Then Loc_tx_global = Loc_strutt.Canali.Item(LocApp + 1).freq_tx.Value
+                    If CBool((Loc_rx_global = 0 Or Loc_rx_global > Loc_strutt.Canali.Item(LocApp + 1).freq_rx.Value) And Not Loc_strutt.Canali.Item(LocApp + 1).freq_rx.Value = 0) Then Loc_rx_global = Loc_strutt.Canali.Item(LocApp + 1).freq_rx.Value
                 Next
                 'global_frequenze_canali(domanda 3784 mail)
                 ' canale x * 6250 = frequenza reale
