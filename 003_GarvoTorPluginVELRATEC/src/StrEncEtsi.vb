@@ -410,7 +410,7 @@ Public Class StrEncEtsi
                     ' unchanged.
                     localstrutt(opp + 1).enc_etsi_chiamato.Clona(MemEtsi)
                     '''DISPLACEMENT X LA CELLA CHE RIGUARDA 0
-                    MemEtsi.RemplaceVal(ReturnPositionCarVisuChiamato("V"), 0)
+                    MemEtsi.RemplaceVal(ReturnPositionCarVisuChiamato("V"), ConstNoteVisuChiamato.FindCar("0"))
                     '''GOSTITUSCO IL CARATTERE CON IL PARAMETRO PRESO DA DB NEL NUMERO DEFINITO A RADIO                 
                     SostituisciLettera(MemEtsi, ConstNoteVisuChiamato, "I", strutt.parametri.i)
                     SostituisciLettera(MemEtsi, ConstNoteVisuChiamato, "J", strutt.parametri.j)
