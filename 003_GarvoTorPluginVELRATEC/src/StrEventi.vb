@@ -553,6 +553,7 @@ Public Class StrEventi
         Catch
 
             ControllaErrori("Function ControllaValidita of Class StrEventi")
+            ControllaValidita = False
         End Try
 
     End Function
