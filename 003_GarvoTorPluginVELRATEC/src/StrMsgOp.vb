@@ -59,7 +59,7 @@ Public Class StrMsgOp
                 Tabella_Strin(indice) = dbSTR.LeggiCampo(indice, nometabpag, "NOMEVAR")
                 Tabella_Dimens(indice) = dbSTR.LeggiCampo(indice, nometabpag, "LENVAR")
                 Tabella_Gruppo(indice) = dbSTR.LeggiCampo(indice, nometabpag, "GROUPVAR")
-                Dim stmp As String = dbSTR.LeggiCampo(indice, nometabpag, "FIX" & lingua.ToUpper)
+                Dim stmp As String = dbSTR.LeggiCampo(indice, nometabpag, "FIX" & linguaPass.ToUpper)
 
                 ' The FIX field lists one group per position, separated by ';', each as "occupied
                 ' chars,download type,field number". For example, "12,0,3;;8,1,2" fills positions
