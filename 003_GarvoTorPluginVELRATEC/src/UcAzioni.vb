@@ -284,7 +284,7 @@ Public Class UcAzioni
     End Sub
     Public Sub IncollaAzioni()
         'Incolla la copia di azioni
-        Dim cnriga As Integer
+        Dim cnriga As Integer = TblUcAzioni.CurrentRowIndex
         Dim riga As Long
         Dim cella As DataGridCell
         'Effettua il copia solo se è stata configurata una copia per incollarla
@@ -581,6 +581,7 @@ Public Class UcAzioni
             LocalFrmAz = New FrmAzioni()
             LocalFrmAz.inizializza(LocalListActions, "EnableEvAz")
             ApriAzioni()
+            LocalFrmAz.Dispose()
             LocalFrmAz = Nothing
         End If
         '
@@ -636,6 +637,7 @@ Public Class UcAzioni
                 LocalFrmAz = New FrmAzioni()
                 LocalFrmAz.inizializza(LocalListActions, "EnableEvAz")
                 ApriAzioni()
+                LocalFrmAz.Dispose()
                 LocalFrmAz = Nothing
             End If
         End If
