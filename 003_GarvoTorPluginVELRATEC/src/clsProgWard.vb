@@ -22,6 +22,7 @@ Public Class ClsProgWard
 
     Public Sub Dispose()
 
+        ChiudiSerProg()
         Finalize()
     End Sub
 
