@@ -130,6 +130,9 @@ Public Class MapFile
                     Return local_Var(k).nome
                 End If
             Next
+            If IsNothing(local_Function) Then
+                Return ""
+            End If
             For k = 0 To local_Function.GetUpperBound(0)
                 If local_Function(k).address = addr Then
                     Return local_Function(k).nome
@@ -169,17 +172,22 @@ Public Class MapFile
         Dim addr_min_prec As Long = -1
 
         Dim addrmine As Long
+        Dim k_prec As Integer = -1
 
         Try
 
             For addrmine = 0 To local_Var.GetUpperBound(0)
+                k = -1
                 For j = 0 To local_Var.GetUpperBound(0)
-                    If local_Var(j).address < addrmin_greate And local_Var(j).address > addr_min_prec Then
+                    If local_Var(j).address < addrmin_greate And (local_Var(j).address > addr_min_prec Or (local_Var(j).address = addr_min_prec And j > k_prec)) Then
                         addrmin_greate = local_Var(j).address
                         k = j
                     End If
                 Next
-                Lista.Add(local_Var(k).nome & " " & Hex(local_Var(k).address) & " " & local_Var(k).address, -1)
+                If k <> -1 Then
+                    Lista.Add(local_Var(k).nome & " " & Hex(local_Var(k).address) & " " & local_Var(k).address, -1)
+                    k_prec = k
+                End If
                 addr_min_prec = addrmin_greate
                 addrmin_greate = &H70000000
             Next
@@ -249,9 +257,13 @@ Public Class MapSrec
             Dim zipf() As MemoryStream
             If Db00.RenrilioUnZipStreams(zipf, destbytes, 65565) Then
                 zipf(0).Position = 0
-                map.CaricaMapFile(CType(zipf(0), IO.Stream))
+                If Not map.CaricaMapFile(CType(zipf(0), IO.Stream)) Then
+                    Return False
+                End If
                 zipf(1).Position = 0
-                srec.CaricaSrecFile(CType(zipf(1), IO.Stream))
+                If Not srec.CaricaSrecFile(CType(zipf(1), IO.Stream)) Then
+                    Return False
+                End If
             Else
                 Return False
             End If
@@ -279,6 +291,9 @@ Public Class MapSrec
             srcfs(0) = New FileStream(mapfile, FileMode.Open, FileAccess.Read, FileShare.Read)
             srcfs(1) = New FileStream(srecfile, FileMode.Open, FileAccess.Read, FileShare.Read)
         Catch ex As Exception
+            If srcfs(0) IsNot Nothing Then
+                srcfs(0).Close()
+            End If
             Return False
         End Try
         Dim tdes As New System.Security.Cryptography.TripleDESCryptoServiceProvider
@@ -336,7 +351,7 @@ Public Class MapSrec
 
         End Try
         Try
-            Dim stream2 As New FileStream(NomeFiledaCreare, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
+            Using stream2 As New FileStream(NomeFiledaCreare, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
 
             For kblock = 0 To srec.BlockCount - 1
                 startaddr = srec.BlockAddressStart(kblock)
@@ -349,6 +364,7 @@ Public Class MapSrec
             Next
             stream2.Flush()
             stream2.Close()
+            End Using
 
         Catch ex As Exception
             Throw New Exception("Sub CreaBinDaSrecHC16 of Class MapSrec")
@@ -503,7 +519,9 @@ Public Class MapSrec
                 stappo = stappo & Chr(0)
                 Return srec.ScriviStringSrec(addr, stappo, numcar)
             Else
-                srec.LeggiStringSrec(nome, addr, numcar)
+                If Not srec.LeggiStringSrec(nome, addr, numcar) Then
+                    Return False
+                End If
                 nome = nome.Replace(Chr(0), " ")
                 Return True
             End If
