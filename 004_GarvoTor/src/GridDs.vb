@@ -15,9 +15,9 @@ Public Class GridDs
             Table = TableGrd
         End Get
         Set(ByVal Value As System.Data.DataTable)
-            ' Only the field is replaced. DataSource stays as it is, while Cols and Rows then act
-            ' on the new table.
+            ' The field and DataSource are both replaced, so Cols and Rows act on the shown table.
             TableGrd = Value
+            Me.DataSource = TableGrd
         End Set
     End Property
     Public Property Cols() As Integer
