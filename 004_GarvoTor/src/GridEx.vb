@@ -93,10 +93,10 @@ Public Class GridEx
         RaiseEvent RENRILIOKeyMessage(m)
         Dim ris As Boolean
         ris = AnalizzaMessaggio(m, True)
-        ' The base ProcessKeyMessage is not called. Messages reach the base only through
-        ' ProcessKeyEventArgs, which also raises RENRILIOKeyKeyEventArgs.
+        ' The base ProcessKeyMessage runs the parent's key preview and then ProcessKeyEventArgs,
+        ' which also raises RENRILIOKeyKeyEventArgs.
         If ris = False Then
-            ProcessKeyEventArgs(m)
+            ris = MyBase.ProcessKeyMessage(m)
         End If
         Return ris
     End Function
@@ -127,9 +127,9 @@ Public Class GridEx
                 Dim contr As Control
                 contr = Me.Parent
                 Do
-                    ' This matches only a class whose direct base is Form. If no ancestor matches,
+                    ' This matches the first ancestor that is a Form. If no ancestor matches,
                     ' the walk stops at the top-level parent and nothing gets focus.
-                    If contr.GetType.BaseType.FullName = "System.Windows.Forms.Form" Then
+                    If TypeOf contr Is Form Then
                         controlli = contr.GetNextControl(Me, True)
                         Do
                             ' GetNextControl returns Nothing after the last control. Passing
@@ -263,10 +263,10 @@ Public Class GridEx
     End Function
 
     Private Sub PassaCellaSucessiva()
-        ' CancelEditing rolls back uncommitted changes in the current cell before the cell
+        ' EndEdit commits uncommitted changes in the current cell before the cell
         ' changes.
-        Me.CancelEditing()
         Try
+            Me.EndEdit(Me.TableStyles(0).GridColumnStyles(Me.CurrentCell.ColumnNumber), Me.CurrentCell.RowNumber, False)
 
             ' At the last column this wraps to column 0 of the same row, not the next row.
             ' Example: with 4 column styles, column 3 goes to column 0.
