@@ -12,7 +12,7 @@ Public Class UnsignedLong
            Dim a As Long
            a = Int(vNewValue)
            While a > maxVal - 1
-              a = a - (maxVal - 1)
+              a = a - maxVal
            End While
            mvarValue = a
         Catch
@@ -33,7 +33,7 @@ Public Class UnsignedShort
            Dim a As Long
            a = Int(vNewValue)
            While a > maxVal - 1
-              a = a - (maxVal - 1)
+              a = a - maxVal
            End While
            mvarValue = a
         Catch
