@@ -113,6 +113,7 @@ Public Class RENRILIOBooleanColumn
         If Not isEditing Then
             Return True
         End If
+        SetColumnValueAtRow(dataSource, rowNum, Checkbox.CheckState = CheckState.Checked)
         Try
             Checkbox.Parent.Focus()
         Catch ex As Exception
@@ -212,10 +213,12 @@ Public Class RENRILIOBooleanColumn
 
         ' Priority is selection colour, then row colour, then column BackColor, then row parity.
         If grid.IsSelected(rowNum) Then
+            colback.Dispose()
             colback = New SolidBrush(DataGridTableStyle.SelectionBackColor)
         Else
             If rowNum <= RowBackColortmp.GetUpperBound(0) Then
                 If RowBackColortmp(rowNum).ToArgb <> Color.Empty.ToArgb Then
+                    colback.Dispose()
                     colback = New SolidBrush(RowBackColortmp(rowNum))
                 End If
             End If
@@ -274,8 +277,12 @@ Public Class RENRILIOBooleanColumn
                 blackpen2.EndCap = blackpen2.StartCap
                 g.DrawLines(blackpen2, pt2)
             End If
+            blackpen.Dispose()
+            blackpen2.Dispose()
 
         Catch
+        Finally
+            colback.Dispose()
         End Try
     End Sub 'Paint
 
