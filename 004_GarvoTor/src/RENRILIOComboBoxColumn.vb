@@ -138,6 +138,7 @@ Public Class RENRILIOComboBoxColumn
     End Property
     Protected Overrides Sub Abort(ByVal rowNum As Integer)
         isEditing = False
+        ComboBx.Visible = False
         Me.Invalidate()
     End Sub
 
@@ -192,11 +193,13 @@ Public Class RENRILIOComboBoxColumn
         End If
         ' Overwrite background if selected
         If dg.IsSelected(rowNum) Then
+            sbr.Dispose()
             sbr = New SolidBrush(Me.DataGridTableStyle.SelectionBackColor)
         Else
             ' else check colour of row.
             If rowNum <= RowBackColortmp.GetUpperBound(0) Then
                 If Me.RowBackColortmp(rowNum).ToArgb <> Color.Empty.ToArgb Then
+                    sbr.Dispose()
                     sbr = New SolidBrush(Me.RowBackColortmp(rowNum))
                 End If
             End If
@@ -233,6 +236,8 @@ Public Class RENRILIOComboBoxColumn
         Catch
             'ignore
         End Try
+        sbr.Dispose()
+        If strformat IsNot Nothing Then strformat.Dispose()
 
     End Sub
     ''' <summary>
