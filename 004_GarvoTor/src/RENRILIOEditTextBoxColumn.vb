@@ -12,6 +12,7 @@ Public Class RENRILIOEditTextBoxColumn
     Private tmpBackColor As Color
     Private tmptext As String
     Private isEditing As Boolean
+    Private boldFont As Font
 
     Private RowBackColortmp() As Color
 
@@ -36,7 +37,10 @@ Public Class RENRILIOEditTextBoxColumn
         Dim dg As DataGrid = Me.DataGridTableStyle.DataGrid
 
         'Set Textbox Font, Like Datagrid Font
-        TextMod.Font = New Font(dg.Font, FontStyle.Bold)
+        Dim oldFont As Font = boldFont
+        boldFont = New Font(dg.Font, FontStyle.Bold)
+        TextMod.Font = boldFont
+        If Not oldFont Is Nothing Then oldFont.Dispose()
 
         'Set Textbox$s Parent
         TextMod.Parent = DataGridTableStyle.DataGrid
@@ -184,10 +188,12 @@ Public Class RENRILIOEditTextBoxColumn
         ' else check colour of row.
         If rowNum <= RowBackColortmp.GetUpperBound(0) Then
             If Me.RowBackColortmp(rowNum).ToArgb <> Color.Empty.ToArgb Then
+                sbr.Dispose()
                 sbr = New SolidBrush(Me.RowBackColortmp(rowNum))
             End If
         End If
         If dg.IsSelected(rowNum) Then
+            sbr.Dispose()
             sbr = New SolidBrush(Me.DataGridTableStyle.SelectionBackColor)
         End If
 
@@ -218,6 +224,8 @@ Public Class RENRILIOEditTextBoxColumn
             g.DrawString(str, Me.DataGridTableStyle.DataGrid.Font, foreBrush, RectangleF.FromLTRB(ARect.X, ARect.Y, ARect.Right, ARect.Bottom), strformat)
         Catch
             'ignore
+        Finally
+            sbr.Dispose()
         End Try
     End Sub
 
