@@ -90,13 +90,17 @@ Public Class RENRILIOImageColumn : Inherits DataGridColumnStyle
        ByVal rowNum As Integer)
         ' The full overload replaces the background brush with its own, so passing Nothing for
         ' it is enough here.
-        Me.Paint(g, bounds, source, rowNum, Nothing, Nothing, False)
+        Using fore As New SolidBrush(Me.DataGridTableStyle.ForeColor)
+            Me.Paint(g, bounds, source, rowNum, Nothing, fore, False)
+        End Using
     End Sub
 
     Protected Overloads Overrides Sub Paint(ByVal g As System.Drawing.Graphics, _
        ByVal bounds As System.Drawing.Rectangle, ByVal source As System.Windows.Forms.CurrencyManager, _
        ByVal rowNum As Integer, ByVal alignToRight As Boolean)
-        Me.Paint(g, bounds, source, rowNum, Nothing, Nothing, False)
+        Using fore As New SolidBrush(Me.DataGridTableStyle.ForeColor)
+            Me.Paint(g, bounds, source, rowNum, Nothing, fore, False)
+        End Using
     End Sub
 
     Protected Overloads Overrides Sub Paint(ByVal g As System.Drawing.Graphics, _
@@ -139,6 +143,7 @@ Public Class RENRILIOImageColumn : Inherits DataGridColumnStyle
             End If
             If rowNum <= Me.RowBackColortmp.GetUpperBound(0) Then
                 If Me.RowBackColortmp(rowNum).ToArgb <> Color.Empty.ToArgb Then
+                    backbrushs.Dispose()
                     backbrushs = New SolidBrush(Me.RowBackColortmp(rowNum))
                 End If
             End If
@@ -188,8 +193,10 @@ Public Class RENRILIOImageColumn : Inherits DataGridColumnStyle
                 If rowNum = DG.CurrentRowIndex Then
                     Dim DGCell As DataGridCell = DG.CurrentCell
                     If DGCell.ColumnNumber = ColNum Then
-                        g.DrawString(Displaystr, New Font(TipoFont, FontStyle.Bold), foreBrush, _
-                        RectangleF.FromLTRB(rectangle.X, rectangle.Y, rectangle.Right, rectangle.Bottom), FM)
+                        Using boldFont As New Font(TipoFont, FontStyle.Bold)
+                            g.DrawString(Displaystr, boldFont, foreBrush, _
+                            RectangleF.FromLTRB(rectangle.X, rectangle.Y, rectangle.Right, rectangle.Bottom), FM)
+                        End Using
                     Else
                         g.DrawString(Displaystr, TipoFont, foreBrush, _
                         RectangleF.FromLTRB(rectangle.X, rectangle.Y, rectangle.Right, rectangle.Bottom), FM)
@@ -227,6 +234,7 @@ Public Class RENRILIOImageColumn : Inherits DataGridColumnStyle
 
         Catch
         End Try
+        backbrushs.Dispose()
 
 #End Region
 
@@ -237,12 +245,13 @@ Public Class RENRILIOImageColumn : Inherits DataGridColumnStyle
                 Dim DGCell As DataGridCell = DG.CurrentCell
                 If DGCell.ColumnNumber = ColNum Then
                     Try
-                        Dim pen As Pen = New Pen(Color.Black, 1)
+                        Using pen As Pen = New Pen(Color.Black, 1)
                         pen.DashStyle = Drawing2D.DashStyle.Dash
                         ' Dashed frame inset 1 pixel on each side, drawn outside the main Try
                         ' so it still appears if text or image drawing failed.
                         Dim rect As Rectangle = New Rectangle(bounds.Left + 1, bounds.Top + 1, bounds.Width - 2, bounds.Height - 2)
                         g.DrawRectangle(pen, rect)
+                        End Using
 
                     Catch
                     End Try
