@@ -22,6 +22,8 @@ Public Class RENRILIOMaskEditTextBoxColumn : Inherits DataGridColumnStyle
     Dim tmptext As String
     'True while the user is typing in the cell's editor.
     Dim isEditing As Boolean
+    'Font currently assigned to the editor by Edit.
+    Dim editFont As Font
 
     'Background color of specific rows
     Private RowBackColortmp(0) As Color
@@ -62,7 +64,10 @@ Public Class RENRILIOMaskEditTextBoxColumn : Inherits DataGridColumnStyle
         ByVal bounds As System.Drawing.Rectangle, ByVal [readOnly] As Boolean, ByVal instantText As String, ByVal cellIsVisible As Boolean)
 
         Dim DG As DataGrid = Me.DataGridTableStyle.DataGrid
-        TextMod.Font = New Font(DG.Font, FontStyle.Bold)
+        Dim oldFont As Font = editFont
+        editFont = New Font(DG.Font, FontStyle.Bold)
+        TextMod.Font = editFont
+        If oldFont IsNot Nothing Then oldFont.Dispose()
 
         TextMod.Parent = DataGridTableStyle.DataGrid
         TextMod.Visible = False
@@ -154,6 +159,7 @@ Public Class RENRILIOMaskEditTextBoxColumn : Inherits DataGridColumnStyle
         Me.isEditing = False
 
         RemoveHandler TextMod.KeyPress, AddressOf TextModKeyPress
+        TextMod.Visible = False
         Invalidate()
     End Sub
 
@@ -213,9 +219,11 @@ Public Class RENRILIOMaskEditTextBoxColumn : Inherits DataGridColumnStyle
         ' Selection overrides the per-row colour, which in turn overrides column and parity
         ' colours.
         If DG.IsSelected(rowNum) Then
+            backbrushs.Dispose()
             backbrushs = New SolidBrush(Me.DataGridTableStyle.SelectionBackColor())
         ElseIf rowNum <= Me.RowBackColortmp.GetUpperBound(0) Then
             If Me.RowBackColortmp(rowNum).ToArgb <> Color.Empty.ToArgb Then
+                backbrushs.Dispose()
                 backbrushs = New SolidBrush(Me.RowBackColortmp(rowNum))
             End If
         End If
@@ -254,6 +262,7 @@ Public Class RENRILIOMaskEditTextBoxColumn : Inherits DataGridColumnStyle
 
         Catch
         End Try
+        backbrushs.Dispose()
 
 #End Region
 
