@@ -96,11 +96,15 @@ Public Class RENRILIONoEditTextBoxColumn
     ''' not alignToRight.
     ''' </summary>
     Protected Overloads Overrides Sub Paint(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal source As CurrencyManager, ByVal rowNum As Integer)
-        Paint(g, bounds, source, rowNum, Nothing, Nothing, False)
+        Using testoBrush As New SolidBrush(DataGridTableStyle.ForeColor)
+            Paint(g, bounds, source, rowNum, Nothing, testoBrush, False)
+        End Using
     End Sub
 
     Protected Overloads Overrides Sub Paint(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal alignToRight As Boolean)
-        Paint(g, bounds, source, rowNum, Nothing, Nothing, False)
+        Using testoBrush As New SolidBrush(DataGridTableStyle.ForeColor)
+            Paint(g, bounds, source, rowNum, Nothing, testoBrush, False)
+        End Using
     End Sub
 
     ''' <summary>
@@ -136,6 +140,7 @@ Public Class RENRILIONoEditTextBoxColumn
                 End If
                 If rowNum <= RowBackColortmp.GetUpperBound(0) Then
                     If RowBackColortmp(rowNum).ToArgb <> Color.Empty.ToArgb Then
+                        sfondo.Dispose()
                         sfondo = New SolidBrush(RowBackColortmp(rowNum))
                     End If
                 End If
@@ -174,7 +179,9 @@ Public Class RENRILIONoEditTextBoxColumn
                 ' The current cell is drawn bold and gets a dashed black frame inset by 1 pixel.
                 If Not grid Is Nothing AndAlso rowNum = grid.CurrentRowIndex Then
                     If grid.CurrentCell.ColumnNumber = colIndex Then
-                        g.DrawString(testo, New Font(fontRiga, FontStyle.Bold), foreBrush, RectangleF.FromLTRB(rect.X, rect.Y, rect.Right, rect.Bottom), formato)
+                        Using fontBold As New Font(fontRiga, FontStyle.Bold)
+                            g.DrawString(testo, fontBold, foreBrush, RectangleF.FromLTRB(rect.X, rect.Y, rect.Right, rect.Bottom), formato)
+                        End Using
                     Else
                         g.DrawString(testo, fontRiga, foreBrush, RectangleF.FromLTRB(rect.X, rect.Y, rect.Right, rect.Bottom), formato)
                     End If
@@ -182,6 +189,9 @@ Public Class RENRILIONoEditTextBoxColumn
                     g.DrawString(testo, fontRiga, foreBrush, RectangleF.FromLTRB(rect.X, rect.Y, rect.Right, rect.Bottom), formato)
                 End If
             Catch
+            Finally
+                sfondo.Dispose()
+                If Not formato Is Nothing Then formato.Dispose()
             End Try
             If Not grid Is Nothing AndAlso rowNum = grid.CurrentRowIndex Then
                 If grid.CurrentCell.ColumnNumber = colIndex Then
@@ -190,6 +200,7 @@ Public Class RENRILIONoEditTextBoxColumn
                         penna.DashStyle = Drawing2D.DashStyle.Dash
                         rectFocus = New Rectangle(bounds.Left + 1, bounds.Top + 1, bounds.Width - 2, bounds.Height - 2)
                         g.DrawRectangle(penna, rectFocus)
+                        penna.Dispose()
                     Catch
                     End Try
                 End If
