@@ -24,10 +24,12 @@ Public Class RenrilioBoolBox
         Dim s As StringFormat
         Dim bck As SolidBrush
         bck = New SolidBrush(BackColor)
+        Dim g As Graphics = Nothing
         Try
+            g = CreateGraphics()
             ' Filling the whole client area first erases an earlier mark, so an unchecked redraw
             ' shows an empty box.
-            CreateGraphics.FillRectangle(bck, PositionRect)
+            g.FillRectangle(bck, PositionRect)
             ' Moving down 2 and shrinking by 2 shifts the box centre 1 pixel lower.
             PositionRect.Offset(0, 2)
             PositionRect.Height -= 2
@@ -58,7 +60,7 @@ Public Class RenrilioBoolBox
             point(4).X = point(0).X
             point(4).Y = point(0).Y
 
-            CreateGraphics.DrawLines(p, point)
+            g.DrawLines(p, point)
             If CheckState = CheckState.Checked Then
                 ' With the corners above, the tick runs (17,16) to (19,20) to (23,14).
                 xres(0).X = point(0).X + 2
@@ -69,13 +71,17 @@ Public Class RenrilioBoolBox
                 xres(2).Y = point(4).Y + 3
                 q.StartCap = System.Drawing.Drawing2D.LineCap.Square
                 q.EndCap = q.StartCap
-                CreateGraphics.DrawLines(q, xres)
+                g.DrawLines(q, xres)
             End If
 
             Dim F As Pen = New Pen(Color.Black, 1)
             F.DashStyle = DashStyle.Dash
-            Dim grect = New Rectangle(Bounds.Left + 1, Bounds.Top + 1, Bounds.Width - 2, Bounds.Height - 2)
-            CreateGraphics.DrawRectangle(F, grect)
+            Dim grect = New Rectangle(1, 1, Bounds.Width - 2, Bounds.Height - 2)
+            g.DrawRectangle(F, grect)
+            F.Dispose()
+            q.Dispose()
+            p.Dispose()
+            s.Dispose()
         Catch
         End Try
         ' This frame is in its own Try in client coordinates, so it is still drawn if the block
@@ -84,9 +90,13 @@ Public Class RenrilioBoolBox
             Dim F As Pen = New Pen(Color.Black, 1)
             F.DashStyle = DashStyle.Dash
             Dim grect = New Rectangle(1, 1, Bounds.Width - 2, Bounds.Height - 2)
-            CreateGraphics.DrawRectangle(F, grect)
+            If g Is Nothing Then g = CreateGraphics()
+            g.DrawRectangle(F, grect)
+            F.Dispose()
         Catch
         End Try
+        If g IsNot Nothing Then g.Dispose()
+        bck.Dispose()
     End Sub
     Public Sub New()
         'necessario impostare che il parent sia NOTHING altrimenti va in loop...
@@ -134,6 +144,7 @@ Public Class RenrilioBoolBox
         End If
         ' The event arguments are Nothing, so handlers must not read e.
         RaiseEvent CheckedChanged(Me, Nothing)
+        MyBase.OnClick(e)
     End Sub
 
     Protected Overrides Sub OnKeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
