@@ -31,6 +31,7 @@ Public Class Srecord
         Dim data() As Byte
     End Structure
     Private local_srec As srec
+    Private local_srec_vuoto As Boolean
 
     'crc32
     Private CRCTable() As Integer = {
@@ -167,6 +168,10 @@ Public Class Srecord
             sw.Close()
             CreaSrecFile = True
         Catch ex As Exception
+            Try
+                sw.Close()
+            Catch ex2 As Exception
+            End Try
             CreaSrecFile = False
         End Try
     End Function
@@ -259,6 +264,7 @@ Public Class Srecord
         ' fills with the first record. Any previously loaded data is discarded.
         ReDim local_srec.Block(0)
         ReDim local_srec.Block(0).data(0)
+        local_srec_vuoto = True
         Try
             b = ""
             ' The stream must be seekable, because it is always read from the start whatever its
@@ -570,9 +576,9 @@ Public Class Srecord
                     local_srec.Block(blockindex).data(indy1 + indy) = Asc(StrTemp.Substring(indy, 1))
                 Next indy
             Else
-                ' After a failed search blockindex is one past the last block. A last block whose
-                ' array has upper bound 0 is reused as the empty slot made at load start.
-                If local_srec.Block(blockindex - 1).data.GetUpperBound(0) <> 0 Then
+                ' After a failed search blockindex is one past the last block. The last block is
+                ' reused only while it is still the empty slot made at load start.
+                If Not local_srec_vuoto Then
                     blockindex = local_srec.Block.GetUpperBound(0) + 1
                     ReDim Preserve local_srec.Block(blockindex)
                     ReDim local_srec.Block(blockindex).data(0)
@@ -586,6 +592,7 @@ Public Class Srecord
                     local_srec.Block(blockindex - 1).data(indy) = Asc(StrTemp.Substring(indy, 1))
                 Next indy
             End If
+            local_srec_vuoto = False
         Catch ex As Exception
             Throw New Exception("Sub InserisciInStruttSrec of Class Srecord")
         End Try
