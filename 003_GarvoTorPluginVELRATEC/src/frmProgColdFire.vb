@@ -191,6 +191,10 @@ Public Class FrmProgColdFire
 
             Cursor.Current = Cursors.Default
         Catch ex As Exception
+            If Me.Loc485 IsNot Nothing Then
+                Me.Loc485.CloseCom()
+                Me.Loc485 = Nothing
+            End If
             Cursor.Current = Cursors.Default
             MessageBox.Show(LeggiStr(104, nometabpag), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Enabled = True
@@ -320,6 +324,7 @@ Public Class FrmProgColdFire
             Return False
         End If
         risu = mapsrecpass.srec.CalcolaCrc(Primopacchetto, firstconstfix - 1, RegissCrc)
+        If Not risu Then Return False
 
         ' Only bytes 0 to 4 go to CRCFirmware, and byte 4 is forced to zero whatever CalcolaCrc
         ' left there.
@@ -546,9 +551,10 @@ Public Class FrmProgColdFire
                         ' the image.
                         cf.ParCass.IDCassetto.value = CInt(vetid(t))
                         Me.Loc485.identif_Periferica = CInt(vetid(t))
-                        CompilaSrec(cf, SrecdaScaricare)
+                        Dim compilato As Boolean = CompilaSrec(cf, SrecdaScaricare)
                         ' Each ID is attempted whatever the result for the previous one.
-                        If Not ScaricaFirm(True, True, "", SrecdaScaricare, Me.VerifyAbil) Then
+                        If Not compilato OrElse Not ScaricaFirm(True, True, "", SrecdaScaricare, Me.VerifyAbil) Then
+                            MessageBox.Show(LeggiStr(104, nometabpag) & " " & vetid(t), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End If
                         ' This is a 3-second pause between boards, after ScaricaFirm has reset the
                         ' previous one.
@@ -569,6 +575,10 @@ Public Class FrmProgColdFire
 
             Cursor.Current = Cursors.Default
         Catch ex As Exception
+            If Me.Loc485 IsNot Nothing Then
+                Me.Loc485.CloseCom()
+                Me.Loc485 = Nothing
+            End If
             Cursor.Current = Cursors.Default
             MessageBox.Show(LeggiStr(104, nometabpag), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Enabled = True
