@@ -163,6 +163,10 @@ Public Class FrmReadColdFire
 
             Me.Enabled = True
         Catch exc As Exception
+            If Loc485 IsNot Nothing Then
+                Loc485.CloseCom()
+                Loc485 = Nothing
+            End If
             appo = LeggiStr(102, nometabpag)
             MessageBox.Show(appo, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Enabled = True
