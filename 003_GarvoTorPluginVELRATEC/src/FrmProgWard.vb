@@ -464,11 +464,11 @@ CAZZO:
                ' Still unequal here means the unit's firmware is neither current nor listed as
                ' compatible, and the Else branch refuses the read.
                If FirmwareLetto = Nomefirmware Then
-                   ' A map that fails to open is only reported; the checks go on with
-                   ' SrecdaScaricare as it stands.
+                   ' A map that fails to open is reported and ends the read.
                    If SrecdaScaricare.ApriCryptMapSrec(DirFirmwareCorrente + ModPlugFirmVeicolare.Nomefirmware + ".cry") = False Then
                        Cursor.Current = Cursors.Default
                        MessageBox.Show(LeggiStr(101, nometabpag), "", MessageBoxButtons.OK)
+                       Return False
                    End If
                    ' A nonzero Superutente skips the password check entirely.
                    If Superutente = 0 Then
