@@ -131,6 +131,7 @@ Public Class FrmAzioni
             Case Keys.Enter
                 With TreeView1
                     Nodo = .SelectedNode
+                    If IsNothing(Nodo) Then Exit Sub
                     SelezionaAzionedaTreeView(Nodo)
                     .SelectedNode = Nodo
                 End With
