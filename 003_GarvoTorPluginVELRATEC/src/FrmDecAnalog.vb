@@ -129,6 +129,7 @@ Public Class FrmDecAnalog
             Dim FRM__frmStampa As New FrmStampa
             FRM__frmStampa.inizializza(DSTotal)
             FRM__frmStampa.ShowDialog(Me)
+            FRM__frmStampa.Dispose()
         End If
     End Sub
 

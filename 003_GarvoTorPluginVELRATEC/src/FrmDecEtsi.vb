@@ -332,6 +332,7 @@ Public Class FrmDecEtsi
             Dim FormStampa As New FrmStampa
             FormStampa.inizializza(DSTotal)
             FormStampa.ShowDialog(Me)
+            FormStampa.Dispose()
         End If
     End Sub
 

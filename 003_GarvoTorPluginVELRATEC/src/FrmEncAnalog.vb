@@ -150,6 +150,7 @@ Public Class FrmEncAnalog
             Dim winprint As New FrmStampa
             winprint.inizializza(DSTotal)
             winprint.ShowDialog(Me)
+            winprint.Dispose()
         End If
     End Sub
 

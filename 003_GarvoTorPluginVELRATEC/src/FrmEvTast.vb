@@ -377,6 +377,7 @@ Public Class FrmEvTast
 
             frmsta.inizializza(DSTotal)
             frmsta.ShowDialog(Me)
+            frmsta.Dispose()
 
         End If
 

@@ -206,6 +206,7 @@ Public Class FrmScannerGr
             Dim frmStamp As New FrmStampa
             Call frmStamp.inizializza(DSTotal)
             frmStamp.ShowDialog(Me)
+            frmStamp.Dispose()
         End If
 
     End Sub

@@ -202,6 +202,7 @@ Partial Public Class FrmTimer
             Dim myform As New FrmStampa
             myform.inizializza(DSTotal)
             myform.ShowDialog(Me)
+            myform.Dispose()
         End If
 
     End Sub

@@ -172,6 +172,7 @@ Public Class FrmVisu
             Dim ck As New FrmStampa
             ck.inizializza(DSTotal)
             ck.ShowDialog(Me)
+            ck.Dispose()
         End If
     End Sub
 

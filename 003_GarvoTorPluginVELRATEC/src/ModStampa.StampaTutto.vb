@@ -28,6 +28,7 @@ Partial Module ModStampa
             Dim FormStampa As New FrmStampa
             FormStampa.inizializza(ds)
             FormStampa.ShowDialog(MdiFrmPrinc)
+            FormStampa.Dispose()
         End If
     End Sub
 
@@ -41,6 +42,7 @@ Partial Module ModStampa
             Dim FormStampa As New FrmStampa
             FormStampa.inizializza(DSTotal)
             FormStampa.ShowDialog(pagina)
+            FormStampa.Dispose()
         End If
     End Sub
 
