@@ -260,6 +260,7 @@ Public Class Rs232_Ward
     End Sub
 
     Public Sub Dispose()
+        CloseCom()
         Finalize()
     End Sub
 
