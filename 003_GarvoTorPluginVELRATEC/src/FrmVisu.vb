@@ -357,7 +357,7 @@ Public Class FrmVisu
 
     Private Sub TblVisu_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TblVisu.KeyDown
         Select Case e.KeyCode
-            Case Keys.Down, Keys.Up, Keys.Left, Keys.Right
+            Case Keys.Down, Keys.Up, Keys.Left, Keys.Right, Keys.Escape
             Case Keys.Delete
                 CancellaVisu()
             Case Else
