@@ -101,6 +101,12 @@ Public Class LibraryTests
         Dim crc(3) As Byte
         Assert.True(s.CalcolaCrc(&H1000, &H1005, crc))
         Assert.Equal(New Byte() {&HCD, &H26, &HB9, &H3C}, crc)
+        ' A one-byte record before a gap keeps its own block.
+        File.WriteAllText(f, "S30600001000AA00" & vbLf & "S30700002000112200" & vbLf)
+        s = New Srecord
+        Assert.True(s.CaricaSrecFile(f))
+        Assert.Equal(2, s.BlockCount)
+        Assert.Equal(&H1000, s.BlockAddressStart(0))
     End Sub
 
     <Fact>

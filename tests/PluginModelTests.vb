@@ -153,6 +153,40 @@ Public Class PluginModelTests
     End Sub
 
     <Fact>
+    Public Sub FirmwareImage_ChannelsKeepTheirFrequenciesWhenChannel1IsUnused()
+        Prepara()
+        Dim ms As MapSrec = ImmagineFirmware()
+        Dim c As Parametri_Radio_Cassetto = ModulePrinc.cf
+        c.parametri.banda = 2
+        c.Canali(2).canale_abilitato.Value = 1
+        c.Canali(2).freq_tx.Value = 430012500
+        c.Canali(2).freq_rx.Value = 430025000
+        c.LeggiEScriviCassettoinSrecord(ms, True)
+        c.NuovoCassetto()
+        c.LeggiEScriviCassettoinSrecord(ms, False)
+        Assert.Equal(430012500L, CLng(c.Canali(2).freq_tx.Value))
+        Assert.Equal(430025000L, CLng(c.Canali(2).freq_rx.Value))
+    End Sub
+
+    <Fact>
+    Public Sub FirmwareImage_EtsiCodeTakesVAsDigitZero()
+        Prepara()
+        Dim ms As MapSrec = ImmagineFirmware()
+        Dim p As StrSingle = ModulePrinc.cf.parametri
+        p.etsi_tipo_indirizzamento.Value = 1
+        p.etsi_dec_o_hex.Value = 0
+        ' Display positions of "1", "1", "2", "V", "3", "4".
+        Dim cifre() As Integer = {1, 1, 2, 11, 3, 4}
+        For i As Integer = 0 To 5
+            ModulePrinc.cf.enc_etsi(1).enc_etsi_chiamato.Item(i) = cifre(i)
+        Next
+        ModulePrinc.cf.LeggiEScriviCassettoinSrecord(ms, True)
+        Dim codice As New UnsignedLong
+        ms.ScriviLeggiLongAddr(ms.cercaindy("enc_etsi"), codice, False)
+        Assert.Equal(12034L, CLng(codice.value))
+    End Sub
+
+    <Fact>
     Public Sub ConsistencyCheck_FindsAnErrorAndPassesACleanConfiguration()
         Prepara()
         Modifica(ModulePrinc.cf)

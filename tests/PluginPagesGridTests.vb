@@ -147,12 +147,17 @@ Public Class PluginPagesGridTests
         p.TxtScelta.Text = "CALL SENT"
         Assert.Equal("CALL SENT", cf.MsgOperativi.stringa(k))
         Assert.Equal("CALL SENT", CStr(p.DTMsg.Rows(2)(1)))
+        ' Escape on the grid is no text to type.
+        Gestore(p, "TblMsg_KeyPress", p.TblMsg, New KeyPressEventArgs(ChrW(27)))
+        Assert.Equal("CALL SENT", cf.MsgOperativi.stringa(k))
         ' The other group fills the grid again, which still follows the cell chosen.
         p.ListGroup.SelectedIndex = 1
         p.TblMsg.CurrentCell = New DataGridCell(3, 1)
         Assert.Equal(CStr(p.DTMsg.Rows(3)(1)), p.TxtScelta.Text)
+        p.TxtScelta.Text = "EDITED"
         p.Command1.PerformClick()
         Assert.Equal("SELECTIVE SENT", cf.MsgOperativi.stringa(k))
+        Assert.Equal(CStr(p.DTMsg.Rows(p.TblMsg.CurrentRowIndex)(1)), p.TxtScelta.Text)
         Assert.Single(messaggi)
     End Sub
 
@@ -168,6 +173,8 @@ Public Class PluginPagesGridTests
         ' A key typed on the grid starts the upper line.
         p.TblVisu.CurrentCell = New DataGridCell(4, 0)
         Gestore(p, "TblVisu_KeyDown", p.TblVisu, New KeyEventArgs(Keys.A))
+        Assert.Equal("A", v.visualizzazione_S(4))
+        Gestore(p, "TblVisu_KeyDown", p.TblVisu, New KeyEventArgs(Keys.Escape))
         Assert.Equal("A", v.visualizzazione_S(4))
         p.TblVisu.CurrentCell = New DataGridCell(1, 0)
         Tasto(p.TblVisu, Keys.Control Or Keys.C)

@@ -209,6 +209,9 @@ Public Class ProgramTests
         Mouse("TreeView1_MouseDown", Nodo("Plug-in DIRETTO2"))
         Assert.Equal("APRI", CType(AppDomain.CurrentDomain.GetData("PlugInProva"), String())(4))
         Assert.Single(modali)
+        ' The tree built again from its cache (TreeLst.dat) keeps the leaf.
+        RicaricaStruttETree()
+        Assert.NotNull(Nodo("Plug-in DIRETTO2"))
     End Sub
 
     ''' <summary>A plug-in that refuses to start, from a firmware leaf and as a direct start: the program says so and leaves no wait window.</summary>

@@ -231,6 +231,26 @@ Public Class ProgrammingTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ColdFire_AListOfIdsThatFailsClosesThePort()
+        Avvia("CFSTDY01", 19)
+        Using radio As New RadioDiProva(19, Nothing, "coldfire", "5", MappaColdFire())
+            Configura(cf)
+            Dim aperta As Boolean = True
+            ' The ids are separated by commas; "5;6" is no id and ends the list.
+            azioni.Enqueue(Sub(f)
+                               Dim p As FrmProgColdFire = CType(f, FrmProgColdFire)
+                               p.TextBox1.Text = "5;6"
+                               p.Button1.PerformClick()
+                               aperta = p.Loc485 IsNot Nothing AndAlso p.Loc485.loc485.IsOpen
+                               p.CmdExit.PerformClick()
+                           End Sub)
+            Clicca(Nodo(31))
+            Assert.Equal({"Programming failed."}, messaggi)
+            Assert.False(aperta)
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Needs MariaDB with the database and table of dbMatr.ini and dbMatr.sql (.ci/run starts it,
     ''' README says how); without it the record is refused and the test fails.
