@@ -595,8 +595,7 @@ Public Class FrmProgColdFire
                         cf.ParCass.IDCassetto.value = CInt(Arrayattivita(ciclo))
                         Loc485.identif_Periferica = CInt(Arrayattivita(ciclo))
 
-                        Dim compilato As Boolean = CompilaSrec(cf, tempMapSrec)
-                        If Not compilato OrElse Not ScaricaFirm(True, True, "", tempMapSrec, VerifyAbil) Then
+                        If Not CompilaSrec(cf, tempMapSrec) OrElse Not ScaricaFirm(True, True, "", tempMapSrec, VerifyAbil) Then
                             MessageBox.Show(LeggiStr(104, nometabpag) & " " & Arrayattivita(ciclo), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End If
                         System.Threading.Thread.Sleep(3000)

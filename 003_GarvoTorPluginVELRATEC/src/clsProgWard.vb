@@ -335,7 +335,8 @@ Public Class ClsProgWard
         For i = 0 To srec.srec.BlockCount - 1
             indirizzo = srec.srec.BlockAddressStart(i)
             lunghezza = srec.srec.Blocklen(i)
-            ' The upper bound is inclusive, so a block of 40 hex bytes at 0 reads at 0, 20 and 40.
+            ' The upper bound is inclusive and Blocklen is the block's last offset, so a block at 0
+            ' whose last offset is 40 hex reads at 0, 20 and 40.
             For liv = indirizzo To indirizzo + lunghezza Step 32
                 If liv < &H8000 Then
                     RaiseEvent info("Reading ", Hex(liv), 14)

@@ -551,9 +551,8 @@ Public Class FrmProgColdFire
                         ' the image.
                         cf.ParCass.IDCassetto.value = CInt(vetid(t))
                         Me.Loc485.identif_Periferica = CInt(vetid(t))
-                        Dim compilato As Boolean = CompilaSrec(cf, SrecdaScaricare)
                         ' Each ID is attempted whatever the result for the previous one.
-                        If Not compilato OrElse Not ScaricaFirm(True, True, "", SrecdaScaricare, Me.VerifyAbil) Then
+                        If Not CompilaSrec(cf, SrecdaScaricare) OrElse Not ScaricaFirm(True, True, "", SrecdaScaricare, Me.VerifyAbil) Then
                             MessageBox.Show(LeggiStr(104, nometabpag) & " " & vetid(t), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End If
                         ' This is a 3-second pause between boards, after ScaricaFirm has reset the
