@@ -307,12 +307,7 @@ Public Class FrmProgColdFire
                     End If
                 End If
             End If
-            If Loc485 IsNot Nothing Then
-                Loc485.CloseCom()
-                Loc485.Dispose()
-                GC.ReRegisterForFinalize(Loc485)
-                Loc485 = Nothing
-            End If
+            RilasciaPorta()
             tempMapSrec = Nothing
             Frame1.Enabled = True
             Cursor.Current = Cursors.Default
@@ -512,6 +507,19 @@ Public Class FrmProgColdFire
 
     End Sub
 
+    ''' <summary>
+    ''' Stops the port's reader, closes the port and releases the link object after a run, also
+    ''' a failed one. Loc485 is Nothing when CompilaSrec failed.
+    ''' </summary>
+    Private Sub RilasciaPorta()
+        If Loc485 IsNot Nothing Then
+            Loc485.CloseCom()
+            Loc485.Dispose()
+            GC.ReRegisterForFinalize(Loc485)
+            Loc485 = Nothing
+        End If
+    End Sub
+
     Private Sub CmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdExit.Click
         Loc485 = Nothing
         Me.Dispose(True)
@@ -605,12 +613,7 @@ Public Class FrmProgColdFire
 
             End If
 
-            If Loc485 IsNot Nothing Then
-                Loc485.CloseCom()
-                Loc485.Dispose()
-                GC.ReRegisterForFinalize(Loc485)
-                Loc485 = Nothing
-            End If
+            RilasciaPorta()
 
             tempMapSrec = Nothing
 
@@ -619,14 +622,7 @@ Public Class FrmProgColdFire
             Cursor.Current = Cursors.Default
 
         Catch ex As Exception
-            Try
-                Loc485.CloseCom()
-            Catch exc As Exception
-            End Try
-            Try
-                Loc485.Dispose()
-            Catch exc As Exception
-            End Try
+            RilasciaPorta()
             Cursor.Current = Cursors.Default
             MessageBox.Show(LeggiStr(104, nometabpag), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Frame1.Enabled = True

@@ -179,27 +179,31 @@ Public Class FrmProgColdFire
                 End If
             End If
 
-            ' Loc485 is Nothing when CompilaSrec failed.
-            If Me.Loc485 IsNot Nothing Then
-                Me.Loc485.CloseCom()
-                Me.Loc485.Dispose()
-                GC.ReRegisterForFinalize(Me.Loc485)
-                Me.Loc485 = Nothing
-            End If
+            RilasciaPorta()
             SrecdaScaricare = Nothing
             Me.Enabled = True
 
             Cursor.Current = Cursors.Default
         Catch ex As Exception
-            If Me.Loc485 IsNot Nothing Then
-                Me.Loc485.CloseCom()
-                Me.Loc485 = Nothing
-            End If
+            RilasciaPorta()
             Cursor.Current = Cursors.Default
             MessageBox.Show(LeggiStr(104, nometabpag), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Enabled = True
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' Stops the port's reader, closes the port and releases the link object after a run, also
+    ''' a failed one. Loc485 is Nothing when CompilaSrec failed.
+    ''' </summary>
+    Private Sub RilasciaPorta()
+        If Me.Loc485 IsNot Nothing Then
+            Me.Loc485.CloseCom()
+            Me.Loc485.Dispose()
+            GC.ReRegisterForFinalize(Me.Loc485)
+            Me.Loc485 = Nothing
+        End If
     End Sub
     '************************************************************************************
     '*
@@ -562,22 +566,13 @@ Public Class FrmProgColdFire
                 End If
             End If
 
-            ' Loc485 is Nothing when CompilaSrec failed.
-            If Me.Loc485 IsNot Nothing Then
-                Me.Loc485.CloseCom()
-                Me.Loc485.Dispose()
-                GC.ReRegisterForFinalize(Me.Loc485)
-                Me.Loc485 = Nothing
-            End If
+            RilasciaPorta()
             SrecdaScaricare = Nothing
             Me.Enabled = True
 
             Cursor.Current = Cursors.Default
         Catch ex As Exception
-            If Me.Loc485 IsNot Nothing Then
-                Me.Loc485.CloseCom()
-                Me.Loc485 = Nothing
-            End If
+            RilasciaPorta()
             Cursor.Current = Cursors.Default
             MessageBox.Show(LeggiStr(104, nometabpag), "", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Enabled = True
