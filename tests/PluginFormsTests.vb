@@ -112,11 +112,18 @@ Public Class PluginFormsTests
         Assert.Equal("ATTUALE", ApriDaLista(Sub(fi) fi.CmdEsc.PerformClick()))
     End Sub
 
-    ''' <summary>Escape in the list's grid reaches the form through RENRILIOKeyDialog and cancels too.</summary>
+    ''' <summary>
+    ''' Escape in the list's grid reaches the form through RENRILIOKeyDialog and cancels too;
+    ''' Backspace before it asks nothing, as deleting is off when opening.
+    ''' </summary>
     <Fact>
     Public Sub J7_EscapeInTheModuleListOpensNothing()
         Dim tasto As Reflection.MethodInfo = GetType(GridEx).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Assert.Equal("ATTUALE", ApriDaLista(Sub(fi) tasto.Invoke(fi.TblIndice, New Object() {Keys.Escape})))
+        Assert.Equal("ATTUALE", ApriDaLista(Sub(fi)
+                                                tasto.Invoke(fi.TblIndice, New Object() {Keys.Back})
+                                                tasto.Invoke(fi.TblIndice, New Object() {Keys.Escape})
+                                            End Sub))
+        Assert.Equal(1, messaggi.Count)
     End Sub
 
     ''' <summary>
@@ -172,6 +179,11 @@ Public Class PluginFormsTests
         Next
         Assert.Equal(2, modali.Count)
         Assert.Empty(messaggi)
+        ' Declining to overwrite uno keeps due as the file that Save writes.
+        Risposta = DialogResult.No
+        azioni.Enqueue(Scegli(MdiFrmPrinc.SaveFileDialog1, Path.Combine(d, "Cfg", "uno")))
+        MdiFrmPrinc.MnuSaveName.PerformClick()
+        Assert.Equal(due, NomeFileConfigurazione.Replace("\", "/"))
     End Sub
 
     <Fact>
@@ -295,15 +307,22 @@ Public Class PluginFormsTests
         Assert.Empty(messaggi)
     End Sub
 
-    ''' <summary>File > Delete: the module erased in the list loses its index row and its data tables in the file.</summary>
+    ''' <summary>
+    ''' File > Delete: the module erased in the list loses its index row and its data tables in the
+    ''' file; Return before it opens nothing, as opening is off when deleting.
+    ''' </summary>
     <Fact>
     Public Sub J17_DeleteRemovesTheModuleAndItsTablesFromTheFile()
+        Dim tasto As Reflection.MethodInfo = GetType(GridEx).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim aperta As Boolean
         Avvia()
         Dim f As String = FileWard("PRIMO", "SECONDO")
         azioni.Enqueue(Scegli(MdiFrmPrinc.OpenFileDialog1, f))
         azioni.Enqueue(Sub(x)
                            Dim fi As FrmIndiceTabella = CType(x, FrmIndiceTabella)
                            fi.TblIndice.CurrentCell = New DataGridCell(1, 1)
+                           tasto.Invoke(fi.TblIndice, New Object() {Keys.Enter})
+                           aperta = fi.Visible
                            fi.CmdErase.PerformClick()
                            fi.CmdEsc.PerformClick()
                        End Sub)
@@ -314,6 +333,7 @@ Public Class PluginFormsTests
         Assert.Equal("PRIMO", CStr(ds.Tables("Indice").Rows(0)("NomeCassetto")))
         Assert.All(ds.Tables.Cast(Of DataTable).Where(Function(t) t.TableName.StartsWith("EMC_")), Sub(t) Assert.StartsWith("EMC_" & resta, t.TableName))
         Assert.Equal(1, messaggi.Count)
+        Assert.True(aperta)
     End Sub
 
     ''' <summary>F1: the window and its pages point their help at a topic of the shipped help file (Mono's HelpProvider shows none).</summary>

@@ -229,7 +229,15 @@ Public Class PluginModelTests
     <Fact>
     Public Sub ImportOfAnOldDosConfiguration()
         Prepara()
-        Assert.True(ImpOCfDos.ConversionOldCfgDos(FileDos("WWSTDY06"), ModulePrinc.cf))
+        ' Event records 51 and 54 (639 bytes each from record 250) hold the first note of sounds 1
+        ' and 4 at byte 419.
+        Dim f As String = FileDos("WWSTDY06")
+        Dim b() As Byte = File.ReadAllBytes(f)
+        b((250 + 50) * 639 + 419) = 7
+        b((250 + 53) * 639 + 419) = 9
+        File.WriteAllBytes(f, b)
+        Assert.True(ImpOCfDos.ConversionOldCfgDos(f, ModulePrinc.cf))
+        Assert.Equal({7, 9}, {CInt(ModulePrinc.cf.Suoni(1).suono.Item(0)), CInt(ModulePrinc.cf.Suoni(4).suono.Item(0))})
         Assert.Equal(430012500L, CLng(ModulePrinc.cf.Canali(1).freq_tx.Value))
         Assert.Equal(430025000L, CLng(ModulePrinc.cf.Canali(1).freq_rx.Value))
         Assert.Equal("BASE", ModulePrinc.cf.Canali(1).NomeCH)

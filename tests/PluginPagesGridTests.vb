@@ -255,21 +255,33 @@ Public Class PluginPagesGridTests
         Assert.True(filo().Join(10000))
         Dim testo() As String = Clipboard.GetText().Split(";"c)
         Assert.Equal({"GarvoTorClipboard10W", CStr(Asc(s.tab_imp_pot_10W)), "25W", CStr(Asc(s.tab_imp_pot_25W))}, {testo(0), testo(1), testo(9), testo(10)})
+        ' Pastes the text and returns the last message the paste shows.
+        Dim incolla = Function(t As String) As String
+                          Dim ultimo As String = ""
+                          Clipboard.SetText(t)
+                          p.Button1.PerformClick()
+                          Dim fine As Date = Now.AddSeconds(10)
+                          While filo().IsAlive And Now < fine
+                              For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.InvokeRequired).ToList()
+                                  ultimo = CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                                  f.BeginInvoke(Sub() f.DialogResult = DialogResult.Yes)
+                              Next
+                              Application.DoEvents()
+                              Threading.Thread.Sleep(100)
+                          End While
+                          Assert.False(filo().IsAlive)
+                          Return ultimo
+                      End Function
         testo(1) = "81"
         testo(30) = "31"
-        Clipboard.SetText(String.Join(";", testo))
-        p.Button1.PerformClick()
-        Dim fine As Date = Now.AddSeconds(10)
-        While filo().IsAlive And Now < fine
-            For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.InvokeRequired).ToList()
-                f.BeginInvoke(Sub() f.DialogResult = DialogResult.Yes)
-            Next
-            Application.DoEvents()
-            Threading.Thread.Sleep(100)
-        End While
-        Assert.False(filo().IsAlive)
+        Assert.Equal("Dati Importati correttamente", incolla(String.Join(";", testo)))
         Assert.Equal(81, Asc(Mid(s.tab_imp_pot_10W, 1, 1)))
         Assert.Equal(31, Asc(Mid(s.tab_imp_pot_25W, 21, 1)))
         Assert.Equal(81, CInt(p.DTPot.Rows(0)(1)))
+        ' Without the first marker nothing is imported, and the paste says so.
+        testo(0) = "altro"
+        testo(1) = "82"
+        Assert.Equal("Dati non importati correttamente", incolla(String.Join(";", testo)))
+        Assert.Equal(81, Asc(Mid(s.tab_imp_pot_10W, 1, 1)))
     End Sub
 End Class

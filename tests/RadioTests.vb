@@ -77,8 +77,9 @@ Public Class RadioTests
             Assert.True(ward.invia_messaggioOld(Frame(&H100, dati), 70, 5, 1000))
             Assert.True(ward.invia_messaggioOld(Frame(&H70000000, {}), 6, 5, 1000))
 
-            Dim letti(2048) As Byte, n As Integer = 32
-            Assert.True(ward.LeggiIndyOLDWARD(letti, n, &H120, 64))
+            ' size asks for the bytes; numbytes only gives back how many came.
+            Dim letti(2048) As Byte, n As Integer = 64
+            Assert.True(ward.LeggiIndyOLDWARD(letti, n, &H120, 32))
             Assert.Equal(32, n)
             Assert.Equal(dati(32), letti(0))
             Assert.Equal(dati(63), letti(31))

@@ -269,9 +269,9 @@ Public Class FrmIndiceTabella
        Private Sub TblIndice_RENRILIOKeyDialog(ByVal keyData As System.Windows.Forms.Keys) Handles TblIndice.RENRILIOKeyDialog
            Select Case keyData
                Case Keys.Enter
-                   LanciaCassetto()
+                   If CmdOpen.Enabled Then LanciaCassetto()
                Case Keys.Back
-                   EliminaCassetto()
+                   If CmdErase.Enabled Then EliminaCassetto()
                Case Keys.Escape
                    Close()
                    Dispose(True)

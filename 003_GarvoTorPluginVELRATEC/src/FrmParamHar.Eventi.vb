@@ -307,7 +307,7 @@ Partial Public Class FrmParamHar
                     Dim temp As String
 
                     ' Both markers must sit at the positions the export writes them; otherwise
-                    ' neither table is changed.
+                    ' neither table is changed and the failure message is shown.
                     If TmpStr(0) = "GarvoTorClipboard10W" And TmpStr(9) = "25W" Then
 
                         For Ct = 1 To 8
@@ -342,11 +342,15 @@ Partial Public Class FrmParamHar
                             End If
                         Next
                         Aggiorna()
+                    Else
+                        StrErr = True
                     End If
                 Else
                     Aggiorna()
                     StrErr = True
                 End If
+            Else
+                Exit Sub
             End If
         Catch ex As Exception
             ' Any exception during the import ends in the failure message instead of leaving the

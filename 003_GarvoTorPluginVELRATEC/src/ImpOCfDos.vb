@@ -1336,12 +1336,12 @@ Module ImpOCfDos
                 End If
             Next
 
-            ' Event records 51 to 54 feed sounds 2 to 5, and accoda_al_suono_succ is set to 0.
+            ' Event records 51 to 54 feed sounds 1 to 4, and accoda_al_suono_succ is set to 0.
             ' Only the first two sound and duration pairs survive; later positions are zeroed.
             For long_counter = 1 To 4
                 If long_counter <= 4 Then
                     Read_eventi(long_counter + 49 + 1)
-                    newcfg.Suoni(long_counter + 1).accoda_al_suono_succ.Value = 0
+                    newcfg.Suoni(long_counter).accoda_al_suono_succ.Value = 0
                     For long_counter1 = 0 To 9
                         ' Positions 0 to 8 are written. Sounds of 255 or more become 0, and
                         ' durations of 22 or more are capped at 21, so 30 becomes 21.
@@ -1353,20 +1353,20 @@ Module ImpOCfDos
                             End If
                             If long_counter1 = 9 Then
                                 If old_eventi.suono(long_counter1) < 255 Then
-                                    newcfg.Suoni(long_counter + 1).accoda_al_suono_succ.Value = 0
+                                    newcfg.Suoni(long_counter).accoda_al_suono_succ.Value = 0
                                 Else
-                                    newcfg.Suoni(long_counter + 1).accoda_al_suono_succ.Value = 1
+                                    newcfg.Suoni(long_counter).accoda_al_suono_succ.Value = 1
                                 End If
                             Else
                                 If old_eventi.suono(long_counter1) >= 255 Then
                                     old_eventi.suono(long_counter1) = 0
                                 End If
-                                newcfg.Suoni(long_counter + 1).suono.Item(long_counter1) = old_eventi.suono(long_counter1)
+                                newcfg.Suoni(long_counter).suono.Item(long_counter1) = old_eventi.suono(long_counter1)
                             End If
                             If old_eventi.durata_suono(long_counter1) >= 22 Then
                                 old_eventi.durata_suono(long_counter1) = 21
                             End If
-                            newcfg.Suoni(long_counter + 1).durata_suono.Item(long_counter1) = old_eventi.durata_suono(long_counter1)
+                            newcfg.Suoni(long_counter).durata_suono.Item(long_counter1) = old_eventi.durata_suono(long_counter1)
                         End If
                     Next
                 End If

@@ -862,6 +862,15 @@ Partial Public Class MdiFrm
 
             End If
 
+            If System.IO.File.Exists(SaveFileDialog1.FileName) = True Then
+                'chiedo all'utente se vuole sovrascriverlo
+                If MessageBox.Show(LeggiStr(130, nometabpag), "", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
+                    Return RispostaSalva.SalvaAnnulla
+
+                End If
+
+            End If
+
             'Gli dico il nome del nuovo file
             NomeFileConfigurazione = SaveFileDialog1.FileName
             NomeFileConfigurazioneTmp = NomeFileCfgTemp
@@ -874,15 +883,6 @@ Partial Public Class MdiFrm
 
             Catch
             End Try
-
-            If System.IO.File.Exists(SaveFileDialog1.FileName) = True Then
-                'chiedo all'utente se vuole sovrascriverlo
-                If MessageBox.Show(LeggiStr(130, nometabpag), "", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
-                    Return RispostaSalva.SalvaAnnulla
-
-                End If
-
-            End If
 
             '---Apro il file con i dati del cassetto
             ds = New DataSet

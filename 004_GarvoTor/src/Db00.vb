@@ -9,7 +9,7 @@ Module Db00
   Private Sub ControllaErrori(ByVal s As String)
 
   End Sub
-  Public Sub EncryptFile(ByRef readStream As ZipOutputStream, ByVal EncryptedFilePath As String, ByVal mprovider As System.Security.Cryptography.TripleDESCryptoServiceProvider)
+  Public Sub EncryptFile(ByRef readStream As Stream, ByVal EncryptedFilePath As String, ByVal mprovider As System.Security.Cryptography.TripleDESCryptoServiceProvider)
     Dim TransformCrypt As ICryptoTransform = mprovider.CreateEncryptor()
     Dim WriteStream As FileStream = File.OpenWrite(EncryptedFilePath)
     Dim crStream As CryptoStream = New CryptoStream(WriteStream, TransformCrypt, CryptoStreamMode.Write)

@@ -708,7 +708,7 @@ Exit_invio_messaggio:
         messaggio(4) = CByte(addr >> 8 And 255)
         messaggio(5) = CByte(addr And 255)
 
-        messaggio(6) = CByte(numbytes And 255)
+        messaggio(6) = CByte(size And 255)
 
         For cnt = 1 To 3
             If invia_messaggioOld(messaggio, 7, NUMRETRY, 1000) Then
