@@ -165,12 +165,21 @@ Public Class PluginPagesCodeTests
         Avvia()
         cf.enc_analogici(2).note.Item(0) = 3
         Clicca(Nodo(5))
-        ' In the preview, Print and OK in the print dialog send the job to the printer.
+        ' In the preview, OK in the page setup keeps the margins (give or take Mono's rounding to
+        ' millimetres), and Print and OK in the print dialog send the job to the printer.
+        Dim ok As Action(Of Form) = Sub(f) f.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control)).Concat(f.Controls.Cast(Of Control)).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+        Dim margini(1) As Integer
         azioni.Enqueue(Sub(f)
-                           If TypeOf f Is FrmStampa Then CType(f, FrmStampa).CmdStampa.PerformClick()
+                           If TypeOf f Is FrmStampa Then
+                               margini(0) = CType(f, FrmStampa).PrintDocument1.DefaultPageSettings.Margins.Left
+                               CType(f, FrmStampa).CmdSetupPage.PerformClick()
+                               margini(1) = CType(f, FrmStampa).PrintDocument1.DefaultPageSettings.Margins.Left
+                               CType(f, FrmStampa).CmdStampa.PerformClick()
+                           End If
                            anteprima(f)
                        End Sub)
-        azioni.Enqueue(Sub(f) f.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control)).Concat(f.Controls.Cast(Of Control)).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
+        azioni.Enqueue(ok)
+        azioni.Enqueue(ok)
         Dim lavori As Integer = LavoriStampati()
         GetType(MdiFrm).GetMethod("ToolBar1_ButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(MdiFrmPrinc, New Object() {MdiFrmPrinc.ToolBar1, New ToolBarButtonClickEventArgs(MdiFrmPrinc.ToolBar1.Buttons(8))})
         azioni.Clear()
@@ -191,6 +200,7 @@ Public Class PluginPagesCodeTests
         Assert.Empty(messaggi)
         Assert.Equal({"Analog encoders 1", "Analog encoders 1,ETSI decoders 0"}, stampati)
         Assert.Equal(lavori + 1, LavoriStampati())
+        Assert.InRange(margini(1), margini(0) - 2, margini(0) + 2)
     End Sub
 
     ''' <summary>The jobs the printers have had (lpstat).</summary>

@@ -611,7 +611,9 @@ Public Class FrmStampa
     pgsettings = New PageSetupDialog()
     pgsettings.PrinterSettings = PrintDocument1.PrinterSettings
     pgsettings.PageSettings = PrintDocument1.DefaultPageSettings
-    If (pgsettings.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then
+    ' Mono's dialog gives the margins back in hundredths of an inch, as PageSettings keeps them,
+    ' so the conversion runs only on Windows.
+    If (pgsettings.ShowDialog(Me) = Windows.Forms.DialogResult.OK) AndAlso Environment.OSVersion.Platform = PlatformID.Win32NT Then
       ' Converts margins from thousandths of an inch to hundredths of a millimetre, e.g. 500
       ' becomes 1270; this runs only when the dialog returns OK.
       pgsettings.PageSettings.Margins = PrinterUnitConvert.Convert(pgsettings.PageSettings.Margins, PrinterUnit.ThousandthsOfAnInch, PrinterUnit.HundredthsOfAMillimeter)
