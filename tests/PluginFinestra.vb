@@ -152,8 +152,14 @@ Public MustInherit Class PluginFinestra
         If tasto = Keys.None Then
             griglia.CurrentCell = New DataGridCell(If(riga = 0, 1, 0), colonna)
         Else
-            GetType(GridEx).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(griglia, New Object() {tasto})
+            TastoGriglia(griglia, tasto, "ProcessDialogKey")
         End If
+    End Sub
+
+    ''' <summary>A key the grid takes as a command key (copy, paste, clear) or as a dialog key.</summary>
+    Protected Shared Sub TastoGriglia(ByVal g As GridEx, ByVal k As Keys, Optional ByVal metodo As String = "ProcessCmdKey")
+        Dim m As Reflection.MethodInfo = GetType(GridEx).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        m.Invoke(g, If(m.GetParameters.Length = 2, New Object() {New Message, k}, New Object() {k}))
     End Sub
 
     Protected Function Figlio(ByVal tag As Integer) As Form

@@ -118,10 +118,9 @@ Public Class PluginFormsTests
     ''' </summary>
     <Fact>
     Public Sub J7_EscapeInTheModuleListOpensNothing()
-        Dim tasto As Reflection.MethodInfo = GetType(GridEx).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Assert.Equal("ATTUALE", ApriDaLista(Sub(fi)
-                                                tasto.Invoke(fi.TblIndice, New Object() {Keys.Back})
-                                                tasto.Invoke(fi.TblIndice, New Object() {Keys.Escape})
+                                                TastoGriglia(fi.TblIndice, Keys.Back, "ProcessDialogKey")
+                                                TastoGriglia(fi.TblIndice, Keys.Escape, "ProcessDialogKey")
                                             End Sub))
         Assert.Equal(1, messaggi.Count)
     End Sub
@@ -133,14 +132,13 @@ Public Class PluginFormsTests
     ''' </summary>
     <Fact>
     Public Sub J7_TheWindowIsEnabledAgainAfterTheModuleListEnds()
-        Dim tasto As Reflection.MethodInfo = GetType(GridEx).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim visto As New List(Of String)
         Avvia(False)
         Dim f As String = FileWard("PRIMO", "SECONDO", "TERZO")
         Dim lista = Function(k As Keys) Sub(x As Form)
                                             Dim fi As FrmIndiceTabella = CType(x, FrmIndiceTabella)
                                             fi.TblIndice.CurrentCell = New DataGridCell(1, 1)
-                                            tasto.Invoke(fi.TblIndice, New Object() {k})
+                                            TastoGriglia(fi.TblIndice, k, "ProcessDialogKey")
                                         End Sub
         azioni.Enqueue(Sub(m) m.BeginInvoke(New Action(Sub()
                                                            For Each k As Keys In {Keys.Enter, Keys.Escape}
@@ -313,7 +311,6 @@ Public Class PluginFormsTests
     ''' </summary>
     <Fact>
     Public Sub J17_DeleteRemovesTheModuleAndItsTablesFromTheFile()
-        Dim tasto As Reflection.MethodInfo = GetType(GridEx).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim aperta As Boolean
         Avvia()
         Dim f As String = FileWard("PRIMO", "SECONDO")
@@ -321,7 +318,7 @@ Public Class PluginFormsTests
         azioni.Enqueue(Sub(x)
                            Dim fi As FrmIndiceTabella = CType(x, FrmIndiceTabella)
                            fi.TblIndice.CurrentCell = New DataGridCell(1, 1)
-                           tasto.Invoke(fi.TblIndice, New Object() {Keys.Enter})
+                           TastoGriglia(fi.TblIndice, Keys.Enter, "ProcessDialogKey")
                            aperta = fi.Visible
                            fi.CmdErase.PerformClick()
                            fi.CmdEsc.PerformClick()

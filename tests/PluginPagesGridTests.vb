@@ -23,12 +23,6 @@ Public Class PluginPagesGridTests
         o.GetType.GetMethod(nome, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(o, a)
     End Sub
 
-    ''' <summary>A key the grid takes as a command key (copy, paste, clear) or as a dialog key.</summary>
-    Private Shared Sub Tasto(ByVal g As GridEx, ByVal k As Keys, Optional ByVal metodo As String = "ProcessCmdKey")
-        Dim m As Reflection.MethodInfo = GetType(GridEx).GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        m.Invoke(g, If(m.GetParameters.Length = 2, New Object() {New Message, k}, New Object() {k}))
-    End Sub
-
     ''' <summary>
     ''' A page sets its grid's current cell while it is still hidden, before Mono's DataGrid has its
     ''' handle: the page opens with no error box, on the cell the page chose.
@@ -62,7 +56,7 @@ Public Class PluginPagesGridTests
         p.TblSubt.CurrentCell = New DataGridCell(4, 1)
         Dim colonna As RENRILIOComboBoxColumn = p.RenrilioComboBoxColumn2
         Gestore(colonna, "ComboBx_DropDown", colonna.ComboBx, EventArgs.Empty)
-        Tasto(p.TblSubt, Keys.Down)
+        TastoGriglia(p.TblSubt, Keys.Down)
         Assert.Equal(4, p.TblSubt.CurrentRowIndex)
     End Sub
 
@@ -76,10 +70,10 @@ Public Class PluginPagesGridTests
         p.Aggiorna()
         ' Channel 3, group 3.
         p.TblGrScan.CurrentCell = New DataGridCell(2, 7)
-        Tasto(p.TblGrScan, Keys.X, "ProcessDialogKey")
+        TastoGriglia(p.TblGrScan, Keys.X, "ProcessDialogKey")
         Assert.Equal(1L, LeggiBitStringa(ch.ScannerGruppi, 2, 1))
         Assert.Equal("X", p.DTGrScan.Rows(2)(7))
-        Tasto(p.TblGrScan, Keys.Space, "ProcessDialogKey")
+        TastoGriglia(p.TblGrScan, Keys.Space, "ProcessDialogKey")
         Assert.Equal(1L, LeggiBitStringa(ch.ScannerPriorita, 2, 1))
         Assert.Equal("P", p.DTGrScan.Rows(2)(7))
         p.TblGrScan.CurrentCell = New DataGridCell(2, 3)
@@ -177,12 +171,12 @@ Public Class PluginPagesGridTests
         Gestore(p, "TblVisu_KeyDown", p.TblVisu, New KeyEventArgs(Keys.Escape))
         Assert.Equal("A", v.visualizzazione_S(4))
         p.TblVisu.CurrentCell = New DataGridCell(1, 0)
-        Tasto(p.TblVisu, Keys.Control Or Keys.C)
+        TastoGriglia(p.TblVisu, Keys.Control Or Keys.C)
         p.TblVisu.CurrentCell = New DataGridCell(3, 0)
-        Tasto(p.TblVisu, Keys.Control Or Keys.V)
+        TastoGriglia(p.TblVisu, Keys.Control Or Keys.V)
         Assert.Equal("HELLO", v.visualizzazione_S(3))
         Assert.Equal("WORLD", v.visualizzazione_I(3))
-        Tasto(p.TblVisu, Keys.Delete)
+        TastoGriglia(p.TblVisu, Keys.Delete)
         Assert.Equal("", v.visualizzazione_S(3))
         ' The error list opens the page on a display.
         ApriForm(27, 6, 0, 0, True, False)
