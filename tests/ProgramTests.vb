@@ -235,6 +235,11 @@ Public Class ProgramTests
         Assert.False(gruppo.IsExpanded)
         Mouse("TreeView1_MouseDown", gruppo)
         Assert.True(gruppo.IsExpanded)
+        ' Enter on the group, or with no node selected, runs nothing.
+        For Each n As TreeNode In {gruppo, Nothing}
+            MdiFrmPrinc.TreeView1.SelectedNode = n
+            GetType(FrmMain).GetMethod("TreeView1_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(MdiFrmPrinc, {MdiFrmPrinc.TreeView1, New KeyEventArgs(Keys.Enter)})
+        Next
         Assert.Null(AppDomain.CurrentDomain.GetData("PlugInProva"))
     End Sub
 

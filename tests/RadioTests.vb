@@ -118,7 +118,14 @@ Public Class RadioTests
             Dim letto As String = Nothing
             Assert.True(cf.LeggiIndyRAM(letto, &H20000400, 16))
             Assert.Equal("Mobile", letto)
-            cf.CloseCom()
+            ' Dispose alone closes the port: this process holds it no more.
+            cf.Dispose()
+            Dim fd As New ProcessStartInfo("bash", "-c ""ls -l /proc/" & Process.GetCurrentProcess().Id & "/fd | grep -c $(readlink -f $GARVOTOR_COM" & PORTA & ")$""")
+            fd.UseShellExecute = False
+            fd.RedirectStandardOutput = True
+            Using p As Process = Process.Start(fd)
+                Assert.Equal("0", p.StandardOutput.ReadToEnd().Trim())
+            End Using
         End Using
     End Sub
 

@@ -820,7 +820,8 @@ retry:
         If Not Me.Enabled Then Exit Sub
         Select Case e.KeyCode
             Case Keys.Enter
-                RunPlugindaTreeView(TreeView1.SelectedNode)
+                ' Only a plug-in or firmware node carries a tag to run.
+                If Not IsNothing(TreeView1.SelectedNode) AndAlso Not IsNothing(TreeView1.SelectedNode.Tag) Then RunPlugindaTreeView(TreeView1.SelectedNode)
         End Select
 
 

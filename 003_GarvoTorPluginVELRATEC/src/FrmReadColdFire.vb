@@ -165,6 +165,7 @@ Public Class FrmReadColdFire
         Catch exc As Exception
             If Loc485 IsNot Nothing Then
                 Loc485.CloseCom()
+                Loc485.Dispose()
                 Loc485 = Nothing
             End If
             appo = LeggiStr(102, nometabpag)

@@ -57,7 +57,7 @@ Module Db00
           dataRead = sr.ReadByte()
           DecryptedFileStream.WriteByte(dataRead)
         End While
-      Catch
+      Catch ex As EndOfStreamException
         DecryptedFileStream.Flush()
       End Try
       ReadStream.Close()

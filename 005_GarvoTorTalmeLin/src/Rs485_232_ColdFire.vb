@@ -720,6 +720,8 @@ Public Class Rs485_232_ColdFire
     End Property
 
     Public Overloads Sub Dispose()
+        CloseCom()
+        ThreadAnalizzaMessaggi.Dispose()
         Finalize()
     End Sub
 
